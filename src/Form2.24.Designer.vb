@@ -1,0 +1,53 @@
+Partial Class Form2
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents 自動化高圧線アンマッチ表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 設備画像 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 画像登録360 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 画像登録GPS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PictureBox9 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox10 As System.Windows.Forms.PictureBox
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 削除ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 画像GPS変更ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 座標変更ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ストリートビュー表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GoogleMap表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GMapURL貼り付けToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 座標貼り付けToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 住所取得ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 標高取得ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 開くToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ダウンロードToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IEで開くToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 表示年ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _All_0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _All_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _All_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _All_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _All_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _All_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents プレビュー表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PictureBox11 As System.Windows.Forms.PictureBox
+    Friend WithEvents ドローン飛行データ表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 座標コピーToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _G3D_29 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents JPG_DRG_Mov As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 地図中心移動ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 電柱NoコピーToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents P管理NoコピーToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _TrCol_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents 総合システムルート表示 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents 地番図読み込みToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 公図共有サイトToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Haza_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button28 As System.Windows.Forms.Button
+    Friend WithEvents PictureBox12 As System.Windows.Forms.PictureBox
+    Friend WithEvents CheckBox4 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox5 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox6 As System.Windows.Forms.CheckBox
+    Friend WithEvents 中間レイアToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Friend Class Form2
+    Inherits System.Windows.Forms.Form
+#Disable Warning IDE1006 ' 命名スタイル
+    Public WithEvents _Text4_1 As TextBox
+    Public WithEvents _Text4_0 As TextBox
+    Public WithEvents Label6 As Label
+    Public WithEvents Label4 As Label
+    Public WithEvents Frame7 As GroupBox
+    Public WithEvents BzPR As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Command13 As Compatibility.VB6.ButtonArray
+    Public WithEvents Command3 As Compatibility.VB6.ButtonArray
+    Public WithEvents Command6 As Compatibility.VB6.ButtonArray
+    Public WithEvents Command8 As Compatibility.VB6.ButtonArray
+    Public WithEvents Epaste As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents FraiLoood As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents G3D As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents All As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents TMap As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Haza As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents MenuItem As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents GColor As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents HPoint As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents HPoji As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Help As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents HiKai As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents HiPrnt As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents HiWid As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents HihColor As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents IdoKeido As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Image1 As Compatibility.VB6.PictureBoxArray
+    Public WithEvents JyusyoB As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents KaiCol As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Kei As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Kisuu As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Label10 As Compatibility.VB6.LabelArray
+    Public WithEvents Label11 As Compatibility.VB6.LabelArray
+    Public WithEvents Label12 As Compatibility.VB6.LabelArray
+    Public WithEvents Label14 As Compatibility.VB6.LabelArray
+    Public WithEvents Label15 As Compatibility.VB6.LabelArray
+    Public WithEvents Label5 As Compatibility.VB6.LabelArray
+    Public WithEvents Label9 As Compatibility.VB6.LabelArray
+    Public WithEvents MapBic As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents MapCol As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents MapSV As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents MesyuJyo As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Option1 As Compatibility.VB6.RadioButtonArray
+    Public WithEvents PSZ As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents PSave As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents RaiMesyuGet As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents RaiMs As Compatibility.VB6.ToolStripMenuItemArray
+    Public WithEvents Sitn As Compatibility.VB6.ToolStripMenuItemArray
+#Enable Warning IDE1006 ' 命名スタイル
+End Class
