@@ -1,5 +1,5 @@
 Module Amagumo
-    Public PI As Double = 3.14159265358979 '円周率
+    Private PI As Double = 3.14159265358979 '円周率
 
     Public O_a As Short
     Public adate As Date

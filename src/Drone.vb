@@ -43,7 +43,8 @@ Module Drone
         Xpc = (MapX(Mj_X + 1, MapSiz + 7) - MapX(Mj_X, MapSiz + 7)) / 256
         YMax = YN + MapSizY / 2 * Ypc
         Xmin = XE - MapSizX / 2 * Xpc
-        With Form2.AutoGraphics(Form2.Picture4)
+        Dim g As Graphics = Form2.AutoGraphics(Form2.Picture4)
+        With g
             For k1 = 0 To KuDn - 1
                 ' A zero in the first column marks the start of an area record. Its second column
                 ' holds the record length, so ii becomes the index just past this area.
@@ -88,9 +89,9 @@ Module Drone
                             ' A negative code fills the polygon green, and a positive one fills it
                             ' blue.
                             If k2 < 0 Then
-                                Form2.Polygon(.Graphics, 1, Color.FromArgb(64, 0, 255, 0), Pt, True)
+                                Form2.Polygon(g, 1, Color.FromArgb(64, 0, 255, 0), Pt, True)
                             Else
-                                Form2.Polygon(.Graphics, 1, Color.FromArgb(64, 0, 0, 255), Pt, True)
+                                Form2.Polygon(g, 1, Color.FromArgb(64, 0, 0, 255), Pt, True)
                             End If
                         ElseIf k2 = 3 Then
                             'TXME面のとき(3)
@@ -99,7 +100,7 @@ Module Drone
                                 Pt(E).X = (KuTxy(0, K + E) + 142 - Xmin) / Xpc
                                 Pt(E).Y = (YMax - KuTxy(1, K + E) - 42) / Ypc
                             Next E
-                            Form2.Polygon(.Graphics, 1, Color.FromArgb(128, 0, 0, 255), Pt, False)
+                            Form2.Polygon(g, 1, Color.FromArgb(128, 0, 0, 255), Pt, False)
                         ElseIf k2 = 4 Then
                             'TXLN面のとき(4)
                             ReDim Pt(j - 1)
@@ -107,7 +108,7 @@ Module Drone
                                 Pt(E).X = (KuTxy(0, K + E) + 142 - Xmin) / Xpc
                                 Pt(E).Y = (YMax - KuTxy(1, K + E) - 42) / Ypc
                             Next E
-                            Form2.Polyline(.Graphics, 1, Color.FromArgb(128, 0, 0, 255), Pt)
+                            Form2.Polyline(g, 1, Color.FromArgb(128, 0, 0, 255), Pt)
                         End If
                         ' K always advances by j, so for ellipses j must count the two entries
                         ' read.

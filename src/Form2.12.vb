@@ -526,7 +526,7 @@ L0:
         If Len(Text3.Text) > 4 Then
             ' Only the last 4 characters are kept, so 20231 becomes 0231, and the caret moves to
             ' the end.
-            Text3.Text = Right(Text3.Text, 4)
+            Text3.Text = Strings.Right(Text3.Text, 4)
             Text3.SelectionStart = 4
         End If
     End Sub

@@ -330,7 +330,7 @@ P20:
         Else
             PLx = PictureBox7.Left
         End If
-        Ax.DrawLine(SPen, (Line2.X1 + Line2.X2) / 2, (Line2.Y1 + Line2.Y2) / 2, PLx, PictureBox7.Top + 45 * Kai)
+        Ax.DrawLine(SPen, CSng((Line2.X1 + Line2.X2) / 2), CSng((Line2.Y1 + Line2.Y2) / 2), PLx, PictureBox7.Top + 45 * Kai)
         Ax.DrawLine(SPen, PictureBox7.Left, PictureBox7.Top + 45 * Kai, PictureBox7.Left + 60 * Kai, PictureBox7.Top + 45 * Kai)
         Picture1.Refresh()
 

@@ -380,8 +380,8 @@ LodErr_Renamed:
                         Dim Pen1 As Pen = New Pen(Color.Red, 4)
                         ' The red cross is 60 px each way, centred on the lower half. For MapSizX
                         ' = 1600 and MapSizY = 1000 it sits at (800, 1500).
-                        Img3.DrawLine(Pen1, MapSizX / 2, MapSizY * 1.5 - 30, MapSizX / 2, MapSizY * 1.5 + 30)
-                        Img3.DrawLine(Pen1, MapSizX / 2 - 30, MapSizY * 1.5, MapSizX / 2 + 30, MapSizY * 1.5)
+                        Img3.DrawLine(Pen1, CSng(MapSizX / 2), CSng(MapSizY * 1.5 - 30), CSng(MapSizX / 2), CSng(MapSizY * 1.5 + 30))
+                        Img3.DrawLine(Pen1, CSng(MapSizX / 2 - 30), CSng(MapSizY * 1.5), CSng(MapSizX / 2 + 30), CSng(MapSizY * 1.5))
                         Exit Do
                     End If
                 End If
