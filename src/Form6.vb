@@ -171,6 +171,12 @@ Friend Class Form6
 		End Select
 	End Sub
 
+	Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		Dim Index As Short = Command2.GetIndex(eventSender)
+		' The five buttons show JyURL rows from the scroll position onward (VScroll1_Change).
+		TizPr(JyURL(0, Index + VScroll1.Value))
+	End Sub
+
 	Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
 		Text1.Text = My.Computer.Clipboard.GetText
