@@ -98,4 +98,80 @@ Partial Friend Class Form2
     Public Sub 地番Shape表示()
     End Sub
 
+    ''' <summary>
+    ''' Runs inside Form1_Load at Form2.Show(), after pasdt.txt is read: sets what the program reads
+    ''' and nothing else sets, then draws the start view.
+    ''' </summary>
+    Private Sub Form2_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
+        ' 1 outside the company network (and in the -G/F cache modes), -1 inside, where the NAS
+        ' share answers.
+        If CommandL = "-G" Or InStr(CommandL, "F") > 0 Then
+            全社外 = 1
+            DefltPas = MyDir & "\teiden"
+            If Dir(DefltPas, FileAttribute.Directory) = "" Then MkDir(DefltPas)
+        Else
+            NASCx = NASアクセス.NAS()
+            If NASCx Then 全社外 = -1 Else 全社外 = 1
+            ' The default branch's data folder is the one the settings name (SoChk/SoPas), as in
+            ' SoudenLood; without it, the data folder of the command line.
+            If SoChk = 1 Then DefltPas = SoPas Else DefltPas = MyDir
+        End If
+        F2 = 1
+        雷表示 = 1
+        MapColor = 1
+        If GR3Ds = 0 Then GR3Ds = 4
+        GR3D = GR3Ds
+        G3D(19).Checked = False
+        G3D(GR3D).Checked = True
+        For i As Short = 3 To 10
+            Combo1.Items.Add(CStr(i))
+        Next
+        Combo1.SelectedIndex = 1
+        ToolTip1.Tag = -1
+
+        ' The saved start position (HPoji) gives size, zoom and centre; without it the whole
+        ' area (全道) is shown around the saved centre.
+        If HPojisyon(0) = 1 Then
+            Select Case HPojisyon(4)
+                Case 1600 : MapBic_Click(MapBic(1), New System.EventArgs())
+                Case 2400 : MapBic_Click(MapBic(2), New System.EventArgs())
+                Case 4000 : MapBic_Click(MapBic(3), New System.EventArgs())
+                Case Else : MapBic_Click(MapBic(0), New System.EventArgs())
+            End Select
+            Sizu = HPojisyon(3)
+        Else
+            MapBic_Click(MapBic(0), New System.EventArgs())
+            Sizu = 0
+        End If
+        MapSiz = Sizu
+        Option1(Sizu).Checked = True
+        XE = HPojisyon(1) : YN = HPojisyon(2)
+        DNoJp = 0
+        xPo = MapSizX / 2 : yPo = MapSizY / 2
+        Hyouji()
+    End Sub
+
+    ''' <summary>
+    ''' Loads branch n's data at the start. Sitn_Click loads only when the branch changes, so the
+    ''' branch that is already current (SitenCx = n) is loaded through it from another index.
+    ''' </summary>
+    Public Sub 支店選択(ByVal n As Short)
+        If SitenCx = n And HiDtn = 0 Then SitenCx = (n + 1) Mod 11
+        Sitn_Click(Sitn(n), New System.EventArgs())
+    End Sub
+
+    ''' <summary>デフォルト支店: the branch loaded at the next start (SVNo, saved by AEnd_Click).</summary>
+    Private Sub MapSV_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MapSV.Click
+        Dim Index As Short = MapSV.GetIndex(eventSender)
+        MapSV(SVNo).Checked = False
+        SVNo = Index
+        MapSV(Index).Checked = True
+    End Sub
+
+    ''' <summary>Runs the tile-cache delete batch queued in Tag once, hidden, as Google.3 does without the timer.</summary>
+    Private Sub MapTimer_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MapTimer.Tick
+        MapTimer.Enabled = False
+        If CStr(MapTimer.Tag) <> "" Then Shell("""" & CStr(MapTimer.Tag) & """", AppWinStyle.Hide, False)
+    End Sub
+
 End Class
