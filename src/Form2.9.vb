@@ -711,7 +711,7 @@ Partial Friend Class Form2
                         SoRutL2.Text = 送電線名(0) & " " & 送電線名(1)
                         SoRutL2.Tag = LB3.Tag
                     End If
-                    If InStr(SoRutL1.Text, 送電線名(0)) = 1 And InStr(SoRutL1.Text, 送電線名(0)) = 1 Then
+                    If InStr(SoRutL1.Text, 送電線名(0)) = 1 And InStr(SoRutL2.Text, 送電線名(0)) = 1 Then
                         Button15.Enabled = True
                         Button15.Tag = 送電線名(0)
                     End If
