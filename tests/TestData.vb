@@ -1,0 +1,90 @@
+' Shared by the tests: one UI thread on which the program's default forms live (My.Forms keeps
+' them per thread), the program started once as its users start it, and a data folder written
+' in the program's own record layouts.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestData
+    Private ui As Control
+    Private started As Boolean
+    ''' <summary>The data folder the program was started on (MyDir).</summary>
+    Public DataDir As String
+
+    ''' <summary>Runs body on the UI thread and rethrows what it throws.</summary>
+    Public Sub OnUi(ByVal body As Action)
+        If ui Is Nothing Then
+            Dim ready As New Threading.ManualResetEvent(False)
+            Dim t As New Threading.Thread(Sub()
+                                              ui = New Control()
+                                              ui.CreateControl()
+                                              Dim h As IntPtr = ui.Handle
+                                              ready.Set()
+                                              Application.Run()
+                                          End Sub)
+            t.IsBackground = True
+            t.SetApartmentState(Threading.ApartmentState.STA)
+            t.Start()
+            ready.WaitOne()
+        End If
+        Dim err As Exception = Nothing
+        ui.Invoke(Sub()
+                      Try
+                          body()
+                      Catch ex As Exception
+                          err = ex
+                      End Try
+                  End Sub)
+        If err IsNot Nothing Then Throw New Exception(err.ToString(), err)
+    End Sub
+
+    ''' <summary>Starts the program once with mode word "1" and a new data folder: Form1 reads
+    ''' pasdt.txt and opens Form2.</summary>
+    Public Sub StartProgram()
+        If started Then Return
+        DataDir = NewDataFolder()
+        OnUi(Sub()
+                 CommandL = "1 " & DataDir
+                 AlreZo.My.MyProject.Forms.Form1.Show()
+             End Sub)
+        started = True
+    End Sub
+
+    Public ReadOnly Property Form2 As Form2
+        Get
+            Return AlreZo.My.MyProject.Forms.Form2
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A data folder as a new user makes it: pasdt.txt (no map background, branch 0, start view
+    ''' 141.35E 43.06N) and, for the default branch, two high-voltage spans of feeder 123456 with
+    ''' one switch and one load near that point.
+    ''' </summary>
+    Public Function NewDataFolder() As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "alrezo-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        File.WriteAllText(Path.Combine(d, "pasdt.txt"), String.Join(vbLf, New String() {
+            "none", "0", "2", "none", "none", d & "/none.UALF", "0", "", "0", d, "1", "none", "100", "0", "0", "none",
+            "2", d & "/hosyu", "0 141.35 43.06 8 1100 800", "1", "0"}) & vbLf)
+        WriteDat(d, "KouatuSen.dat", 1I, New Single() {-0.66, 1.06, -0.65, 1.06, -0.65, 1.06, -0.65, 1.07},
+                 New Short() {38, 38}, New Integer() {123456, 123456}, New Short() {0, 0}, New Byte() {1, 1})
+        WriteDat(d, "HiTeiden.dat", New Byte() {0, 0})
+        WriteDat(d, "DNoZure.dat", 0I, New Single(1) {}, New Short(1) {}, New Short(0) {}, New Short(1) {})
+        WriteDat(d, "TKJ2_600.dat", 0I, New Integer() {0}, New Single(1) {})
+        WriteDat(d, "KaiheikiN.dat", 0I, New Single() {-0.655, 1.06}, New Short() {1}, New Integer() {123456}, New String() {"A001"})
+        WriteDat(d, "KaiJotai.dat", New Byte() {0})
+        WriteDat(d, "Fuka.dat", 0I, New Single() {-0.652, 1.065}, New Integer() {123456}, New Short() {1},
+                 New Short() {5, 0}, New Short() {101})
+        WriteDat(d, "FukaTeiden.dat", New Byte() {0}, New Integer() {123456})
+        Return d
+    End Function
+
+    ''' <summary>Writes the parts one after another with FilePut, as the program's loaders read them.</summary>
+    Public Sub WriteDat(ByVal folder As String, ByVal name As String, ByVal ParamArray parts() As Object)
+        Dim n As Integer = FreeFile()
+        FileOpen(n, Path.Combine(folder, name), OpenMode.Binary, OpenAccess.Write)
+        For Each p As Object In parts
+            FilePut(n, p)
+        Next
+        FileClose(n)
+    End Sub
+End Module
