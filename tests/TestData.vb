@@ -3,7 +3,7 @@
 ' in the program's own record layouts.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-Public Module TestData
+Friend Module TestData
     Private ui As Control
     Private started As Boolean
     ''' <summary>The data folder the program was started on (MyDir).</summary>
@@ -78,12 +78,13 @@ Public Module TestData
         Return d
     End Function
 
-    ''' <summary>Writes the parts one after another with FilePut, as the program's loaders read them.</summary>
+    ''' <summary>Writes the parts (Integer counts and arrays) one after another with FilePut, as the
+    ''' program's loaders read them.</summary>
     Public Sub WriteDat(ByVal folder As String, ByVal name As String, ByVal ParamArray parts() As Object)
         Dim n As Integer = FreeFile()
         FileOpen(n, Path.Combine(folder, name), OpenMode.Binary, OpenAccess.Write)
         For Each p As Object In parts
-            FilePut(n, p)
+            If TypeOf p Is Array Then FilePut(n, CType(p, Array)) Else FilePut(n, CInt(p))
         Next
         FileClose(n)
     End Sub
