@@ -1,0 +1,15 @@
+Option Strict Off
+Option Explicit On
+Friend Class Form7
+	Inherits System.Windows.Forms.Form
+
+	''' <summary>
+	''' 停電住所表示 enables this button when one feeder is out, with the feeder's name in the
+	''' caption and its six-digit code in Tag. The code goes into Form2's feeder box, and FedSenta
+	''' centres and zooms the map on the lines whose code starts with it.
+	''' </summary>
+	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
+		Form2.Text2.Text = Command6.Tag
+		FedSenta()
+	End Sub
+End Class

@@ -1,0 +1,42 @@
+Option Strict Off
+Option Explicit On
+Friend Class URLForm
+	Inherits System.Windows.Forms.Form
+
+	''' <summary>
+	''' OK puts what the dialog shows back into the module settings, which AEnd_Click and
+	''' HPoji_Click write to pasdt.txt. Form1_Load fills the controls from them (Text2 and TextBox1
+	''' are read from the controls themselves), and URLSet_Click/FSet_Click set Check1 from MCont
+	''' after the dialog closes.
+	''' </summary>
+	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
+		Dim I As Short
+		RaiURL = Text1.Text
+		VZps = Text2.Text
+		ProSV = Text3.Text
+		For I = 0 To 2
+			If Option1(I).Checked Then PROMode = I
+		Next
+		SoChk = Check2.CheckState
+		SoPas = Text4.Text
+		HiChk = Check3.CheckState
+		HiPas = Text5.Text
+		URLChk = Check4.CheckState
+		OutFile = Text6.Text
+		' As in Form1_Load: later code appends names to HosyuDir, so it must end in a backslash.
+		If Strings.Right(Text7.Text, 1) <> "\" Then Text7.Text &= "\"
+		HosyuDir = Text7.Text
+		LoSvChk = LoSvCheck.CheckState
+		LoSvNM = LoSvPas.Text
+		PNGchk = PNG_Check.CheckState
+		停電更新許可 = 停電Check.CheckState
+		Siten = Combo2.SelectedIndex
+		If Option2(0).Checked Then GoMax = 94 Else GoMax = 100
+		' Checked gives MCont -1 (map information only), as Form1's MMap_Click sets it.
+		MCont = -Check1.CheckState
+		Form1.MMap.Checked = Check1.Checked
+		' As in Form1_Load: with URLChk 1 the lightning file is the one in Text1.
+		If URLChk = 1 Then Form1.SVname.Text = Text1.Text
+		Me.Close()
+	End Sub
+End Class
