@@ -39,4 +39,17 @@ Friend Class URLForm
 		If URLChk = 1 Then Form1.SVname.Text = Text1.Text
 		Me.Close()
 	End Sub
+
+	''' <summary>
+	''' Sitn_Click (HiChk, HiPas, Siten) and SoudenLood (SoChk) change these settings after
+	''' Form1_Load filled the controls, so they are shown afresh each time, and OK does not put
+	''' old values back.
+	''' </summary>
+	Private Sub URLForm_VisibleChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.VisibleChanged
+		If Not Me.Visible Then Exit Sub
+		Check2.CheckState = SoChk
+		Check3.CheckState = HiChk
+		Text5.Text = HiPas
+		Combo2.SelectedIndex = Siten
+	End Sub
 End Class
