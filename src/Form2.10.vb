@@ -671,7 +671,7 @@ Partial Friend Class Form2
 			LB2.Text = DentyuNo(X2, Y2)
 			' LB5.Tag holds the item index set above. When that item has a correction, its moved
 			' position is shown.
-			If LB5.Tag > 0 And Math.Abs(座標補正.XYZ(LB5.Tag * 2)) >= 1 And Math.Abs(座標補正.XYZ(LB5.Tag) * 2 + 1) >= 1 Then
+			If LB5.Tag > 0 AndAlso Math.Abs(座標補正.XYZ(LB5.Tag * 2)) >= 1 And Math.Abs(座標補正.XYZ(LB5.Tag * 2 + 1)) >= 1 Then
 				LB5.Text = "移動位置" & DentyuNo(X2 + 座標補正.XYZ(LB5.Tag * 2) / 800000, Y2 + 座標補正.XYZ(LB5.Tag * 2 + 1) / 1200000)
 			ElseIf InStr(LB5.Text, "/") = 0 Then
 				LB5.Text = ""
