@@ -426,9 +426,9 @@ P20:
             If HiChk = 1 Then Pas = HiPas & "\" Else Pas = DefltPas & "\"
             If CommandL = "-G" Or InStr(CommandL, "F") > 0 Then G_Open(SitenCx, "MH_HH.dat")
             FileOpen(56, Pas & "MH_HH.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
-            ' Records are 23 bytes each. A 230-byte file gives 10 records and MHn = 9; an empty
-            ' file gives MHn = -1 and an empty MH.
-            MHn = FileLen(Pas & "MH_HH.dat") / 23 - 1
+            ' Records are 22 bytes each (MHHH). A 220-byte file gives 10 records and MHn = 9; an
+            ' empty file gives MHn = -1 and an empty MH.
+            MHn = FileLen(Pas & "MH_HH.dat") / 22 - 1
             ReDim MH(MHn)
             FileGet(56, MH)
             FileClose(56)
