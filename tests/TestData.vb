@@ -57,7 +57,7 @@ Friend Module TestData
     ''' <summary>
     ''' A data folder as a new user makes it: pasdt.txt (no map background, branch 0, start view
     ''' 141.35E 43.06N) and, for the default branch, two high-voltage spans of feeder 123456 with
-    ''' one switch and one load near that point.
+    ''' one switch and one load near that point, and the pole table of those poles.
     ''' </summary>
     Public Function NewDataFolder() As String
         Dim d As String = Path.Combine(Path.GetTempPath(), "alrezo-" & Guid.NewGuid().ToString("N"))
@@ -68,7 +68,9 @@ Friend Module TestData
         WriteDat(d, "KouatuSen.dat", 1I, New Single() {-0.66, 1.06, -0.65, 1.06, -0.65, 1.06, -0.65, 1.07},
                  New Short() {38, 38}, New Integer() {123456, 123456}, New Short() {0, 0}, New Byte() {1, 1})
         WriteDat(d, "HiTeiden.dat", New Byte() {0, 0})
-        WriteDat(d, "DNoZure.dat", 0I, New Single(1) {}, New Short(1) {}, New Short(0) {}, New Short(1) {})
+        ' The pole table: entry 0 and the three poles of the spans, none corrected.
+        WriteDat(d, "DNoZure.dat", 3I, New Single() {0, 0, -0.66, 1.06, -0.65, 1.06, -0.65, 1.07}, New Short(7) {},
+                 New Short(3) {}, New Short(7) {})
         WriteDat(d, "TKJ2_600.dat", 0I, New Integer() {0}, New Single(1) {})
         WriteDat(d, "KaiheikiN.dat", 0I, New Single() {-0.655, 1.06}, New Short() {1}, New Integer() {123456}, New String() {"A001"})
         WriteDat(d, "KaiJotai.dat", New Byte() {0})
