@@ -206,6 +206,7 @@ Partial Module Module1
             ReDim Keikan(HiDtn)
             ReDim Housiki(HiDtn)
             ReDim Sisetu(HiDtn)
+            ReDim HiTeiden(HiDtn)
 
             a3 = Timer
             FileGet(56, Dnxy)           '配電線座標読み込み
