@@ -191,6 +191,7 @@ n503:
 		Dim k As String = ""
 		Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 		Dim n, m As Integer
+		Dim Z, Zy As Single
 
 
 		' Index 1 and 3 act only on low-voltage spans and return early, so the high-voltage and
@@ -209,10 +210,10 @@ n503:
 						' only when both match (j = 2).
 						j = 0
 						For i = 0 To 1
+							' Planned points are kept as drawn: with the 142/42 offsets and the correction.
+							Z = Zdx(Zy, LoWnP(i, n))
 							For m = 0 To KisuuMax - 1
-								' Planned points are compared with raw Loxy values, while the
-								' selection test above adds the 142 and 42 offsets.
-								If Loxy((0 + (i * 2)) + (4 * LoWnP(2, n))) = KisuuPoint(0, m) And Loxy((1 + (i * 2)) + (4 * LoWnP(2, n))) = KisuuPoint(1, m) Then
+								If Loxy((0 + (i * 2)) + (4 * LoWnP(2, n))) + Z + 142# = KisuuPoint(0, m) And Loxy((1 + (i * 2)) + (4 * LoWnP(2, n))) + Zy + 42# = KisuuPoint(1, m) Then
 
 									'公共計画に挿入された場合　自己柱の座標が重複している
 
@@ -269,8 +270,9 @@ n503:
 						j = 0
 						'09/06
 						If KisuuMax > 0 Then
+							Z = 補正値(Dnxy((0 + (j * 2)) + (4 * n)), Dnxy((1 + (j * 2)) + (4 * n)), Zy)
 							For m = 0 To KisuuMax - 1
-								If Dnxy((0 + (j * 2)) + (4 * n)) = KisuuPoint(0, m) And Dnxy((1 + (j * 2)) + (4 * n)) = KisuuPoint(1, m) Then
+								If Dnxy((0 + (j * 2)) + (4 * n)) + Z + 142# = KisuuPoint(0, m) And Dnxy((1 + (j * 2)) + (4 * n)) + Zy + 42# = KisuuPoint(1, m) Then
 									Exit For
 								End If
 							Next m
@@ -279,8 +281,9 @@ n503:
 								GoTo n103
 							End If
 							j = 1
+							Z = 補正値(Dnxy((0 + (j * 2)) + (4 * n)), Dnxy((1 + (j * 2)) + (4 * n)), Zy)
 							For m = 0 To KisuuMax - 1
-								If Dnxy((0 + (j * 2)) + (4 * n)) = KisuuPoint(0, m) And Dnxy((1 + (j * 2)) + (4 * n)) = KisuuPoint(1, m) Then
+								If Dnxy((0 + (j * 2)) + (4 * n)) + Z + 142# = KisuuPoint(0, m) And Dnxy((1 + (j * 2)) + (4 * n)) + Zy + 42# = KisuuPoint(1, m) Then
 									Exit For
 								End If
 							Next m
