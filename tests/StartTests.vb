@@ -32,4 +32,27 @@ Public Class StartTests
         Assert.Equal(E, 平面直角座標変換.λ(12, X, Y, 0), 5)
     End Sub
 
+    <Fact>
+    Public Sub SettingsDialogChangesAreSavedInPasdt()
+        StartProgram()
+        OnUi(Sub()
+                 Dim f As URLForm = AlreZo.My.MyProject.Forms.URLForm
+                 Dim ok As EventHandler = Sub()
+                                              f.Text5.Text = DataDir & "/branch"
+                                              f.Text7.Text = DataDir & "/hosyu2"
+                                              f.Command1.PerformClick()
+                                          End Sub
+                 AddHandler f.Shown, ok
+                 Form2.FSet_Click(Form2.FSet, EventArgs.Empty)
+                 RemoveHandler f.Shown, ok
+                 Assert.Equal(DataDir & "/hosyu2\", HosyuDir)
+                 ' 開始位置解除 writes the settings (and removes the start image).
+                 File.WriteAllText(Path.Combine(DataDir, "StatMap.png"), "")
+                 Form2.HPoji_Click(Form2.HPoji(1), EventArgs.Empty)
+                 Dim lines() As String = File.ReadAllLines(Path.Combine(DataDir, "pasdt.txt"))
+                 Assert.Equal(DataDir & "/branch", lines(9))
+                 Assert.Equal(DataDir & "/hosyu2\", lines(17))
+             End Sub)
+    End Sub
+
 End Class
