@@ -180,7 +180,7 @@ Partial Module Module1
     Public FukaHyN As Integer
     Public FukaHN(,) As Integer
     Public FkaFedN As Short
-    Public FukaKenN As Integer
+    Public FukaKenN As Integer = -1
     Public FakDTNo() As Integer
     Public FukaFed() As Integer
     Public IA() As Integer

@@ -40,8 +40,8 @@ Module 座標補正
         FileOpen(56, a & "DNoZure.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
         FileGet(56, ZTn, 1)
         ' If the stored count equals the loaded count, the file is not read again and the current
-        ' arrays stay.
-        If xTn = ZTn Then FileClose(56) : Exit Sub
+        ' arrays stay; an empty table (count 0) is read once so that the arrays exist.
+        If xTn = ZTn And XY IsNot Nothing Then FileClose(56) : Exit Sub
         ' The arrays hold entries 0..ZTn, so each has 2*ZTn+2 elements. FileGet fills whole
         ' arrays, so these sizes must match what was written.
         ReDim XY(1 + ZTn * 2)
