@@ -1,6 +1,23 @@
 ' Editing and analysis tools (J26-J30) on the started program and its data folder (TestData):
-' high-voltage poles at 141.34/43.06, 141.35/43.06, 141.35/43.07 and a load at 141.348/43.065.
+' high-voltage poles at 141.34/43.06, 141.35/43.06, 141.35/43.07. Poles() adds three supports
+' C, A, B at 141.348, 141.35, 141.352 (43.064) joined by two low-voltage spans C-A and A-B.
 Public Class ToolsTests
+
+    ''' <summary>Writes the supports, their correction slots (1 C, 2 A, 3 B), the low-voltage spans
+    ''' and the empty stay/spliced-pole files, with those layers off so that they load afresh.</summary>
+    Private Sub Poles()
+        If Form2.支持物ToolStripMenuItem.Checked Then Form2.支持物ToolStripMenuItem.PerformClick()
+        If Form2.HiLo.Checked Then Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+        Dim xy() As Single = {-0.652, 1.064, -0.65, 1.064, -0.648, 1.064}
+        WriteDat(DataDir, "Dentyuu.dat", 2I, xy, New Byte() {62, 62, 62}, New Short() {76, 76, 76}, New Byte(5) {})
+        WriteDat(DataDir, "DNoZure.dat", 4I, New Single() {0, 0, -0.652, 1.064, -0.65, 1.064, -0.648, 1.064, -0.7, 1.064}, New Short(9) {}, New Short(4) {}, New Short(9) {})
+        WriteDat(DataDir, "TeiatuSen.dat", 1I, New Single() {-0.652, 1.064, -0.65, 1.064, -0.65, 1.064, -0.648, 1.064, 0}, New Short() {5, 5})
+        WriteDat(DataDir, "Keityuu.dat", 0I, New Single(1) {}, New Byte(0) {}, New Byte(0) {})
+        WriteDat(DataDir, "Sisen.dat", 0I, New Single(1) {}, New Byte(0) {})
+        WriteDat(DataDir, "K_Sisen.dat", 0I, New Single(3) {}, New Byte(0) {})
+        WCPDtN = 0 : KeiDtN = 0 : SisenN = 0 : K_SisenN = 0 : LoDtn = 0
+        座標補正.ZTn = 0 : 座標補正.ZureLood()
+    End Sub
 
     ''' <summary>Shows the map at zoom z around lon/lat with the given layers, as 表示 does.</summary>
     Private Sub View(ByVal z As Short, ByVal lon As Double, ByVal lat As Double)
@@ -8,6 +25,11 @@ Public Class ToolsTests
         Sizu = z : MapSiz = z : JyX = lon : JyY = lat : DNoJp = 2
         Form2.Command1_Click(Form2.Command1, EventArgs.Empty)
         DNoJp = 0
+    End Sub
+
+    ''' <summary>Back to the start view (the whole area around 141.35/43.06) for the other tests.</summary>
+    Private Sub Home()
+        View(0, 141.35, 43.06)
     End Sub
 
     ''' <summary>A left click on the map at lon/lat, through Picture1's MouseDown.</summary>
@@ -75,6 +97,113 @@ Public Class ToolsTests
                  Press(Form2.Command8(2))
                  Assert.Equal("0", Form2.Label9(0).Text)
                  Assert.Equal(-1, FukaKenN)
+                 Home()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DraggedPoleCorrectionIsSavedAndReadBack()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 ' Pole A dragged 400/800000 east and 600/1200000 south, as Picture1_MouseUp
+                 ' leaves it, then 座標補正データ保存.
+                 Dim Zy As Single, Zn As Integer
+                 座標補正.ZuXYZn(-0.65F, 1.064F, Zy, Zn)
+                 Assert.Equal(2, Zn)
+                 座標補正.XYZ(4) = 400 : 座標補正.XYZ(5) = -600 : 座標補正.Tei(2) = 1234
+                 Form2.座標保存.Enabled = True
+                 Form2.座標保存.PerformClick()
+                 Assert.False(Form2.座標保存.Enabled)
+                 座標補正.ZTn = 0 : 座標補正.XYZ(4) = 0
+                 座標補正.ZureLood()
+                 Assert.Equal(4, 座標補正.ZTn)
+                 Assert.Equal(400S, 座標補正.XYZ(4))
+                 Assert.Equal(-600S, 座標補正.XYZ(5))
+                 Assert.Equal(1234S, 座標補正.Tei(2))
+                 ' A Shift+click picks the pole at its corrected place.
+                 Zn = 0
+                 座標補正.ZuMx(-0.65F + 400 / 800000, 1.064F - 600 / 1200000, Zy, Zn)
+                 Assert.Equal(2, Zn)
+                 座標補正.XYZ(4) = 0 : 座標補正.XYZ(5) = 0
+                 座標補正.ZureSave()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnbalancedLoadPolesAreListed()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 View(10, 141.35, 43.064)
+                 ' The search turns on the lines and supports. A has a line on each side; C's one
+                 ' line runs east, so C is flagged (level 2: one low-voltage line in the pull's
+                 ' direction, no stay). B's one line runs west: its slot (16) has no repeat
+                 ' within the 48-slot sweep, so the one-side test does not see it.
+                 If Form2.不平衡荷重柱検索ToolStripMenuItem.Checked Then Form2.不平衡荷重柱検索ToolStripMenuItem.PerformClick()
+                 Form2.不平衡荷重柱検索ToolStripMenuItem.PerformClick()
+                 Assert.True(Form2.リスト出力ToolStripMenuItem.Enabled)
+                 Form2.リスト出力ToolStripMenuItem.PerformClick()
+                 Dim rows() As String = Split(Clipboard.GetText(), vbCrLf)
+                 Form2.不平衡荷重柱検索ToolStripMenuItem.PerformClick()
+                 Assert.Equal(2, rows.Length)
+                 Assert.StartsWith(DentyuNo(CDbl(-0.652F) + 142#, CDbl(1.064F) + 42#) & vbTab & "本" & vbTab & "C-12" & vbTab & "配電", rows(1))
+                 Assert.EndsWith(vbTab & "2" & vbTab & "-", rows(1))
+                 Home()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IdleLowVoltageSpansInARangeAreRegistered()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 View(9, 141.35, 43.064)
+                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+                 Form2.Kisuu_Click(Form2.Kisuu(1), EventArgs.Empty)
+                 ' 遊休設備登録 over a range that holds span A-B wholly and C-A only in part.
+                 Range(141.349, 43.063, 141.353, 43.065)
+                 Press(Form2.Command13(3))
+                 Form2.Kisuu_Click(Form2.Kisuu(1), EventArgs.Empty)
+                 Dim n As Integer = FreeFile()
+                 Dim Siz(1) As Short
+                 FileOpen(n, Path.Combine(DataDir, "TeiatuSen.dat"), OpenMode.Binary, OpenAccess.Read)
+                 FileGet(n, Siz, 1 + 4 + 9 * 4)
+                 FileClose(n)
+                 Assert.Equal(5S, Siz(0))
+                 Assert.Equal(5S Or &H1000S, Siz(1))
+                 Home()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EarthingResistanceOfAGroup()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 ' Common electrodes (Syu 4) of 50 and 100 ohm at C and B, joined through A.
+                 Using w As New BinaryWriter(File.Create(Path.Combine(DataDir, "EDtF.dat")))
+                     For Each e As Object() In {New Object() {-0.652F, 50S}, New Object() {-0.648F, 100S}}
+                         w.Write(CSng(e(0))) : w.Write(1.064F) : w.Write(CByte(4)) : w.Write(CByte(0)) : w.Write(CByte(1))
+                         w.Write(CShort(e(1))) : w.Write(0S)
+                     Next
+                 End Using
+                 View(9, 141.35, 43.064)
+                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+                 If Form2.Earth.Checked Then Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+                 Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+                 If Not Form2.共同接地管理円.Checked Then Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
+                 ' The picked point (the small circle's centre) dragged onto pole A.
+                 Form2.Shape1(3).Left = CShort((141.35 - XE) / Xpc + MapSizX / 2 - 6)
+                 Form2.Shape1(3).Top = CShort((YN - 43.064) / Ypc + MapSizY / 2 - 6)
+                 Press(Form2.Command15)
+                 Assert.Equal("グループ1", Form2.DGV1(0, 0).Value)
+                 Assert.Equal("33.3", Form2.DGV1(1, 0).Value)
+                 ' 選択画像copy runs; Mono's clipboard keeps no images, so there is nothing to read back.
+                 Press(Form2.Command18)
+                 Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
+                 Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+                 Home()
              End Sub)
     End Sub
 
