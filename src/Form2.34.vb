@@ -121,6 +121,7 @@ Partial Friend Class Form2
             Command8(1).Enabled = False
             Command8(2).Enabled = False
             Command9.Enabled = False
+            Frame8.Height = 50
             For i = 0 To 9
                 Line3(i).Visible = False
             Next
