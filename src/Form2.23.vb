@@ -13,7 +13,7 @@ Partial Friend Class Form2
             G_Open(0, "Shape/Drin.dat")
 
             'LLs読み込み
-            FILE = "C:\temp\teiden\Shape\Drin.dat"
+            FILE = MyDir & "\teiden\Shape\Drin.dat"
 
         End If
 
@@ -43,7 +43,7 @@ Partial Friend Class Form2
             G_Open(0, "Shape/rin_jys.dat")
 
             'LLs読み込み
-            FileOpen(1, "C:\temp\teiden\Shape\rin_jys.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
+            FileOpen(1, MyDir & "\teiden\Shape\rin_jys.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
 
         End If
 
