@@ -73,8 +73,8 @@ Partial Friend Class Form2
     ''' </summary>
     Public Sub Button19_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button19.Click
         Dim W As Single
-        If Not My.Computer.Clipboard.ContainsImage() Then Exit Sub
         Dim myImage As Image = My.Computer.Clipboard.GetImage()
+        If myImage Is Nothing Then Exit Sub
         Jx(2) = 0
         TextBox19.Text = ""
         If myImage.Width > myImage.Height Then
