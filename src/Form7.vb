@@ -12,4 +12,13 @@ Friend Class Form7
 		Form2.Text2.Text = Command6.Tag
 		FedSenta()
 	End Sub
+
+	''' <summary>
+	''' 停電住所表示 enables this button when a feeder with households out found no address record
+	''' (or none were read at all). It looks the addresses up again from the newest TeidenN.dat
+	''' (TeiFJusyo.CSVH without it), which in the -G/F modes is fetched first.
+	''' </summary>
+	Private Sub Command5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command5.Click
+		停電住所表示()
+	End Sub
 End Class
