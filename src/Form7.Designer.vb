@@ -159,9 +159,8 @@ Partial Friend Class Form7
 		Me.Command5.Name = "Command5"
 		Me.Command5.Size = New System.Drawing.Size(120, 25)
 		Me.Command5.TabIndex = 2
-		Me.Command5.Text = "Command5"
+		Me.Command5.Text = "停電住所表示"
 		Me.Command5.UseVisualStyleBackColor = True
-		Me.Command5.Visible = False
 		'
 		'Command2
 		'

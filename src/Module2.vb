@@ -475,6 +475,9 @@ Module Module2
                     TeiKosu(1, TeiFedSu) = TeiKosu(1, F)
                     TeiKosu(1, F) = TeiKosu(1, kk)
                     TeiKosu(1, kk) = TeiKosu(1, TeiFedSu)
+                    TeiKosu(2, TeiFedSu) = TeiKosu(2, F)
+                    TeiKosu(2, F) = TeiKosu(2, kk)
+                    TeiKosu(2, kk) = TeiKosu(2, TeiFedSu)
                 End If
             Next
 
