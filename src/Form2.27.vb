@@ -118,6 +118,8 @@ Partial Friend Class Form2
         End If
         F2 = 1
         雷表示 = 1
+        ' The municipality names that the outage tables and the load readout show by code.
+        SetDt()
         MapColor = 1
         If GR3Ds = 0 Then GR3Ds = 4
         GR3D = GR3Ds
