@@ -15,7 +15,7 @@ Imports System.Reflection
 <Assembly: System.Reflection.AssemblyCompanyAttribute("Microsoft.VisualBasic.Compatibility"),  _
  Assembly: System.Reflection.AssemblyConfigurationAttribute("Debug"),  _
  Assembly: System.Reflection.AssemblyFileVersionAttribute("1.0.0.0"),  _
- Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+d5754f5cfccffb3b23af4b5daea49ece1d3a00ee"),  _
+ Assembly: System.Reflection.AssemblyInformationalVersionAttribute("1.0.0+94782a67a7a7503ec8fef8aede67b51eebeb644a"),  _
  Assembly: System.Reflection.AssemblyProductAttribute("Microsoft.VisualBasic.Compatibility"),  _
  Assembly: System.Reflection.AssemblyTitleAttribute("Microsoft.VisualBasic.Compatibility"),  _
  Assembly: System.Reflection.AssemblyVersionAttribute("1.0.0.0")> 
