@@ -1,0 +1,58 @@
+Public Class StartTests
+
+    <Fact>
+    Public Sub StartReadsSettingsAndLoadsTheDefaultBranch()
+        StartProgram()
+        OnUi(Sub()
+                 Assert.True(Form2.Visible)
+                 Assert.Equal(DataDir, MyDir)
+                 Assert.Equal(DataDir, DefltPas)
+                 Assert.Equal(1, HiDtn)
+                 Assert.Equal(123456, FedNo(1))
+                 Assert.Equal(0, KaiDtn)
+                 Assert.Equal(1100, MapSizX)
+                 Assert.Equal(141.35, XE, 3)
+                 Assert.Equal(43.06, YN, 3)
+                 Assert.Equal(2, GR3D)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PlaneRectangularZone12RoundTrip()
+        ' Zone 12's origin is 44N 142.25E: X/Y are metres north/east of it.
+        Dim E As Double = 142.25, N As Double = 44.0
+        Assert.Equal(0, 平面直角座標変換.X座標(12, E, N, 0), 1)
+        Assert.Equal(0, 平面直角座標変換.Y座標(12, E, N, 0), 1)
+        E = 141.35 : N = 43.06
+        Dim X As Double = 平面直角座標変換.X座標(12, E, N, 0)
+        Dim Y As Double = 平面直角座標変換.Y座標(12, E, N, 0)
+        Assert.InRange(X, -105000, -103000)
+        Assert.InRange(Y, -74000, -72000)
+        Assert.Equal(N, 平面直角座標変換.φ(12, X, Y, 0), 5)
+        Assert.Equal(E, 平面直角座標変換.λ(12, X, Y, 0), 5)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsDialogChangesAreSavedInPasdt()
+        StartProgram()
+        OnUi(Sub()
+                 Dim f As URLForm = AlreZo.My.MyProject.Forms.URLForm
+                 Dim ok As EventHandler = Sub()
+                                              f.Text5.Text = DataDir & "/branch"
+                                              f.Text7.Text = DataDir & "/hosyu2"
+                                              f.Command1.PerformClick()
+                                          End Sub
+                 AddHandler f.Shown, ok
+                 Form2.FSet_Click(Form2.FSet, EventArgs.Empty)
+                 RemoveHandler f.Shown, ok
+                 Assert.Equal(DataDir & "/hosyu2\", HosyuDir)
+                 ' 開始位置解除 writes the settings (and removes the start image).
+                 File.WriteAllText(Path.Combine(DataDir, "StatMap.png"), "")
+                 Form2.HPoji_Click(Form2.HPoji(1), EventArgs.Empty)
+                 Dim lines() As String = File.ReadAllLines(Path.Combine(DataDir, "pasdt.txt"))
+                 Assert.Equal(DataDir & "/branch", lines(9))
+                 Assert.Equal(DataDir & "/hosyu2\", lines(17))
+             End Sub)
+    End Sub
+
+End Class
