@@ -142,7 +142,7 @@ Module 平面直角座標変換
             F = 299.152813
         Else
             a = 6378137
-            F = 299.257222101
+            F = 298.257222101
         End If
         OldMode = NewMode
         ' Converts inverse flattening to the first eccentricity with e² = (2F − 1) / F². With F =
