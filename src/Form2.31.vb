@@ -204,19 +204,4 @@ Partial Friend Class Form2
         If LB3.Text <> "" Then My.Computer.Clipboard.SetText(LB3.Text)
     End Sub
 
-    ''' <summary>
-    ''' The plane-rectangular XY readout: each click takes the next zone, 12⇒13⇒11⇒12, as
-    ''' XY座標コピー tells the user.
-    ''' </summary>
-    Private Sub MD_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MD.Click
-        Select Case Keizu
-            Case 12
-                Keizu = 13
-            Case 13
-                Keizu = 11
-            Case Else
-                Keizu = 12
-        End Select
-    End Sub
-
 End Class
