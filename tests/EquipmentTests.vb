@@ -43,11 +43,14 @@ Public Class EquipmentTests
         OnUi(Sub()
                  Dim hih As Boolean = Form2.Hih.Checked
                  Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
-                 Assert.Equal(2, HiDtn)
-                 Assert.Equal(654321, FedNo(2))
-                 Assert.Equal(120, CInt(Sisetu(2)))
-                 Assert.True(Form2.Frame14.Visible)
-                 Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
+                 Try
+                     Assert.Equal(2, HiDtn)
+                     Assert.Equal(654321, FedNo(2))
+                     Assert.Equal(120, CInt(Sisetu(2)))
+                     Assert.True(Form2.Frame14.Visible)
+                 Finally
+                     Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
+                 End Try
                  Assert.Equal(1, HiDtn)
                  Assert.Equal(123456, FedNo(1))
                  Assert.False(Form2.Frame14.Visible)
@@ -178,35 +181,37 @@ Public Class EquipmentTests
                  Dim hih As Boolean = Form2.Hih.Checked
                  Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
                  If Not hih Then Form2.Hih.PerformClick()
-                 ViewAt(141.35, 43.06, 8)
-                 Form2.選択フィーダ以外非表示ToolStripMenuItem.PerformClick()
-                 Assert.True(Form2.Frame5.Visible)
+                 Try
+                     ViewAt(141.35, 43.06, 8)
+                     Form2.選択フィーダ以外非表示ToolStripMenuItem.PerformClick()
+                     Assert.True(Form2.Frame5.Visible)
 
-                 ' 参照: the picker writes substation code and feeder number into Text2.
-                 Dim FedForm As FedForm = AlreZo.My.MyProject.Forms.FedForm
-                 Form2.Command6(0).PerformClick()
-                 Assert.True(FedForm.Visible)
-                 FedForm.List1.SelectedIndex = 6
-                 FedForm.Text1.Text = "3"
-                 FedForm.Command1(0).PerformClick()
-                 Assert.Equal("421653", Form2.Text2.Text)
-                 Assert.False(FedForm.Visible)
+                     ' 参照: the picker writes substation code and feeder number into Text2.
+                     Dim FedForm As FedForm = AlreZo.My.MyProject.Forms.FedForm
+                     Form2.Command6(0).PerformClick()
+                     Assert.True(FedForm.Visible)
+                     FedForm.List1.SelectedIndex = 6
+                     FedForm.Text1.Text = "3"
+                     FedForm.Command1(0).PerformClick()
+                     Assert.Equal("421653", Form2.Text2.Text)
+                     Assert.False(FedForm.Visible)
 
-                 Form2.Text2.Text = "654321"
-                 Form2.Command3(0).PerformClick()
-                 Assert.Equal(0, HiWN)
-                 Assert.Equal(654321, FedNo(HiWnP(2, 0)))
-                 Assert.True(Form2.TEIDEN.Enabled)
-                 Form2.Command3(1).PerformClick()
-                 Assert.Equal(141.355, XE, 3)
+                     Form2.Text2.Text = "654321"
+                     Form2.Command3(0).PerformClick()
+                     Assert.Equal(0, HiWN)
+                     Assert.Equal(654321, FedNo(HiWnP(2, 0)))
+                     Assert.True(Form2.TEIDEN.Enabled)
+                     Form2.Command3(1).PerformClick()
+                     Assert.Equal(141.355, XE, 3)
 
-                 Form2.Button1.PerformClick()
-                 Assert.Equal("", Form2.Text2.Text)
-                 Assert.Equal(2, HiWN)
-
-                 Form2.選択フィーダ以外非表示ToolStripMenuItem.PerformClick()
-                 Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
-                 If Not hih Then Form2.Hih.PerformClick()
+                     Form2.Button1.PerformClick()
+                     Assert.Equal("", Form2.Text2.Text)
+                     Assert.Equal(2, HiWN)
+                 Finally
+                     If Form2.選択フィーダ以外非表示ToolStripMenuItem.Checked Then Form2.選択フィーダ以外非表示ToolStripMenuItem.PerformClick()
+                     Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
+                     If Not hih Then Form2.Hih.PerformClick()
+                 End Try
              End Sub)
     End Sub
 
