@@ -6,7 +6,7 @@ Partial Friend Class Form2
     '付箋 (sticky notes): FusnDt/FusnN in Fusen.dat of the branch folder (FusenLoed, FusenSave, FusenPR).
 
     ''' <summary>付箋表示: shows or hides the notes. FusenPR loads Fusen.dat when nothing is loaded.</summary>
-    Private Sub FusenMe_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FusenMe.Click
+    Public Sub FusenMe_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FusenMe.Click
         If FusenMe.Checked = True Then
             FusenMe.Checked = False
         Else
@@ -16,7 +16,7 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>ラベル表示: the note texts beside the note marks (FusenPR).</summary>
-    Private Sub FusenLB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FusenLB.Click
+    Public Sub FusenLB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FusenLB.Click
         If FusenLB.Checked = True Then
             FusenLB.Checked = False
         Else
@@ -26,7 +26,7 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>開く: opens the shared-folder link of the note being edited.</summary>
-    Private Sub Button6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button6.Click
+    Public Sub Button6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button6.Click
         If Trim(TextBox6.Text) <> "" Then UrlOpen(Trim(TextBox6.Text))
     End Sub
 
@@ -35,7 +35,7 @@ Partial Friend Class Form2
     ''' the note opened by a right click. TextBox5.Tag/TextBox6.Tag hold the point with the 142/42
     ''' offsets added.
     ''' </summary>
-    Private Sub Button7_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button7.Click
+    Public Sub Button7_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button7.Click
         Dim i As Integer
         If GroupBox1.Tag = -1 Then
             ' Notes of the branch folder that others may have added are read in first.
@@ -57,7 +57,7 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>削除: removes the note opened by a right click (FusenSave drops the file when none is left).</summary>
-    Private Sub Button8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button8.Click
+    Public Sub Button8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button8.Click
         Dim i As Integer
         For i = GroupBox1.Tag To FusnN - 1
             FusnDt(i) = FusnDt(i + 1)
@@ -73,7 +73,7 @@ Partial Friend Class Form2
     ''' 場所修正: puts the 付箋登録 cross (Shape3) on the note; after it is dragged, Command14 opens
     ''' GroupBox1 again with the new point and 登録 stores it in the same note (GroupBox1.Tag kept).
     ''' </summary>
-    Private Sub Button9_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button9.Click
+    Public Sub Button9_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button9.Click
         GroupBox1.Visible = False
         Kei(3).Checked = True
         Command14.Text = "付箋登録"
@@ -82,7 +82,7 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>ｷｬﾝｾﾙ: closes GroupBox1 and ends 付箋登録 without changing the notes.</summary>
-    Private Sub Button10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button10.Click
+    Public Sub Button10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button10.Click
         GroupBox1.Visible = False
         Shape3.Visible = False
         Kei(3).Checked = False
@@ -97,7 +97,7 @@ Partial Friend Class Form2
     ''' KMLファイル読込: the points of every coordinates element (lon,lat[,alt], world datum) become
     ''' the Kml_XY track that Kml_Pr draws, as ドローン飛行データ表示 does for a flight CSV.
     ''' </summary>
-    Private Sub KMLファイル読込_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles KMLファイル読込.Click
+    Public Sub KMLファイル読込_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles KMLファイル読込.Click
         Dim ss As String()
         Dim Kml As New System.Xml.XmlDocument
         Dim ofd As New OpenFileDialog()
@@ -128,7 +128,7 @@ Partial Friend Class Form2
     ''' 現在位置表示: opens SerialPort1 (its own port settings; DataReceived falls back to 4800 baud)
     ''' and starts GPSTimer, which draws the position; off stops both.
     ''' </summary>
-    Private Sub 現在位置表示ToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 現在位置表示ToolStripMenuItem.Click
+    Public Sub 現在位置表示ToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 現在位置表示ToolStripMenuItem.Click
         If 現在位置表示ToolStripMenuItem.Checked = False Then
             Try
                 If Not SerialPort1.IsOpen Then SerialPort1.Open()
@@ -150,7 +150,7 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>中心移動: GPSTimer_Tick keeps the map centred on the position while checked.</summary>
-    Private Sub 中心移動ToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 中心移動ToolStripMenuItem.Click
+    Public Sub 中心移動ToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 中心移動ToolStripMenuItem.Click
         If 中心移動ToolStripMenuItem.Checked = True Then
             中心移動ToolStripMenuItem.Checked = False
         Else
@@ -159,7 +159,7 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>画像コピー → 凡例なし: the composite of ECopy_Click without the legend.</summary>
-    Private Sub 凡例なしToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 凡例なしToolStripMenuItem.Click
+    Public Sub 凡例なしToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 凡例なしToolStripMenuItem.Click
         Picture4.Image = Nothing
         Picture4.Height = MapSizY
         Picture4.Width = MapSizX
@@ -235,7 +235,7 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>低圧線停電エリア表示: JyusouHyouji runs 停電低圧線検索 while checked.</summary>
-    Private Sub ToolStripMenuItem2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Public Sub ToolStripMenuItem2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem2.Click
         If ToolStripMenuItem2.Checked = True Then
             ToolStripMenuItem2.Checked = False
         Else
