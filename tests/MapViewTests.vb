@@ -96,8 +96,14 @@ Public Class MapViewTests
                             Dim tile As String = "F12Z" & z & "X" & Int(Google.lX(MxE + D_Gps(0), z)) & "Y" & Int(Google.lY(MyN + D_Gps(1), z)) & ".png"
                             Assert.True(File.Exists(Path.Combine(DataDir, tile)), tile)
                             Assert.Equal(New Size(MapSizX, MapSizY), Form2.Panel1.BackgroundImage.Size)
+                            ' 最新地図を取得: the cached tiles of the view are fetched again.
+                            Dim t0 As Date = File.GetLastWriteTime(Path.Combine(DataDir, tile))
+                            Threading.Thread.Sleep(1100)
+                            Form2.地図更新ToolStripMenuItem.PerformClick()
+                            Assert.True(File.GetLastWriteTime(Path.Combine(DataDir, tile)) > t0)
                         Finally
                             CommandL = mode : Environment.CurrentDirectory = cwd
+                            Form2.地図更新ToolStripMenuItem.Checked = False
                         End Try
                     End Sub)
     End Sub
