@@ -146,11 +146,11 @@ Partial Friend Class Form2
         tys = i * MapSizY / 2
 
         ' The overlapping part of the old image shows at once, before Hyouji redraws.
-        g.DrawImage(ptb, txs, -tys, ptb.Width, ptb.Height)
+        If ptb IsNot Nothing Then g.DrawImage(ptb, txs, -tys, ptb.Width, ptb.Height)
 
         ' ptb is disposed while still set as the background. Nothing may use it until the next
         ' assignment.
-        ptb.Dispose()
+        If ptb IsNot Nothing Then ptb.Dispose()
         g.Dispose()
 
         Panel1.BackgroundImage = Nothing
