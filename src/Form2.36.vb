@@ -222,18 +222,6 @@ Partial Friend Class Form2
         End If
     End Sub
 
-    ''' <summary>保守情報表示 → メッシュ情報(枠色)/(数値): MesLien draws the mesh frames and values; 0 also owns the legend.</summary>
-    Public Sub MesyuJyo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MesyuJyo.Click
-        Dim Index As Short = MesyuJyo.GetIndex(eventSender)
-        If MesyuJyo(Index).Checked = True Then
-            MesyuJyo(Index).Checked = False
-        Else
-            MesyuJyo(Index).Checked = True
-        End If
-        If Index = 0 Then Picture3.Visible = MesyuJyo(0).Checked
-        Call JyusouHyouji()
-    End Sub
-
     ''' <summary>低圧線停電エリア表示: JyusouHyouji runs 停電低圧線検索 while checked.</summary>
     Public Sub ToolStripMenuItem2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem2.Click
         If ToolStripMenuItem2.Checked = True Then
