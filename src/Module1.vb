@@ -372,7 +372,7 @@ Partial Module Module1
         End If
 
         FsD = FileDateTime(HzFu & "Fusen.dat")
-        If FsD <> FsDte Then
+        If FsD <> FsDte Or FusnN < 0 Then
             FileOpen(56, HzFu & "Fusen.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
             FileGet(56, FusnN)
             ' FileGet fills the whole array, so it must be sized to the stored upper index before
