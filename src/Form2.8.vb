@@ -596,9 +596,9 @@ Partial Friend Class Form2
             OldCx = (OldCx - MapSizX) / -2
             OldCy = (OldCy - MapSizY) / -2
 
-            g.DrawImage(ptb, OldCx, OldCy, ptb.Width, ptb.Height)
+            If ptb IsNot Nothing Then g.DrawImage(ptb, OldCx, OldCy, ptb.Width, ptb.Height)
 
-            ptb.Dispose()
+            If ptb IsNot Nothing Then ptb.Dispose()
             g.Dispose()
 
             Panel1.BackgroundImage = bmp
