@@ -35,11 +35,9 @@ Public Class EquipmentTests
     Public Sub HighVoltageIndividualDataAndLowWindPressureLines()
         StartProgram()
         WriteK_KouatuSen()
-        ' CL95.dat and CL200.dat: count, spans, feeder, length, display, make year, work day.
+        ' CL95.dat (read by both 95SQ and 200SQ): count, spans, feeder, length, display, make year, work day.
         WriteDat(DataDir, "CL95.dat", 1I, New Single() {-0.66, 1.06, -0.65, 1.06, -0.65, 1.06, -0.65, 1.07},
                  New Integer() {950001, 950001}, New Short() {10, 10}, New Byte() {1, 1}, New Byte() {95, 95}, New Short() {0, 0})
-        WriteDat(DataDir, "CL200.dat", 2I, New Single(11) {},
-                 New Integer() {200001, 200001, 200002}, New Short(2) {}, New Byte(2) {}, New Byte(2) {}, New Short(2) {})
         OnUi(Sub()
                  Dim hih As Boolean = Form2.Hih.Checked
                  Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
@@ -56,8 +54,8 @@ Public Class EquipmentTests
                  Assert.False(Form2.Frame14.Visible)
 
                  Form2.SQToolStripMenuItem1.PerformClick()
-                 Assert.Equal(2, Lo200N)
-                 Assert.Equal(200002, Lo200Fn(2))
+                 Assert.Equal(1, Lo200N)
+                 Assert.Equal(950001, Lo200Fn(1))
                  Form2.SQToolStripMenuItem.PerformClick()
                  Assert.Equal(1, Lo95N)
                  Assert.Equal(950001, Lo95Fn(1))
