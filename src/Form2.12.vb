@@ -26,7 +26,7 @@ Partial Friend Class Form2
                 ' The file holds RaiMesyuMax first and then the mesh. This order must match
                 ' RaiMesyuPut_Click.
                 FileGet(3, RaiMesyuMax)
-                FileGet(3, RaiMesyu)
+                RaiMesyuFile(3, RaiMesyu, False)
                 FileClose(3)
             Else
                 ReDim KRm(570, 522, 3)
@@ -36,7 +36,7 @@ Partial Friend Class Form2
                 ' RaiMesyuMax takes the added file's stored maxima. The loop below only ever
                 ' raises them.
                 FileGet(3, RaiMesyuMax)
-                FileGet(3, KRm)
+                RaiMesyuFile(3, KRm, False)
                 FileClose(3)
                 '雷密度積算
                 N = 0
@@ -75,7 +75,7 @@ Partial Friend Class Form2
             FileOpen(3, fnm, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
             ' Written in the same order RaiMesyuGet_Click reads it: maxima, then mesh.
             FilePut(3, RaiMesyuMax)
-            FilePut(3, RaiMesyu)
+            RaiMesyuFile(3, RaiMesyu, True)
             FileClose(3)
 
         End If

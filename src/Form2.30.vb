@@ -55,4 +55,22 @@ Partial Friend Class Form2
         JyusouHyouji()
     End Sub
 
+    ''' <summary>
+    ''' FileGet (Put = False) or FilePut of a 3-D lightning mesh in the bytes VB gives a whole 3-D
+    ''' array (first index fastest), one 2-D layer at a time: Mono's VB runtime takes arrays of at
+    ''' most two dimensions.
+    ''' </summary>
+    Sub RaiMesyuFile(ByVal fn As Short, ByRef Mesh(,,) As Integer, ByVal Put As Boolean)
+        Dim Lay(UBound(Mesh, 1), UBound(Mesh, 2)) As Integer
+        For S As Integer = 0 To UBound(Mesh, 3)
+            If Not Put Then FileGet(fn, Lay)
+            For N As Integer = 0 To UBound(Mesh, 1)
+                For p As Integer = 0 To UBound(Mesh, 2)
+                    If Put Then Lay(N, p) = Mesh(N, p, S) Else Mesh(N, p, S) = Lay(N, p)
+                Next
+            Next
+            If Put Then FilePut(fn, Lay)
+        Next
+    End Sub
+
 End Class

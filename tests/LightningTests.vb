@@ -34,6 +34,9 @@ Public Class LightningTests
         k += 1
         File.SetLastWriteTime(f, Date.Now.AddMinutes(-k))
         Form1.SVname.Text = f
+        ' UALF records are listed and drawn as UALF while UALF雷データ使用 is checked, as at the
+        ' start; loading a text file clears it (the item itself is disabled).
+        Form2.UALF_Men.Checked = True
         Form2.NGR_Click(Form2.NGR, New EventArgs())
     End Sub
 
@@ -175,14 +178,14 @@ Public Class LightningTests
                  Assert.False(Form2.UALF_Men.Checked)
                  Assert.True(Form2.Check3.Visible)
                  ' 時間変化確認: scrolling to the second strike shows its time.
-                 Form2.Check3.Checked = True
+                 Form2.Check3.CheckState = CheckState.Checked
                  Assert.True(Form2.Frame4.Visible)
                  Dim scroll As Reflection.MethodInfo = GetType(Form2).GetMethod("HScroll1_Scroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                  Form2.HScroll1.Value = 1
                  scroll.Invoke(Form2, New Object() {Form2.HScroll1, New ScrollEventArgs(ScrollEventType.EndScroll, 1)})
                  Assert.Equal("24/07/15 12:05", Form2.Label2.Text)
                  Assert.Equal(#7/15/2024 12:05:00 PM#, ScrollTime)
-                 Form2.Check3.Checked = False
+                 Form2.Check3.CheckState = CheckState.Unchecked
              End Sub)
     End Sub
 
@@ -206,7 +209,10 @@ Public Class LightningTests
                  Assert.Equal(16, v.Length)
                  Assert.Equal("1", v(0))
                  Assert.Equal(CStr(CDeW(t0 - 600)), v(1))
-                 Assert.Equal("417400", v(5))
+                 Dim jn, je As Single, d8 As String = ""
+                 JGS(43.25, 141.5, jn, je)                           ' the sheet code is of the map's datum
+                 Assert.Equal(CStr(CDnoNow(jn, je, d8)), v(5))
+                 Assert.Equal(d8, v(6))
                  Assert.Equal("-25", v(7))
                  Assert.Equal("18", v(9))
                  Assert.Equal("0.0.0.0", v(15))
@@ -262,7 +268,6 @@ Public Class LightningTests
         Dim t0 As Integer = CDeL(Now)
         Dim f As String = WriteUALF("draw.UALF", Strike(t0 - 600, 43.4, 142.0, 25, 0), Strike(t0 - 60, 43.0, 142.5, 30, 0))
         OnUi(Sub()
-                 Form2.UALF_Men.Checked = True
                  Form2.GColor_Click(Form2.GColor(1), New EventArgs())     ' 30分
                  LoadLatest(f)
                  Assert.Equal(QB(12), StrikeColor(43.4, 142.0))           ' newer than 30 minutes
