@@ -65,11 +65,12 @@ Public Class LightningTests
 
     ''' <summary>Picture1's colour at a strike (lat/lon), as RaiPR places it on the map.</summary>
     Private Shared Function StrikeColor(ByVal n As Single, ByVal e As Single) As Integer
+        ' In RaiPR's own Single arithmetic: at large scales a Single step is several pixels.
         Dim jn, je As Single
         JGS(n, e, jn, je)
-        Dim x As Integer = CInt((je - (XE - MapSizX / 2 * Xpc)) / Xpc)
-        Dim y As Integer = CInt(((YN + MapSizY / 2 * Ypc) - jn) / Ypc)
-        Return CType(Form2.Picture1.Image, Bitmap).GetPixel(x, y - 3).ToArgb()
+        Dim Yk As Single = XE - MapSizX / 2 * Xpc, YM As Single = YN + MapSizY / 2 * Ypc
+        Dim x As Single = (je - Yk) / Xpc, y As Single = (YM - jn) / Ypc
+        Return CType(Form2.Picture1.Image, Bitmap).GetPixel(CInt(Int(x)), CInt(Int(y)) - 3).ToArgb()
     End Function
 
     Private Shared Function QB(ByVal c As Integer) As Integer
@@ -252,6 +253,7 @@ Public Class LightningTests
                  Form2.RaiMesyuGet_Click(Form2.RaiMesyuGet(1), New EventArgs())
                  Assert.Equal(8, RaiMesyu(c, r, 0))
                  Assert.Equal(8, RaiMesyuMax(0))
+                 File.Delete(mes)
                  ' 全雷撃数 shows the mesh with its legend.
                  Form2.RaiMs_Click(Form2.RaiMs(2), New EventArgs())
                  Assert.Equal(3, RaiMsSel)
@@ -266,24 +268,30 @@ Public Class LightningTests
     Public Sub J10_StrikesDrawnHiddenAndTimeWindow()
         StartProgram()
         Dim t0 As Integer = CDeL(Now)
-        Dim f As String = WriteUALF("draw.UALF", Strike(t0 - 600, 43.4, 142.0, 25, 0), Strike(t0 - 60, 43.0, 142.5, 30, 0))
         OnUi(Sub()
+                 ' 座標検索 to 142E 43.4N (away from the equipment), then one strike 100 px either side.
+                 For i As Integer = 0 To 5 : Form2.Text8(i).Text = "" : Next
+                 Form2.Text8(0).Text = "142" : Form2.Text8(3).Text = "43.4"
+                 Form2.IdoKeido(0).Checked = False : Form2.IdoKeido(1).Checked = True
+                 Form2.Command19_Click(Nothing, New EventArgs())
+                 Dim n As Single = YN + D_Gps(1), e1 As Single = XE + D_Gps(0) - 100 * Xpc, e2 As Single = XE + D_Gps(0) + 100 * Xpc
+                 Dim f As String = WriteUALF("draw.UALF", Strike(t0 - 600, n, e1, 25, 0), Strike(t0 - 60, n, e2, 30, 0))
                  Form2.GColor_Click(Form2.GColor(1), New EventArgs())     ' 30分
                  LoadLatest(f)
-                 Assert.Equal(QB(12), StrikeColor(43.4, 142.0))           ' newer than 30 minutes
+                 Assert.Equal(QB(12), StrikeColor(n, e1))                 ' newer than 30 minutes
                  ' 雷情報を表示しない
                  Form2.NoRai_Click(Form2.NoRai, New EventArgs())
-                 Assert.NotEqual(QB(12), StrikeColor(43.4, 142.0))
+                 Assert.NotEqual(QB(12), StrikeColor(n, e1))
                  Form2.NoRai_Click(Form2.NoRai, New EventArgs())
-                 Assert.Equal(QB(12), StrikeColor(43.4, 142.0))
+                 Assert.Equal(QB(12), StrikeColor(n, e1))
                  ' 発生時刻 with 雷時刻指定: only strikes within ±Text5 s of the time keep colour 0.
                  Form2.GColor_Click(Form2.GColor(3), New EventArgs())
                  Form2.Text4(0).Text = Format(CDeW(t0 - 600), "yyyy/MM/dd")
                  Form2.Text4(1).Text = Format(CDeW(t0 - 600), "HH:mm:ss")
                  Form2.Text5.Text = "120"
                  Form2.Command5.PerformClick()
-                 Assert.Equal(QB(12), StrikeColor(43.4, 142.0))
-                 Assert.Equal(QB(7), StrikeColor(43.0, 142.5))
+                 Assert.Equal(QB(12), StrikeColor(n, e1))
+                 Assert.Equal(QB(7), StrikeColor(n, e2))
                  Form2.GColor_Click(Form2.GColor(1), New EventArgs())
              End Sub)
     End Sub
