@@ -22,11 +22,12 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>
-    ''' 雷データ数値表示: shows Form1 (最新落雷情報), the strike list in numbers, which the start
-    ''' hides; GrHyouge fills its grid only while Form1 is visible.
+    ''' 雷データ数値表示: brings up Form1 (最新落雷情報), the strike list in numbers, which the
+    ''' start puts behind the map; GrHyouge fills its grid only while Form1 is visible.
     ''' </summary>
     Public Sub NHg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles NHg.Click
         Form1.Show()
+        Form1.BringToFront()
         GrHyouge()
     End Sub
 
