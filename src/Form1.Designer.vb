@@ -469,7 +469,7 @@ Partial Class Form1
 		Me.DGV.Name = "DGV"
 		Me.DGV.ReadOnly = True
 		Me.DGV.RowHeadersWidth = 20
-		Me.DGV.RowTemplate.Height = 15
+		Me.DGV.RowTemplate.Height = 19
 		Me.DGV.RowTemplate.ReadOnly = True
 		Me.DGV.Size = New System.Drawing.Size(838, 467)
 		Me.DGV.TabIndex = 35

@@ -67,6 +67,7 @@ Module 楕円新LLs
                 Next
             End If
             FileClose(fn)
+            Form2.UALF_Men.Checked = True ' UALF records, as RaiSVForm sets it for .Nrdt
             NewDTlood = 1
             On Error GoTo 0
         Else

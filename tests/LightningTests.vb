@@ -34,9 +34,6 @@ Public Class LightningTests
         k += 1
         File.SetLastWriteTime(f, Date.Now.AddMinutes(-k))
         Form1.SVname.Text = f
-        ' UALF records are listed and drawn as UALF while UALF雷データ使用 is checked, as at the
-        ' start; loading a text file clears it (the item itself is disabled).
-        Form2.UALF_Men.Checked = True
         Form2.NGR_Click(Form2.NGR, New EventArgs())
     End Sub
 
