@@ -2,12 +2,29 @@
 ' them per thread), the program started once as its users start it, and a data folder written
 ' in the program's own record layouts.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: TestCollectionOrderer("AlreZo.Tests.ByName", "AlreZo.Tests")>
+<Assembly: TestCaseOrderer("AlreZo.Tests.ByName", "AlreZo.Tests")>
+
+''' <summary>The tests share one running program, so they run in one fixed order: by name.</summary>
+Public Class ByName
+    Implements ITestCollectionOrderer, ITestCaseOrderer
+
+    Public Function OrderTestCollections(ByVal collections As IEnumerable(Of ITestCollection)) As IEnumerable(Of ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return collections.OrderBy(Function(c) c.DisplayName, StringComparer.Ordinal)
+    End Function
+
+    Public Function OrderTestCases(Of TTestCase As ITestCase)(ByVal testCases As IEnumerable(Of TTestCase)) As IEnumerable(Of TTestCase) Implements ITestCaseOrderer.OrderTestCases
+        Return testCases.OrderBy(Function(t) t.DisplayName, StringComparer.Ordinal)
+    End Function
+End Class
 
 Friend Module TestData
     Private ui As Control
     Private started As Boolean
     ''' <summary>The data folder the program was started on (MyDir).</summary>
     Public DataDir As String
+    ''' <summary>XE, YN, MapSizX, HiDtn and KaiDtn right after the start, before a test moves them.</summary>
+    Public StartView() As Double
 
     ''' <summary>Runs body on the UI thread and rethrows what it throws.</summary>
     Public Sub OnUi(ByVal body As Action)
@@ -44,6 +61,7 @@ Friend Module TestData
         OnUi(Sub()
                  CommandL = "1 " & DataDir
                  AlreZo.My.MyProject.Forms.Form1.Show()
+                 StartView = New Double() {XE, YN, MapSizX, HiDtn, KaiDtn}
              End Sub)
         started = True
     End Sub
