@@ -1,7 +1,6 @@
 ' Stand-in for Microsoft.VisualBasic.Compatibility (the VB6 compatibility library), which is
 ' not on Mono and is not served by any registry. Only the members that AlreZo calls are here:
 ' the control arrays its designers declare and the Support functions it calls.
-Imports System.ComponentModel
 
 Namespace Microsoft.VisualBasic.Compatibility.VB6
 

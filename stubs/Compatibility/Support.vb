@@ -1,6 +1,5 @@
 ' Stand-in for the Support module of Microsoft.VisualBasic.Compatibility (see ControlArrays.vb):
 ' VB6's Format rules and the font and list helpers that AlreZo calls.
-Imports System.Text
 
 Namespace Microsoft.VisualBasic.Compatibility.VB6
 

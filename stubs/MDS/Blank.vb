@@ -1,8 +1,5 @@
 ' Stand-in helper shared by MDS.exe, MDS2.exe and MapServer.exe (the map renderers AlreZo calls):
 ' writes a blank (white) image of the asked size under the asked name. No map content.
-Imports System.Drawing
-Imports System.Drawing.Imaging
-Imports System.IO
 
 Friend Module Blank
 
