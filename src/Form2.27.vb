@@ -43,12 +43,26 @@ Partial Friend Class Form2
             JyX = Ex
             JyY = Ny
         End If
+        検索位置表示(2)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the searched point at Z18, as Command11_Click does: DNoJp 1 takes the centre from the
+    ''' pole number in Text1, 2 from JyX/JyY.
+    ''' </summary>
+    Sub 検索位置表示(ByVal Jp As Short)
         MapSiz = 12
         Option1(11).Checked = True
         Picture1.Refresh()
-        DNoJp = 2
+        DNoJp = Jp
         Command1_Click(Command1, New System.EventArgs())
         DNoJp = 0
+    End Sub
+
+    ''' <summary>Draws the map again around its present centre.</summary>
+    Sub 中心再表示()
+        DNoJp = 0 : xPo = MapSizX / 2 : yPo = MapSizY / 2
+        Hyouji()
     End Sub
 
     ''' <summary>雷データ更新: reloads the lightning file and redraws when it has changed.</summary>
@@ -148,9 +162,7 @@ Partial Friend Class Form2
         MapSiz = Sizu
         Option1(Sizu).Checked = True
         XE = HPojisyon(1) : YN = HPojisyon(2)
-        DNoJp = 0
-        xPo = MapSizX / 2 : yPo = MapSizY / 2
-        Hyouji()
+        中心再表示()
     End Sub
 
     ''' <summary>

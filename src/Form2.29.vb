@@ -30,8 +30,7 @@ Partial Friend Class Form2
     Private Sub 地図更新ToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 地図更新ToolStripMenuItem.Click
         地図更新ToolStripMenuItem.Checked = Not 地図更新ToolStripMenuItem.Checked
         If 地図更新ToolStripMenuItem.Checked Then
-            DNoJp = 0 : xPo = MapSizX / 2 : yPo = MapSizY / 2
-            Hyouji()
+            中心再表示()
         End If
     End Sub
 
@@ -44,8 +43,7 @@ Partial Friend Class Form2
         If eventSender Is サーバーToolStripMenuItem Then GmapDL = 0 Else GmapDL = 1
         サーバーToolStripMenuItem.Checked = (GmapDL = 0)
         インターネットToolStripMenuItem.Checked = (GmapDL = 1)
-        DNoJp = 0 : xPo = MapSizX / 2 : yPo = MapSizY / 2
-        Hyouji()
+        中心再表示()
     End Sub
 
     ''' <summary>お知らせ (GroupBox2) 閉じる.</summary>
