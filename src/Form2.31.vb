@@ -54,7 +54,7 @@ Partial Friend Class Form2
         JyusouHyouji()
     End Sub
 
-    ''' <summary>低風圧電線 200SQ (CL200.dat), drawn by Lo200Pr; as 95SQ.</summary>
+    ''' <summary>低風圧電線 200SQ (Lo200Lood reads CL95.dat, as the code names it), drawn by Lo200Pr; as 95SQ.</summary>
     Private Sub SQToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SQToolStripMenuItem1.Click
         If SQToolStripMenuItem1.Checked = False Then
             SQToolStripMenuItem1.Checked = True
