@@ -1,4 +1,4 @@
-' Shared by the tests: one UI thread on which the program's default forms live (My.Forms keeps
+﻿' Shared by the tests: one UI thread on which the program's default forms live (My.Forms keeps
 ' them per thread), the program started once as its users start it, and a data folder written
 ' in the program's own record layouts.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -41,6 +41,17 @@ Friend Module TestData
             t.SetApartmentState(Threading.ApartmentState.STA)
             t.Start()
             ready.WaitOne()
+            ' At the run's end the runtime aborts this thread; park it first, so that it is not
+            ' stopped inside a paint (which makes Mono's exit code fail).
+            AddHandler AppDomain.CurrentDomain.ProcessExit,
+                Sub()
+                    Dim parked As New Threading.ManualResetEvent(False)
+                    ui.BeginInvoke(Sub()
+                                       parked.Set()
+                                       Threading.Thread.Sleep(Threading.Timeout.Infinite)
+                                   End Sub)
+                    parked.WaitOne(5000)
+                End Sub
         End If
         Dim err As Exception = Nothing
         ui.Invoke(Sub()
