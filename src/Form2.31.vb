@@ -36,35 +36,26 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>
-    ''' 低風圧電線 95SQ (CL95.dat). Drawn by Lo95Pr inside HiKouPr, so the high-voltage layer is
-    ''' switched on with it. 95SQ and 200SQ share HiWnP for the click pick, so only one is on.
+    ''' 低風圧電線 95SQ (CL95.dat, Lo95Lood, drawn by Lo95Pr) and 200SQ (Lo200Lood reads CL95.dat,
+    ''' as the code names it; drawn by Lo200Pr), both inside HiKouPr, so the high-voltage layer is
+    ''' switched on with them. They share HiWnP for the click pick, so only one is on.
     ''' </summary>
-    Private Sub SQToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SQToolStripMenuItem.Click
-        If SQToolStripMenuItem.Checked = False Then
-            SQToolStripMenuItem.Checked = True
+    Private Sub SQToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SQToolStripMenuItem.Click, SQToolStripMenuItem1.Click
+        Dim Item As System.Windows.Forms.ToolStripMenuItem = eventSender
+        If Item.Checked = False Then
+            SQToolStripMenuItem.Checked = False
             SQToolStripMenuItem1.Checked = False
+            Item.Checked = True
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-            If Lo95N = 0 Then Lo95Lood()
+            If Item Is SQToolStripMenuItem Then
+                If Lo95N = 0 Then Lo95Lood()
+            ElseIf Lo200N = 0 Then
+                Lo200Lood()
+            End If
             Me.Cursor = System.Windows.Forms.Cursors.Default
             If Hih.Checked = False Then Call Hih_Click(Hih, New System.EventArgs())
         Else
-            SQToolStripMenuItem.Checked = False
-        End If
-        Picture1.Image = Nothing
-        JyusouHyouji()
-    End Sub
-
-    ''' <summary>低風圧電線 200SQ (Lo200Lood reads CL95.dat, as the code names it), drawn by Lo200Pr; as 95SQ.</summary>
-    Private Sub SQToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SQToolStripMenuItem1.Click
-        If SQToolStripMenuItem1.Checked = False Then
-            SQToolStripMenuItem1.Checked = True
-            SQToolStripMenuItem.Checked = False
-            Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-            If Lo200N = 0 Then Lo200Lood()
-            Me.Cursor = System.Windows.Forms.Cursors.Default
-            If Hih.Checked = False Then Call Hih_Click(Hih, New System.EventArgs())
-        Else
-            SQToolStripMenuItem1.Checked = False
+            Item.Checked = False
         End If
         Picture1.Image = Nothing
         JyusouHyouji()
@@ -74,18 +65,11 @@ Partial Friend Class Form2
     ''' 本柱 / 支線柱: one layer each of the poles of Dentyuu.dat (DENPr masks by these two items).
     ''' WCPLood reads the file once; on failure the item goes off again, as in 支持物.
     ''' </summary>
-    Private Sub 本柱ToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 本柱ToolStripMenuItem.Click
-        本柱ToolStripMenuItem.Checked = Not 本柱ToolStripMenuItem.Checked
-        If 本柱ToolStripMenuItem.Checked And WCPDtN = 0 Then
-            If Not WCPLood() Then 本柱ToolStripMenuItem.Checked = False
-        End If
-        支持物再表示()
-    End Sub
-
-    Private Sub 支線柱ToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 支線柱ToolStripMenuItem.Click
-        支線柱ToolStripMenuItem.Checked = Not 支線柱ToolStripMenuItem.Checked
-        If 支線柱ToolStripMenuItem.Checked And WCPDtN = 0 Then
-            If Not WCPLood() Then 支線柱ToolStripMenuItem.Checked = False
+    Private Sub 本柱ToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 本柱ToolStripMenuItem.Click, 支線柱ToolStripMenuItem.Click
+        Dim Item As System.Windows.Forms.ToolStripMenuItem = eventSender
+        Item.Checked = Not Item.Checked
+        If Item.Checked And WCPDtN = 0 Then
+            If Not WCPLood() Then Item.Checked = False
         End If
         支持物再表示()
     End Sub

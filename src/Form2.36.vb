@@ -158,28 +158,6 @@ Partial Friend Class Form2
         End If
     End Sub
 
-    ''' <summary>画像コピー → 凡例なし: the composite of ECopy_Click without the legend.</summary>
-    Public Sub 凡例なしToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles 凡例なしToolStripMenuItem.Click
-        Picture4.Image = Nothing
-        Picture4.Height = MapSizY
-        Picture4.Width = MapSizX
-        Dim ri As System.Drawing.Graphics = AutoGraphics(Picture4)
-        If Check1.Checked = False Then
-            ri.DrawImage(Panel1.BackgroundImage, New System.Drawing.Rectangle(New System.Drawing.Point(0, 0), Panel1.Size))
-        Else
-            ri.DrawImage(Picture1.BackgroundImage, New System.Drawing.Rectangle(New System.Drawing.Point(0, 0), Panel1.Size))
-        End If
-        If (DroMap.Checked = True Or 地番図取り込みToolStripMenuItem.Checked = True Or TMap_Cx > 0 Or Haza_Cx > 0 Or (地番Shape読込ToolStripMenuItem.Checked = True And MapSiz > 8)) And Not IsNothing(Picture1.BackgroundImage) Then
-            ri.DrawImage(Picture1.BackgroundImage, New System.Drawing.Rectangle(New System.Drawing.Point(0, 0), Panel1.Size))
-        End If
-        ri.DrawImage(Picture1.Image, New System.Drawing.Rectangle(New System.Drawing.Point(0, 0), Picture4.Size))
-        Call LabelPrint()
-        My.Computer.Clipboard.Clear()
-        My.Computer.Clipboard.SetImage(Picture4.Image)
-        Picture4.Image = Nothing
-        ri.Dispose()
-    End Sub
-
     ''' <summary>
     ''' 保守情報読み込み → ポイント情報. Read in the order of its sibling k1Mesyu (メッシュ情報):
     ''' Int16 HColMax, HCol(0..HColMax) class labels, Int32 HoDTMax, then per point HDnxy (x-142,

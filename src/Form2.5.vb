@@ -59,7 +59,7 @@ ErrHand:
         Err.Clear()
     End Sub
 
-    Public Sub ECopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ECopy.Click
+    Public Sub ECopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ECopy.Click, 凡例なしToolStripMenuItem.Click
         Picture4.Image = Nothing
         Picture4.Height = MapSizY
         Picture4.Width = MapSizX
@@ -78,7 +78,9 @@ ErrHand:
 
         ri.DrawImage(Picture1.Image, New System.Drawing.Rectangle(New System.Drawing.Point(0, 0), Picture4.Size))
 
-        If Picture3.Visible = True Then
+        If eventSender Is 凡例なしToolStripMenuItem Then
+            ' 凡例なし (画像コピー's sub-item) leaves the legend out.
+        ElseIf Picture3.Visible = True Then
             If Picture3.Image IsNot Nothing Then
                 ' The legend is anchored bottom-right and raised 10 px; with an 800x600 copy and a
                 ' 200x100 legend it is drawn at (600, 490).

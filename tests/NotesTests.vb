@@ -121,7 +121,7 @@ Public Class NotesTests
             Assert.Equal(CInt(MapSizY), img.Height)
         End Using
         OnUi(Sub()
-                 Form2.凡例なしToolStripMenuItem_Click(Form2.凡例なしToolStripMenuItem, EventArgs.Empty)
+                 Form2.ECopy_Click(Form2.凡例なしToolStripMenuItem, EventArgs.Empty)
                  ' The composite goes to the clipboard (Mono does not read images back from it).
                  Assert.Equal(CInt(MapSizX), Form2.Picture4.Width)
                  Assert.Equal(CInt(MapSizY), Form2.Picture4.Height)
