@@ -223,6 +223,7 @@ Partial Class Form2
         Me.Picture2_1.TabStop = False
         Me.Picture2_0.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Picture2_0.BackColor = System.Drawing.Color.Gainsboro
+        Me.Picture2_0.Image = CType(New System.ComponentModel.ComponentResourceManager(GetType(Form2)).GetObject("Picture2_0.Image"), System.Drawing.Image)
         Me.Picture2_0.Location = New System.Drawing.Point(2150, 648)
         Me.Picture2_0.Name = "Picture2_0"
         Me.Picture2_0.Size = New System.Drawing.Size(62, 123)
