@@ -9,6 +9,14 @@ Namespace My
             Me.MainForm = Global.AlreZo.Form1
         End Sub
 
+        ' Mono sizes AutoSize labels to their text only with compatible (GDI+) text rendering,
+        ' which the application framework's Main would otherwise turn off.
+        Protected Shared Shadows ReadOnly Property UseCompatibleTextRendering() As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
     End Class
 
 End Namespace
