@@ -391,7 +391,7 @@ Module 平面直角座標変換
         Dim Pt0 As Integer
         Dim Pt1 As Integer
         Dim Pt2 As Integer
-        If InStr(FName, "\") = 0 Then
+        If InStr(FName, IO.Path.DirectorySeparatorChar) = 0 Then
             JPG_GPS.x = 0
             Exit Function
         End If
