@@ -186,6 +186,7 @@ Partial Friend Class Form2
         yyy = Split(LBW.Text, ",")
         lng = Val(Mid(yyy(0), 3))
         lat = Val(Mid(yyy(1), 3))
+        My.Computer.Clipboard.SetText(lng & vbTab & lat)
     End Sub
 
     Private Sub JPG_DRG_Mov_Click(sender As Object, e As EventArgs) Handles JPG_DRG_Mov.Click
