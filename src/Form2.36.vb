@@ -107,6 +107,7 @@ Partial Friend Class Form2
             Me.Cursor = Cursors.WaitCursor
             Kml.Load(ofd.FileName)
             Kml_N = 0
+            Erase Kml_XY
             For Each Crd As System.Xml.XmlNode In Kml.GetElementsByTagName("coordinates")
                 For Each Pt As String In Crd.InnerText.Split(New Char() {" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
                     ss = Split(Pt, ",")
