@@ -78,6 +78,52 @@ Public Class NotesTests
     End Sub
 
     <Fact>
+    Public Sub KmlTrackAfterAFlightLogHasNoTime()
+        StartProgram()
+        Dim kml As String = Path.Combine(DataDir, "track2.kml")
+        File.WriteAllText(kml, "<?xml version=""1.0""?><kml xmlns=""http://www.opengis.net/kml/2.2""><Placemark><LineString><coordinates>" &
+                          "141.3500,43.0600,30 141.3510,43.0605,35</coordinates></LineString></Placemark></kml>")
+        OnUi(Sub()
+                 ' A flight log left timed points (ドローン飛行データ表示).
+                 ReDim Kml_XY(2)
+                 Kml_XY(0).T = #2024-05-01 10:00:00# : Kml_XY(0).S = 3
+                 Kml_N = 2
+             End Sub)
+        Answered(kml, "", Sub() Form2.KMLファイル読込_Click(Form2.KMLファイル読込, EventArgs.Empty))
+        OnUi(Sub()
+                 Assert.Equal(1, Kml_N)
+                 ' The hover shows a time only where Year(Kml_XY(0).T) > 1.
+                 Assert.Equal(1, Year(Kml_XY(0).T))
+                 Assert.Equal(0, Kml_XY(0).S)
+                 Kml_N = 0
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NoteMarkShowsOnTheMap()
+        StartProgram()
+        OnUi(Sub()
+                 ' One note at the map centre; 付箋表示 draws its mark above and left of the point.
+                 ReDim FusnDt(0)
+                 FusnDt(0).x = XE - 142 : FusnDt(0).y = YN - 42 : FusnDt(0).Msg = "mark" : FusnDt(0).URL = ""
+                 FusnN = 0
+                 Form2.FusenMe.Checked = True
+                 ' A map zoom (Z8) is chosen; none is drawn yet at the start without a map.
+                 Dim siz As Short = MapSiz
+                 MapSiz = 8
+                 Dim g As Graphics = Form2.AutoGraphics(Form2.Picture1)
+                 g.Clear(Color.White)
+                 g.Dispose()
+                 FusenPR()
+                 Dim px As Color = CType(Form2.Picture1.Image, Bitmap).GetPixel(CInt(MapSizX / 2) - 8, CInt(MapSizY / 2) - 8)
+                 Form2.FusenMe.Checked = False
+                 FusnN = -2
+                 MapSiz = siz
+                 Assert.NotEqual(Color.White.ToArgb(), px.ToArgb())
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub NmeaChecksumAndPositionRules()
         ' The body between "$" and "*" XORs to the two hex digits; ddmm.mmm becomes degrees.
         Dim gga As String = "GPGGA,123519,4807.038,N,01131.000,E,1,08,0.9,545.4,M,46.9,M,,"
@@ -127,6 +173,31 @@ Public Class NotesTests
                  Assert.Equal(CInt(MapSizY), Form2.Picture4.Height)
                  Form2.Panel1.BackgroundImage = Nothing
              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SavedPngEmbedsTheSideLegend()
+        StartProgram()
+        Dim png As String = Path.Combine(DataDir, "legend.png")
+        Dim shown() As Boolean = Nothing
+        OnUi(Sub()
+                 ' The side legend Picture2_0 shown, as without the symbol legend.
+                 Form2.Panel1.BackgroundImage = New Bitmap(CInt(MapSizX), CInt(MapSizY))
+                 shown = New Boolean() {Form2.Picture3.Visible, Form2.Picture2_0.Visible, Form2.Picture2_1.Visible}
+                 Form2.Picture3.Visible = False : Form2.Picture2_0.Visible = True : Form2.Picture2_1.Visible = False
+             End Sub)
+        Try
+            ' 凡例を埋め込みますか？ → はい: the legend goes into the image's lower right.
+            Answered(png, "Yes", Sub() Form2.PSave_Click(Form2.PSave(1), EventArgs.Empty))
+        Finally
+            OnUi(Sub()
+                     Form2.Picture3.Visible = shown(0) : Form2.Picture2_0.Visible = shown(1) : Form2.Picture2_1.Visible = shown(2)
+                     Form2.Panel1.BackgroundImage = Nothing
+                 End Sub)
+        End Try
+        Using img As New Bitmap(png)
+            OnUi(Sub() Assert.Equal(CType(Form2.Picture2_0.Image, Bitmap).GetPixel(30, 60).ToArgb(), img.GetPixel(img.Width - 32, img.Height - 63).ToArgb()))
+        End Using
     End Sub
 
     <Fact>

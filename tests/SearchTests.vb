@@ -86,11 +86,11 @@ Public Class SearchTests
         ' A JPEG whose EXIF GPS block says 43°3'36"N 141°21'0"E.
         File.WriteAllBytes(Path.Combine(DataDir, "gps.jpg"), GpsJpeg({43, 1, 3, 1, 3600, 100}, {141, 1, 21, 1, 0, 1}))
         OnUi(Sub()
-                 Dim p As 平面直角座標変換.PotoGPS = 平面直角座標変換.JPG_GPS(DataDir & "\gps.jpg")
+                 Dim p As 平面直角座標変換.PotoGPS = 平面直角座標変換.JPG_GPS(Path.Combine(DataDir, "gps.jpg"))
                  Assert.Equal(平面直角座標変換.日本測地変換X(43.06, 141.35), p.x, 6)
                  Assert.Equal(平面直角座標変換.日本測地変換Y(43.06, 141.35), p.y, 6)
                  Form2.JPG_DRG_Mov.Checked = True
-                 Dim d As New DataObject(DataFormats.FileDrop, New String() {DataDir & "\gps.jpg"})
+                 Dim d As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(DataDir, "gps.jpg")})
                  Dim e As New DragEventArgs(d, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
                  GetType(Control).GetMethod("OnDragEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form2, New Object() {e})
                  Form2.JPG_DRG_Mov.Checked = False
@@ -188,6 +188,25 @@ Public Class SearchTests
 
     ''' <summary>A small JPEG: SOI, an APP1 Exif block (little-endian TIFF, IFD0 with the GPS
     ''' pointer, GPS IFD with latitude and longitude as three rationals each), EOI.</summary>
+    <Fact>
+    Public Sub CoordinateCopyPutsLongitudeAndLatitudeOnTheClipboard()
+        StartProgram()
+        OnUi(Sub()
+                 ' LBW holds the world-datum position of the cursor, as the map's mouse move writes it.
+                 Form2.LBW.Text = "WE141.34628,WN43.06386"
+                 Form2.座標コピーToolStripMenuItem.PerformClick()
+                 Assert.Equal("141.34628" & vbTab & "43.06386", Clipboard.GetText())
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PoleSearchButtonCaptionFitsItsBox()
+        ' Mono draws no caption taller than the room inside the button (4 px of border and padding
+        ' each side): "ＭＳ Ｐゴシック" must resolve to a font of its own line height (.ci/run).
+        StartProgram()
+        OnUi(Sub() Assert.InRange(TextRenderer.MeasureText(Form2.Command2.Text, Form2.Command2.Font).Height, 1, Form2.Command2.Height - 8))
+    End Sub
+
     Private Function GpsJpeg(ByVal lat() As Integer, ByVal lon() As Integer) As Byte()
         Dim t As New MemoryStream()
         Dim w As New BinaryWriter(t)
