@@ -16,7 +16,7 @@ Public Class BitmapPlus
 
     Public Sub BeginAccess()
         data = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
-        ReDim px(data.Stride \ 4 * bmp.Height - 1)
+        ReDim px((data.Stride \ 4) * bmp.Height - 1)
         System.Runtime.InteropServices.Marshal.Copy(data.Scan0, px, 0, px.Length)
     End Sub
 

@@ -53,7 +53,7 @@ SearchStart:
             Oya = Oya + 1
             If Saki = Moto Then
                 Jidan(0, Oya) = Jidan(0, Oya - 1)
-                Jidan(1, Idx) = LoPN2 : GoTo SearchEnd
+                Jidan(1, Oya) = LoPN2 : GoTo SearchEnd
             End If
         End If
         GoTo SearchStart
@@ -93,7 +93,7 @@ SearchEnd:
         Next
         ' After the loop i equals Oya, so Jidan(0, i) is the line copied in when the goal was
         ' reached. This row gives the destination pole with no span.
-        LoPN = Jidan(1, Idx)
+        LoPN = Jidan(1, Oya)
         Moto = Moto & vbCrLf & DentyuNo(Loxy(LoPN * 2 + 4 * LoWnP(2, Jidan(0, i))) + 142.0, Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, Jidan(0, i))) + 42.0) & vbTab & Math.Abs(LoSiz(LoWnP(2, Jidan(0, i)))) \ 10 & vbTab & "-" & vbTab & "-" & vbTab & "-"
         Moto = Moto & vbTab & Loxy(LoPN * 2 + 4 * LoWnP(2, Jidan(0, i))) + MatomeX(LoPN) + 142 + D_Gps(0)
         Moto = Moto & vbTab & Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, Jidan(0, i))) + MatomeY(LoPN) + 42 + D_Gps(1)

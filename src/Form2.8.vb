@@ -525,7 +525,7 @@ Partial Friend Class Form2
     End Sub
     Public Sub LB5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LB5.Click
         If InStr(LB5.Text, "F:") = 0 And YouQ.Checked = True Then
-            LoSiz(CInt(LB5.Tag)) = (LoSiz(CInt(LB5.Tag)) Xor &H1000)
+            LoSiz(CInt(Label5(199).Tag)) = (LoSiz(CInt(Label5(199).Tag)) Xor &H1000)
             HiLoPr()
         End If
     End Sub

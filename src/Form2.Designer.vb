@@ -11,6 +11,7 @@ Partial Friend Class Form2
         XYES = New Short(1) {}
         UrlXY = New Short(1) {}
         Shape1 = New Module1.Shape(3) {}
+        Shape1(3).Width = 12 : Shape1(3).Height = 12
         Line3 = New Module1.Line(9) {}
         WCP_SNoN = -1
         Kei_SNoN = -1

@@ -457,7 +457,7 @@ And GR3D <> 30 And GR3D <> 20 And GR3D <> 21 And GR3D <> 12 Then
         Dim S As Long
 
         Dim VW As Byte = WCPS(I) Mod 2
-        Dim HW As Byte = (WCPS(I) Mod 12) \ 2 - 1
+        Dim HW As Short = (WCPS(I) Mod 12) \ 2 - 1
         Dim Dai As Byte
         ' Codes below 12 get 15, which falls to "?".
         If WCPS(I) < 12 Then
@@ -598,7 +598,7 @@ And GR3D <> 30 And GR3D <> 20 And GR3D <> 21 And GR3D <> 12 Then
         Dim S As Long
 
         Dim VW As Byte = WCPS(I) Mod 2
-        Dim HW As Byte = (WCPS(I) Mod 12) \ 2 - 1
+        Dim HW As Short = (WCPS(I) Mod 12) \ 2 - 1
         Dim Dai As Byte
         Dim sK As String = ""
         Dim sDai As String

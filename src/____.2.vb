@@ -196,7 +196,7 @@ Module 座標補正
             ' zp counts the halvings. After the loop it is the number of entries scanned past z.
             c = c \ 2 : zp = zp + 1
         Loop
-        For z = z + 1 To z + zp
+        For z = z To z + zp
             If XY(ZS(z) * 2) = X And XY(ZS(z) * 2 + 1) = Y Then
                 Zn = ZS(z)
                 ZuXYZn = XYZ(ZS(z) * 2) / 800000

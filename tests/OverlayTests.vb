@@ -101,24 +101,6 @@ Public Class OverlayTests
         Assert.Equal((1 - Math.Log(Math.Tan(r) + 1 / Math.Cos(r)) / Math.PI) / 2 * 32768, Google.lY(43.06, 15), 3)
     End Sub
 
-    ''' <summary>Answers the next file dialog (Mono's own form) with file, as a user types it and presses Open.</summary>
-    Private Sub PickInNextFileDialog(ByVal file As String)
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               t.Stop()
-                               For Each dlg As Form In New System.Collections.ArrayList(Application.OpenForms)
-                                   If Not dlg.Modal Then Continue For
-                                   For Each c As Control In dlg.Controls
-                                       If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = file
-                                   Next
-                                   For Each c As Control In dlg.Controls
-                                       If TypeOf c Is Button AndAlso c.Text = "Open" Then CType(c, Button).PerformClick()
-                                   Next
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
     ''' <summary>A red 256-px tile with some noise, so it is over the 200 bytes the renderer asks.</summary>
     Private Sub SaveTile(ByVal file As String)
         Using t As New Bitmap(256, 256)

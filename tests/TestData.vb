@@ -109,6 +109,24 @@ Friend Module TestData
         Return d
     End Function
 
+    ''' <summary>Answers the next file dialog (Mono's own form) with file, as a user types it and presses Open.</summary>
+    Public Sub PickInNextFileDialog(ByVal file As String)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               For Each dlg As Form In New System.Collections.ArrayList(Application.OpenForms)
+                                   If Not dlg.Modal Then Continue For
+                                   For Each c As Control In dlg.Controls
+                                       If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = file
+                                   Next
+                                   For Each c As Control In dlg.Controls
+                                       If TypeOf c Is Button AndAlso c.Text = "Open" Then CType(c, Button).PerformClick()
+                                   Next
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
     ''' <summary>Writes the parts (Integer counts and arrays) one after another with FilePut, as the
     ''' program's loaders read them.</summary>
     Public Sub WriteDat(ByVal folder As String, ByVal name As String, ByVal ParamArray parts() As Object)

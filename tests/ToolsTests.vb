@@ -32,10 +32,11 @@ Public Class ToolsTests
         View(0, 141.35, 43.06)
     End Sub
 
-    ''' <summary>A left click on the map at lon/lat, through Picture1's MouseDown.</summary>
-    Private Sub ClickAt(ByVal lon As Double, ByVal lat As Double)
+    ''' <summary>A left click on the map at lon/lat, through Picture1's MouseDown (or another
+    ''' mouse event, such as a move with no button).</summary>
+    Private Sub ClickAt(ByVal lon As Double, ByVal lat As Double, Optional ByVal what As String = "OnMouseDown", Optional ByVal b As MouseButtons = MouseButtons.Left)
         Dim x As Integer = CInt((lon - XE) / Xpc + MapSizX / 2), y As Integer = CInt((YN - lat) / Ypc + MapSizY / 2)
-        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form2.Picture1, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        GetType(Control).GetMethod(what, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form2.Picture1, New Object() {New MouseEventArgs(b, 1, x, y, 0)})
     End Sub
 
     ''' <summary>A press of a button as its Click raises it (the Frame8 buttons are arrays).</summary>
@@ -193,16 +194,104 @@ Public Class ToolsTests
                  If Form2.Earth.Checked Then Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
                  Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
                  If Not Form2.共同接地管理円.Checked Then Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
-                 ' The picked point (the small circle's centre) dragged onto pole A.
-                 Form2.Shape1(3).Left = CShort((141.35 - XE) / Xpc + MapSizX / 2 - 6)
-                 Form2.Shape1(3).Top = CShort((YN - 43.064) / Ypc + MapSizY / 2 - 6)
+                 ' The picked point (the small circle's centre) sits at the view's centre, on pole A:
+                 ' the circle turns green.
                  Press(Form2.Command15)
+                 Assert.Equal(Color.FromArgb(160, 128, 255, 128), Form2.Shape1_3_FillColor)
                  Assert.Equal("グループ1", Form2.DGV1(0, 0).Value)
                  Assert.Equal("33.3", Form2.DGV1(1, 0).Value)
                  ' 選択画像copy runs; Mono's clipboard keeps no images, so there is nothing to read back.
                  Press(Form2.Command18)
                  Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
                  Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+                 Home()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LowVoltageSpanPickedThenToggledIdleByItsReadout()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 Dim hih As Boolean = Form2.Hih.Checked, youQ As Boolean = Form2.YouQ.Checked
+                 If hih Then Form2.Hih_Click(Form2.Hih, EventArgs.Empty)
+                 If Not youQ Then Form2.YouQ_Click(Form2.YouQ, EventArgs.Empty)
+                 View(9, 141.35, 43.064)
+                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+                 ' Span A-B (1) picked, then the pointer moves off it on its way to LB5.
+                 ClickAt(141.351, 43.064, "OnMouseMove", MouseButtons.None)
+                 ClickAt(141.351, 43.064)
+                 ClickAt(141.351, 43.066, "OnMouseMove", MouseButtons.None)
+                 Form2.LB5.PerformClick()
+                 Assert.Equal(5S, LoSiz(0))
+                 Assert.Equal(5S Or &H1000S, LoSiz(1))
+                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+                 If Not youQ Then Form2.YouQ_Click(Form2.YouQ, EventArgs.Empty)
+                 If hih Then Form2.Hih_Click(Form2.Hih, EventArgs.Empty)
+                 Home()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LowVoltageRouteTableRunsFromTheStartPole()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 View(9, 141.35, 43.064)
+                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+                 ' 低圧線経路検索 from C to B, over C-A and A-B.
+                 Dim C As String = DentyuNo(CDbl(-0.652F) + 142#, CDbl(1.064F) + 42#), A As String = DentyuNo(CDbl(-0.65F) + 142#, CDbl(1.064F) + 42#), B As String = DentyuNo(CDbl(-0.648F) + 142#, CDbl(1.064F) + 42#)
+                 Form2.TextBox17.Text = C : Form2.TextBox18.Text = B
+                 Press(Form2.Button26)
+                 Dim rows() As String = Split(CStr(Form2.Button27.Tag), vbCrLf)
+                 Assert.Equal(4, rows.Length)
+                 Assert.StartsWith(C & vbTab, rows(1))
+                 Assert.StartsWith(A & vbTab, rows(2))
+                 Assert.StartsWith(B & vbTab, rows(3))
+                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+                 Home()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WesternmostPoleCorrectionIsFound()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 ' Entry 4 (141.3, 43.064) is the table's westernmost, ZS(0).
+                 座標補正.XYZ(8) = 400 : 座標補正.XYZ(9) = -600
+                 Dim Zy As Single, Zn As Integer
+                 Assert.Equal(400 / 800000, 座標補正.ZuXYZn(-0.7F, 1.064F, Zy, Zn), 6)
+                 Assert.Equal(4, Zn)
+                 Assert.Equal(-600 / 1200000, Zy, 6)
+                 座標補正.XYZ(8) = 0 : 座標補正.XYZ(9) = 0
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ParcelSheetProjectedWithThickLines()
+        StartProgram()
+        ' A black sheet, opened with 開く, and its zone 12 plane corners (m) typed in.
+        Dim file As String = Path.Combine(DataDir, "sheet.png")
+        Using sheet As New Bitmap(1600, 1200)
+            Using g As Graphics = Graphics.FromImage(sheet)
+                g.Clear(Color.Black)
+            End Using
+            sheet.Save(file, Imaging.ImageFormat.Png)
+        End Using
+        OnUi(Sub()
+                 Form2.地番図取り込みToolStripMenuItem.PerformClick()
+                 PickInNextFileDialog(file)
+                 Press(Form2.Button14)
+                 Form2.TextBox11.Text = "12" : Form2.TextBox10.Text = "-104000" : Form2.TextBox9.Text = "-72700"
+                 Form2.TextBox13.Text = "-104300" : Form2.TextBox12.Text = "-73100"
+                 Press(Form2.Button20)
+                 ' 線を太く: the sheet's dark line work in Button24's colour at the sheet's centre.
+                 Form2.CheckBox6.Checked = True
+                 Dim bmp As Bitmap = CType(Form2.Picture1.BackgroundImage, Bitmap)
+                 Assert.Equal(Form2.Button24.BackColor.ToArgb(), bmp.GetPixel(MapSizX \ 2, MapSizY \ 2).ToArgb())
+                 Form2.CheckBox6.Checked = False
+                 Form2.地番図取り込みToolStripMenuItem.PerformClick()
                  Home()
              End Sub)
     End Sub
