@@ -145,24 +145,6 @@ Public Class EquipmentTests
     End Sub
 
     <Fact>
-    Public Sub HoverOverPolesOfOwnerCodeMinusOne()
-        StartProgram()
-        ' Kinds 0 (main) and 1 (support pole): (kind Mod 12) \ 2 - 1 gives owner code -1.
-        WriteDat(DataDir, "Dentyuu.dat", 1I, New Single() {-0.66, 1.06, -0.65, 1.06}, New Byte() {0, 1}, New Short() {12, 12}, New Byte(3) {})
-        OnUi(Sub()
-                 WCPDtN = 0
-                 Form2.本柱ToolStripMenuItem.PerformClick()
-                 Form2.支線柱ToolStripMenuItem.PerformClick()
-                 ViewAt(141.35, 43.06, 8)
-                 Mouse(Form2.Picture1, "MouseMove", MouseButtons.None, PxX(-0.66F), PxY(1.06F))
-                 Assert.Equal("?12m --/--", Form2.LB3.Text)
-                 Form2.本柱ToolStripMenuItem.PerformClick()
-                 Form2.支線柱ToolStripMenuItem.PerformClick()
-                 WCPDtN = 0
-             End Sub)
-    End Sub
-
-    <Fact>
     Public Sub ManholesLoadEveryRecordAndInfoBoxDrags()
         StartProgram()
         ' MH_HH.dat: 22-byte records X, Y, No, owner, D, L, W, H, R; twelve of them.

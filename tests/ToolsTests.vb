@@ -1,4 +1,4 @@
-' Editing and analysis tools (J26-J30) on the started program and its data folder (TestData):
+' Editing and analysis tools (J18, J26-J31) on the started program and its data folder (TestData):
 ' high-voltage poles at 141.34/43.06, 141.35/43.06, 141.35/43.07. Poles() adds three supports
 ' C, A, B at 141.348, 141.35, 141.352 (43.064) joined by two low-voltage spans C-A and A-B.
 Public Class ToolsTests
@@ -269,14 +269,35 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub PolesOfOwnerCodeMinusOneReadOutAndCounted()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 ' C and A of kinds 0 and 1: (kind Mod 12) \ 2 - 1 gives owner code -1.
+                 WriteDat(DataDir, "Dentyuu.dat", 2I, New Single() {-0.652, 1.064, -0.65, 1.064, -0.648, 1.064}, New Byte() {0, 1, 62}, New Short() {76, 76, 76}, New Byte(5) {})
+                 Form2.支持物ToolStripMenuItem.PerformClick()
+                 View(9, 141.35, 43.064)
+                 ' Hovering over C reads it out; the area count over all three counts C under
+                 ' another owner and A as a support pole, both of material "?".
+                 ClickAt(141.348, 43.064, "OnMouseMove", MouseButtons.None)
+                 Assert.Equal("?12mNC --/--", Form2.LB3.Text)
+                 Range(141.347, 43.063, 141.353, 43.065)
+                 Assert.Equal("?", Form2.DGV3(0, 0).Value)
+                 Assert.Equal(1, CInt(Form2.DGV3(3, 0).Value))
+                 Assert.Equal(1, CInt(Form2.DGV3(4, 0).Value))
+                 Press(Form2.Command8(2))
+                 Form2.支持物ToolStripMenuItem.PerformClick()
+                 Home()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ParcelSheetProjectedWithThickLines()
         StartProgram()
         ' A black sheet, opened with 開く, and its zone 12 plane corners (m) typed in.
         Dim file As String = Path.Combine(DataDir, "sheet.png")
-        Using sheet As New Bitmap(1600, 1200)
-            Using g As Graphics = Graphics.FromImage(sheet)
-                g.Clear(Color.Black)
-            End Using
+        Using sheet As New Bitmap(1600, 1200), g As Graphics = Graphics.FromImage(sheet)
+            g.Clear(Color.Black)
             sheet.Save(file, Imaging.ImageFormat.Png)
         End Using
         OnUi(Sub()
