@@ -33,7 +33,7 @@ SearchStart:
                 ' Moto onto Loc, tagged with depth Oya. LoPNEnd marks a line once it is pushed, so
                 ' no line is taken twice and the loop ends. Lines whose |LoSiz| ends in the digit
                 ' 9 are never followed.
-                If Moto = DentyuNo(Loxy(LoPN * 2 + 4 * LoWnP(2, i)) + 142.0, Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, i)) + 42.0) And Math.Abs(LoSiz(LoWnP(2, i))) Mod 10 < 9 And LoPNEnd(i) = 0 Then
+                If Moto = DentyuNo(Loxy(LoPN * 2 + 4 * LoWnP(2, i)) + 142, Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, i)) + 42) And Math.Abs(LoSiz(LoWnP(2, i))) Mod 10 < 9 And LoPNEnd(i) = 0 Then
                     Loc(0, Idx) = i : Loc(1, Idx) = LoPN : Loc(2, Idx) = Oya : LoPNEnd(i) = 1 : Idx = Idx + 1 : p2 = True
                 End If
             Next
@@ -49,7 +49,7 @@ SearchStart:
                 Jidan(LoPN, Oya) = Loc(LoPN, Idx)
             Next
             LoPN2 = (Jidan(1, Oya) + 1) Mod 2
-            Moto = DentyuNo(Loxy(LoPN2 * 2 + 4 * LoWnP(2, Jidan(0, Oya))) + 142.0, Loxy(LoPN2 * 2 + 1 + 4 * LoWnP(2, Jidan(0, Oya))) + 42.0)
+            Moto = DentyuNo(Loxy(LoPN2 * 2 + 4 * LoWnP(2, Jidan(0, Oya))) + 142, Loxy(LoPN2 * 2 + 1 + 4 * LoWnP(2, Jidan(0, Oya))) + 42)
             Oya = Oya + 1
             If Saki = Moto Then
                 Jidan(0, Oya) = Jidan(0, Oya - 1)
@@ -63,7 +63,7 @@ SearchEnd:
         ' Rows run from the start pole. Each row holds the pole at the near end of one span.
         For i = 0 To Oya - 1
             LoPN = Jidan(1, i)
-            Moto = Moto & vbCrLf & DentyuNo(Loxy(LoPN * 2 + 4 * LoWnP(2, Jidan(0, i))) + 142.0, Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, Jidan(0, i))) + 42.0) & vbTab & Math.Abs(LoSiz(LoWnP(2, Jidan(0, i)))) \ 10 & vbTab & "-" & vbTab & "-" & vbTab
+            Moto = Moto & vbCrLf & DentyuNo(Loxy(LoPN * 2 + 4 * LoWnP(2, Jidan(0, i))) + 142, Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, Jidan(0, i))) + 42) & vbTab & Math.Abs(LoSiz(LoWnP(2, Jidan(0, i)))) \ 10 & vbTab & "-" & vbTab & "-" & vbTab
             MatomeX(0) = Zdx(MatomeY(0), Math.Abs(LoWnP(0, Jidan(0, i))))
             MatomeX(1) = Zdx(MatomeY(1), LoWnP(1, Jidan(0, i)))
             ' Span length in tenths of a metre. The east offset is scaled by cos(latitude), and
@@ -94,7 +94,7 @@ SearchEnd:
         ' After the loop i equals Oya, so Jidan(0, i) is the line copied in when the goal was
         ' reached. This row gives the destination pole with no span.
         LoPN = Jidan(1, Oya)
-        Moto = Moto & vbCrLf & DentyuNo(Loxy(LoPN * 2 + 4 * LoWnP(2, Jidan(0, i))) + 142.0, Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, Jidan(0, i))) + 42.0) & vbTab & Math.Abs(LoSiz(LoWnP(2, Jidan(0, i)))) \ 10 & vbTab & "-" & vbTab & "-" & vbTab & "-"
+        Moto = Moto & vbCrLf & DentyuNo(Loxy(LoPN * 2 + 4 * LoWnP(2, Jidan(0, i))) + 142, Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, Jidan(0, i))) + 42) & vbTab & Math.Abs(LoSiz(LoWnP(2, Jidan(0, i)))) \ 10 & vbTab & "-" & vbTab & "-" & vbTab & "-"
         Moto = Moto & vbTab & Loxy(LoPN * 2 + 4 * LoWnP(2, Jidan(0, i))) + MatomeX(LoPN) + 142 + D_Gps(0)
         Moto = Moto & vbTab & Loxy(LoPN * 2 + 1 + 4 * LoWnP(2, Jidan(0, i))) + MatomeY(LoPN) + 42 + D_Gps(1)
         If 本柱ToolStripMenuItem.Checked = True Then

@@ -239,8 +239,9 @@ Public Class ToolsTests
                  Poles()
                  View(9, 141.35, 43.064)
                  Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
-                 ' 低圧線経路検索 from C to B, over C-A and A-B.
-                 Dim C As String = DentyuNo(CDbl(-0.652F) + 142#, CDbl(1.064F) + 42#), A As String = DentyuNo(CDbl(-0.65F) + 142#, CDbl(1.064F) + 42#), B As String = DentyuNo(CDbl(-0.648F) + 142#, CDbl(1.064F) + 42#)
+                 ' 低圧線経路検索 from C to B, over C-A and A-B, by the numbers that a span's pick
+                 ' and readout give (Single sums).
+                 Dim C As String = DentyuNo(-0.652F + 142, 1.064F + 42), A As String = DentyuNo(-0.65F + 142, 1.064F + 42), B As String = DentyuNo(-0.648F + 142, 1.064F + 42)
                  Form2.TextBox17.Text = C : Form2.TextBox18.Text = B
                  Press(Form2.Button26)
                  Dim rows() As String = Split(CStr(Form2.Button27.Tag), vbCrLf)
