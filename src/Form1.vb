@@ -487,7 +487,7 @@ L0:
 	Public Sub FrnkLood_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FrnkLood.Click
 		Dim Index As Short
 		Index = FrnkLood.GetIndex(eventSender)
-		Form2.FraiLoood_Click(Nothing, New System.EventArgs())
+		Form2.FraiLoood_Click(Form2.FraiLoood(Index), New System.EventArgs())
 		
 	End Sub
 	
