@@ -85,9 +85,11 @@ ErrLine:
             Else
                 Label2.Text = VB6.Format(ScrollTime, "yy/mm/dd hh:mm")
                 Call RaiPR(0)
+                Picture1.Refresh()
                 Exit Sub
             End If
         End If
+        Call HScroll1_Change(HScroll1.Value)
         Exit Sub
 ' Any error, such as running past the end of RaiDt, stops playback.
 ErrLine:

@@ -86,6 +86,7 @@ Partial Friend Class Form2
             Dim Num2 As Short
             Num2 = 0
             Call RaiPR(Num2)
+            Picture1.Refresh()
         End If
         ' This must be updated after drawing, so the next change compares against this value.
         Old_Scloll = newScrollValue
