@@ -261,6 +261,7 @@ Partial Friend Class Form2
 			C_Rai.Checked = True
 			Dim i As Short = 0
 			RaiPR(i)
+			Picture1.Refresh()
 		Else
 			C_Rai.Checked = False
 

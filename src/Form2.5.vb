@@ -41,6 +41,7 @@ Partial Friend Class Form2
             ' EarthPR runs only when MapSiz is above 4.
             If Earth.Checked = True And MapSiz > 4 Then
                 Call EarthPR()
+                Picture1.Refresh()
             End If
             Cursor = System.Windows.Forms.Cursors.Default
             ' Frame11 shows only when 共同接地管理円 and HiLo are checked and MapSiz is at least 7.
