@@ -243,7 +243,7 @@ RaMsg:
                 Form1.DGV.Item(5, k).Value = Format(ECsin(RaiDt(i).Dt.E), "#.000")
                 Form1.DGV.Item(6, k).Value = CStr(K1)
                 Form1.DGV.Item(7, k).Value = MC
-                Form1.DGV.Item(8, k).Value = CStr(RaiDt(i).Dt.I)
+                Form1.DGV.Item(8, k).Value = CStr(RaiDt(i).Dt.I - 128)
                 Form1.DGV.Item(9, k).Value = ""
                 ' Masking with 254 clears the low bit of T.
                 Form1.DGV.Item(10, k).Value = CStr(RaiDt(i).T And 254)
