@@ -7,11 +7,13 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 
         ''' <summary>
         ''' Formats as VB6 did: date patterns are case-insensitive, "n" and an "m" next to an hour
-        ''' or a second are minutes; numbers use the numeric pattern as it is.
+        ''' or a second are minutes; a number with a date pattern (no # or 0) is a date serial; other
+        ''' numbers use the numeric pattern as it is.
         ''' </summary>
         Public Function Format(ByVal Expression As Object, Optional ByVal Style As String = "") As String
             If Expression Is Nothing OrElse TypeOf Expression Is DBNull Then Return ""
             If Style = "" Then Return CStr(Expression)
+            If IsNumeric(Expression) AndAlso HasDateToken(Style) AndAlso Style.IndexOfAny("#0".ToCharArray()) < 0 Then Expression = Date.FromOADate(CDbl(Expression))
             If TypeOf Expression Is Date OrElse (TypeOf Expression Is String AndAlso Not IsNumeric(Expression) _
                 AndAlso IsDate(Expression) AndAlso HasDateToken(Style)) Then
                 Return CDate(Expression).ToString(DatePattern(Style), Globalization.CultureInfo.InvariantCulture)
