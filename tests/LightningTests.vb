@@ -70,6 +70,28 @@ Public Class LightningTests
         Return CType(Form2.Picture1.Image, Bitmap).GetPixel(CInt(Int(x)), CInt(Int(y)) - 3).ToArgb()
     End Function
 
+    ''' <summary>Runs action; returns what look reads from Picture1 when it was last painted on
+    ''' screen meanwhile (the default when it was not painted).</summary>
+    Private Shared Function Shown(Of T)(ByVal action As Action, ByVal look As Func(Of T)) As T
+        Dim seen As T
+        Dim p As PaintEventHandler = Sub(s, a) seen = look()
+        Application.DoEvents()                                  ' paints already due come first
+        AddHandler Form2.Picture1.Paint, p
+        Try
+            action()
+        Finally
+            RemoveHandler Form2.Picture1.Paint, p
+        End Try
+        Return seen
+    End Function
+
+    ''' <summary>The map at scale s around 142E 43.4N (away from the equipment), as a 座標 jump does.</summary>
+    Private Shared Sub ViewAway(ByVal s As Short)
+        Sizu = s : JyX = 142 : JyY = 43.4 : DNoJp = 2
+        Form2.Command1_Click(Form2.Command1, EventArgs.Empty)
+        DNoJp = 0
+    End Sub
+
     Private Shared Function QB(ByVal c As Integer) As Integer
         Return ColorTranslator.FromOle(QBColor(c)).ToArgb()
     End Function
@@ -290,6 +312,73 @@ Public Class LightningTests
                  Assert.Equal(QB(12), StrikeColor(n, e1))
                  Assert.Equal(QB(7), StrikeColor(n, e2))
                  Form2.GColor_Click(Form2.GColor(1), New EventArgs())
+             End Sub)
+    End Sub
+
+    '---------------------------------------------------------------- issue 15
+    <Fact>
+    Public Sub J06_Form1FranklinItemsLoadAndAppend()
+        StartProgram()
+        Dim f As String = Path.Combine(DataDir, "franklin1.txt")
+        File.WriteAllLines(f, New String() {"2024/07/15 12:00:00".PadRight(30) & "43.1234 141.5678".PadRight(41) & "-25.0 ".PadRight(23)})
+        OnUi(Sub()
+                 ' Form1's ファイル → ﾌﾗﾝｸﾘﾝJP雷DT読み込み(新規), then (追記); the list shows the kA.
+                 AnswerFileDialog(f)
+                 Form1.FrnkLood_Click(Form1.FrnkLood(0), New EventArgs())
+                 AnswerFileDialog(f)
+                 Form1.FrnkLood_Click(Form1.FrnkLood(1), New EventArgs())
+                 Assert.Equal(1, RaiN)
+                 Assert.Equal("-25", Form1.DGV(8, 1).Value)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J10_CloudFlashesAndEarthingShowWhenChosen()
+        StartProgram()
+        Dim t0 As Integer = CDeL(Now)
+        OnUi(Sub()
+                 ViewAway(8)
+                 Form2.GColor_Click(Form2.GColor(1), New EventArgs())     ' 30分
+                 Dim n As Single = YN + D_Gps(1), e As Single = XE + D_Gps(0)
+                 LoadLatest(WriteUALF("cloud.UALF", Strike(t0 - 60, n, e, 20, 1)))
+                 Assert.Equal(QB(12), Shown(Sub() Form2.C_Rai_Click(Form2.C_Rai, New EventArgs()), Function() StrikeColor(n, e)))
+                 Form2.C_Rai_Click(Form2.C_Rai, New EventArgs())
+                 ' 接地: an earthing letter (Ａ, R1 > 0: red) 50 px left of the centre.
+                 WriteDat(DataDir, "EDtF.dat", New Single() {CSng(XE - 50 * Xpc - 142), CSng(YN - 42)}, New Byte() {1, 0, 0}, New Short() {50, 10})
+                 Dim x As Integer = MapSizX / 2 - 50, y As Integer = MapSizY / 2
+                 Assert.True(Shown(Sub() Form2.Earth_Click(Form2.Earth, EventArgs.Empty),
+                                   Function() Enumerable.Range(0, 400).Any(Function(k) CType(Form2.Picture1.Image, Bitmap).GetPixel(x + k Mod 20, y + k \ 20).ToArgb() = QB(12))))
+                 Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J11_PlaybackShowsEachStrike()
+        StartProgram()
+        Dim f As String = Path.Combine(DataDir, "playback.txt")
+        OnUi(Sub()
+                 ViewAway(8)
+                 Form2.GColor_Click(Form2.GColor(1), New EventArgs())
+                 ' Three positive strikes 5 minutes apart, 100 px apart across the map; 時間変化確認, then play.
+                 Dim lines(2) As String
+                 For k As Integer = 0 To 2
+                     lines(k) = ("2024/07/15 12:" & Format(5 * k, "00") & ":00").PadRight(30) & (Format(YN + D_Gps(1), "00.0000") & " " &
+                                 Format(XE + D_Gps(0) + (k - 1) * 100 * Xpc, "000.0000")).PadRight(41) & "25.0 ".PadRight(23)
+                 Next
+                 File.WriteAllLines(f, lines)
+                 AnswerFileDialog(f)
+                 Form2.FraiLoood_Click(Form2.FraiLoood(0), New EventArgs())
+                 Form2.Check3.CheckState = CheckState.Checked             ' 時間変化確認
+                 Dim at As Func(Of Integer, Func(Of Integer)) = Function(i) Function() StrikeColor(NCsin(RaiDt(i).Dt.N), ECsin(RaiDt(i).Dt.E))
+                 Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                 Dim tick As Action = Sub() GetType(Form2).GetMethod("Timer2_Tick", flags).Invoke(Form2, New Object() {Form2.Timer2, EventArgs.Empty})
+                 ' The first tick moves on to the second strike (HScroll1_Change's forward step), the next
+                 ' redraws at 12:06.
+                 Assert.Equal(QB(12), Shown(tick, at(1)))
+                 Assert.Equal(1, Form2.HScroll1.Value)
+                 Assert.Equal(QB(12), Shown(tick, at(1)))
+                 Assert.Equal("24/07/15 12:06", Form2.Label2.Text)
+                 Form2.Check3.CheckState = CheckState.Unchecked
              End Sub)
     End Sub
 
