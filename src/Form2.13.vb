@@ -74,7 +74,7 @@ ErrLine:
             If CDeW(RaiDt(I + 1 + HScroll1.Value * (Int(RaiN / 32763) + 1)).Dt.DeTm) > ScrollTime Then Exit Do
             I = I + 1
             If RaiN = (I + HScroll1.Value * (Int(RaiN / 32763) + 1)) Then
-                HScroll1.Value = 0 : Exit Sub
+                HScroll1.Value = 0 : Call HScroll1_Change(0) : Exit Sub
             End If
         Loop
         If I > 0 Then

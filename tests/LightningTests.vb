@@ -378,6 +378,11 @@ Public Class LightningTests
                  Assert.Equal(1, Form2.HScroll1.Value)
                  Assert.Equal(QB(12), Shown(tick, at(1)))
                  Assert.Equal("24/07/15 12:06", Form2.Label2.Text)
+                 ' Played on to the last strike's minute, it starts again from the first.
+                 For k As Integer = 1 To 10
+                     If Form2.HScroll1.Value > 0 Then tick()
+                 Next
+                 Assert.Equal("24/07/15 12:00", Form2.Label2.Text)
                  Form2.Check3.CheckState = CheckState.Unchecked
              End Sub)
     End Sub
