@@ -162,6 +162,9 @@ Partial Friend Class Form2
         MapSiz = Sizu
         Option1(Sizu).Checked = True
         XE = HPojisyon(1) : YN = HPojisyon(2)
+        ' No saved centre (a first start without pasdt.txt): the middle of the area that the sheet
+        ' codes cover (CDnoNow: N41-46, E139-146.6).
+        If XE = 0 Then XE = (139 + 146.6) / 2 : YN = (41 + 46) / 2
         中心再表示()
     End Sub
 
