@@ -17,6 +17,32 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub FirstStartWithoutSettingsShowsTheCoveredAreaAndMoves()
+        StartProgram()
+        OnUi(Sub()
+                 ' Form2's Load as a start without pasdt.txt meets it (no start position, no
+                 ' centre); then the start is put back.
+                 Dim saved() As Single = CType(HPojisyon.Clone(), Single())
+                 Try
+                     Array.Clear(HPojisyon, 0, 6)
+                     Form2.Combo1.Items.Clear()
+                     GetType(Form).GetMethod("OnLoad", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form2, New Object() {EventArgs.Empty})
+                     Assert.Equal(142.8, XE, 4)
+                     Assert.Equal(43.5, YN, 4)
+                     Assert.Equal(0S, Sizu)
+                     ' A map click 100 px right of the centre moves the map there.
+                     Dim E As Double = XE + 100 * Xpc
+                     xPo = MapSizX / 2 + 100 : yPo = MapSizY / 2
+                     Form2.Command1_Click(Form2.Command1, EventArgs.Empty)
+                     Assert.Equal(E, XE, 6)
+                 Finally
+                     Array.Copy(saved, HPojisyon, 6)
+                     XE = HPojisyon(1) : YN = HPojisyon(2) : Form2.中心再表示()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PlaneRectangularZone12RoundTrip()
         ' Zone 12's origin is 44N 142.25E: X/Y are metres north/east of it.
         Dim E As Double = 142.25, N As Double = 44.0
