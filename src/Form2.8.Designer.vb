@@ -87,6 +87,7 @@ Partial Class Form2
         Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
         Me.低圧線経路検索MenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me._Kisuu_1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me._Kisuu_2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.SouRot = New System.Windows.Forms.ToolStripMenuItem()
         Me.遊休低圧自動登録 = New System.Windows.Forms.ToolStripMenuItem()
         Me.アンマッチ負荷 = New System.Windows.Forms.ToolStripMenuItem()

@@ -796,6 +796,12 @@ Partial Class Form2
         Me._Kisuu_1.Text = "指定範囲遊休低圧登録"
         Me._Kisuu_1.Visible = False
         '
+        '_Kisuu_2: the item that Kisuu2 (停電範囲指定) mirrors; it sits in no menu.
+        '
+        Me.Kisuu.SetIndex(Me._Kisuu_2, CType(2, Short))
+        Me._Kisuu_2.Name = "_Kisuu_2"
+        Me._Kisuu_2.Text = "停電範囲指定"
+        '
         'SouRot
         '
         Me.SouRot.Name = "SouRot"

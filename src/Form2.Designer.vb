@@ -91,6 +91,7 @@ Partial Friend Class Form2
     Public WithEvents DJyusyo As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents _Kisuu_0 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents _Kisuu_1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _Kisuu_2 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents SouRot As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents 遊休低圧自動登録 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents アンマッチ負荷 As System.Windows.Forms.ToolStripMenuItem

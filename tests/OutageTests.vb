@@ -187,4 +187,23 @@ Public Class OutageTests
                     End Sub)
     End Sub
 
+    <Fact>
+    Public Sub OutageRangeOpensAndClosesItsFrameOncePerClick()
+        StartProgram()
+        OnUi(Sub()
+                 ' The lines shown first (at this scale turning them on closes Frame8), then the loads
+                 ' as the range turns them on; afterwards both as they were.
+                 Dim hih As Boolean = Form2.Hih.Checked, fuka As Boolean = Form2.Fuka.Checked
+                 If Not hih Then Form2.Hih_Click(Form2.Hih, EventArgs.Empty)
+                 Form2.Kisuu2_Click(Form2.Kisuu2, EventArgs.Empty)
+                 Assert.True(Form2.Frame8.Visible And Form2.Kisuu2.Checked And Form2.Fuka.Checked)
+                 Assert.Equal("指定範囲停電設定", Form2.Frame8.Text)
+                 Assert.True(Form2.Command13(0).Visible)
+                 Form2.Kisuu2_Click(Form2.Kisuu2, EventArgs.Empty)
+                 Assert.False(Form2.Frame8.Visible Or Form2.Kisuu2.Checked)
+                 If Not hih Then Form2.Hih_Click(Form2.Hih, EventArgs.Empty)
+                 If Not fuka Then Form2.Fuka_Click(Form2.Fuka, EventArgs.Empty)
+             End Sub)
+    End Sub
+
 End Class
