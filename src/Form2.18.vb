@@ -79,7 +79,7 @@ Partial Friend Class Form2
 								Dim u As Image = CreateImage(MyDir & "\S.png")
 
 								g.DrawImage(u, New Rectangle(New Point(0, 0), img.Size), 0, 0, img.Width, img.Height, GraphicsUnit.Pixel)
-								img.Save(LocalPass, System.Drawing.Imaging.ImageFormat.Png)
+								img.Save(SysPas(LocalPass), System.Drawing.Imaging.ImageFormat.Png)
 								g.Dispose()
 								On Error GoTo 0
 

@@ -118,7 +118,7 @@ Partial Friend Class Form2
         PictureBox11.Image = Nothing
         PictureBox11.BackgroundImageLayout = ImageLayout.Zoom
         ' Image.FromFile keeps the file open while the image is in use.
-        PictureBox11.BackgroundImage = Image.FromFile("\\10.127.252.69\map\360\" & Mid(PotoURLDT(ToolTip1.Tag).URL, 1, 2) & "\" & PotoURLDT(ToolTip1.Tag).URL.Trim)
+        PictureBox11.BackgroundImage = Image.FromFile(SysPas("\\10.127.252.69\map\360\" & Mid(PotoURLDT(ToolTip1.Tag).URL, 1, 2) & "\" & PotoURLDT(ToolTip1.Tag).URL.Trim))
         PictureBox11.Visible = True
     End Sub
 

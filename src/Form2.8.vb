@@ -20,7 +20,7 @@ Partial Friend Class Form2
             HPojisyon(3) = Sizu
             HPojisyon(4) = MapSizX
             HPojisyon(5) = MapSizY
-            Panel1.BackgroundImage.Save(MyDir & "\StatMap.png", System.Drawing.Imaging.ImageFormat.Png)
+            Panel1.BackgroundImage.Save(SysPas(MyDir & "\StatMap.png"), System.Drawing.Imaging.ImageFormat.Png)
         Else
             HPojisyon(0) = 0.0#
             ' Kill throws if StatMap.png is absent, so this expects an earlier save.

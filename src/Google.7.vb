@@ -288,7 +288,7 @@ DwEx:
                             Dim g As Graphics = Graphics.FromImage(cmbMap)
                             cmbMap2 = CreateImage(WFNM + "N")
                             g.DrawImage(cmbMap2, New Rectangle(New Point(0, 0), cmbMap.Size), 0, 0, cmbMap.Width, cmbMap.Height, GraphicsUnit.Pixel)
-                            cmbMap.Save(WFNM, Imaging.ImageFormat.Png)
+                            cmbMap.Save(SysPas(WFNM), Imaging.ImageFormat.Png)
                             g.Dispose() : b0 = True
                         Else
                             b0 = False : End If
@@ -309,7 +309,7 @@ DwEx:
                                 F_Open(TMap_URL(1) & CStr(Int(MpXX) + MpXi) & "%20" & CStr(Int(MpYY) + MpYj) & "%20" & CStr(Z), "S.png")
                                 MpPic1 = CreateImage(MyDir + "\S.png")
                                 g.DrawImage(MpPic1, New Rectangle(New Point(0, 0), MpPic.Size), 0, 0, MpPic.Width, MpPic.Height, GraphicsUnit.Pixel)
-                                MpPic.Save(WFNM, Imaging.ImageFormat.Png)
+                                MpPic.Save(SysPas(WFNM), Imaging.ImageFormat.Png)
                                 g.Dispose()
                                 MpPic = CreateImage(WFNM)
                                 ' Places the tile so that the current position lands at the

@@ -253,6 +253,14 @@ L3:
     End Function
 
     ''' <summary>
+    ''' The program's backslash path as this system names it, for the file calls of System.Drawing
+    ''' (Image.FromFile, Image.Save), which MONO_IOMAP does not map.
+    ''' </summary>
+    Public Function SysPas(ByVal Pas As String) As String
+        Return Pas.Replace("\"c, IO.Path.DirectorySeparatorChar)
+    End Function
+
+    ''' <summary>
     ''' Returns Nothing and sets CGcx to True when the file is missing or unreadable as an image,
     ''' after a 50 ms wait except in mode 29.
     ''' </summary>

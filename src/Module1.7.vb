@@ -383,7 +383,7 @@ Partial Module Module1
                             Form2.Panel1.BackgroundImage = Nothing
                             Dim bmp As New Bitmap(Form2.Panel1.Width, Form2.Panel1.Height)
                             Dim g As Graphics = Drawing.Graphics.FromImage(bmp)
-                            Dim im As Image = Bitmap.FromFile(MyDir & "\GhDt.gif")
+                            Dim im As Image = Bitmap.FromFile(SysPas(MyDir & "\GhDt.gif"))
 
                             ' The second image is drawn at its own size and shifted up 80 px.
                             g.DrawImage(im, 0, -80, im.Width, im.Height)
@@ -396,7 +396,7 @@ Partial Module Module1
                             Form2.Panel1.BackgroundImageLayout = ImageLayout.None
                         Else
                             Form2.Panel1.BackgroundImageLayout = ImageLayout.None
-                            Form2.Panel1.BackgroundImage = Bitmap.FromFile(MyDir & "\GhDt.gif")
+                            Form2.Panel1.BackgroundImage = Bitmap.FromFile(SysPas(MyDir & "\GhDt.gif"))
 
                         End If
 

@@ -415,7 +415,7 @@ L0:
                     My.Forms.Form2.Panel1.BackgroundImage = Nothing
                     Dim bmp As New Bitmap(My.Forms.Form2.Panel1.Width, My.Forms.Form2.Panel1.Height)
                     Dim gr As Graphics = Graphics.FromImage(bmp)
-                    Dim img As Image = Image.FromFile(MyDir & "\GhDt.gif")
+                    Dim img As Image = Image.FromFile(SysPas(MyDir & "\GhDt.gif"))
                     ' The refetched image is 160 px taller (scaled with it), and its top 80 px are
                     ' drawn above the panel.
                     gr.DrawImage(img, 0, -80, img.Width, img.Height)
@@ -427,7 +427,7 @@ L0:
                     My.Forms.Form2.Panel1.BackgroundImageLayout = ImageLayout.None
                 Else
                     My.Forms.Form2.Panel1.BackgroundImageLayout = ImageLayout.None
-                    My.Forms.Form2.Panel1.BackgroundImage = Image.FromFile(MyDir & "\GhDt.gif")
+                    My.Forms.Form2.Panel1.BackgroundImage = Image.FromFile(SysPas(MyDir & "\GhDt.gif"))
                 End If
                 Kill(MyDir & "\GhDt.gif")
             End If

@@ -150,7 +150,7 @@ Jmp1:
             ' tiles share one temporary file, so each is loaded before the next download
             ' overwrites it.
             On Error Resume Next
-            Image2(M) = System.Drawing.Bitmap.FromFile(MyDir & "\GhDt.gif")
+            Image2(M) = System.Drawing.Bitmap.FromFile(SysPas(MyDir & "\GhDt.gif"))
             Kill(MyDir & "\GhDt.gif")
         Next
 
@@ -347,7 +347,7 @@ Jmp1:
 
                 Form2.Inet_BFil(Mapfan, MyDir & "\GhDt.gif")
                 On Error GoTo H1
-                Image2(i) = System.Drawing.Bitmap.FromFile(MyDir & "\GhDt.gif")
+                Image2(i) = System.Drawing.Bitmap.FromFile(SysPas(MyDir & "\GhDt.gif"))
                 Kill(MyDir & "\GhDt.gif")
             Next i
 
@@ -477,9 +477,9 @@ Jgif2:
                     Form2.Panel1.BackgroundImageLayout = ImageLayout.None
 
                     If PNGchk = 1 Then
-                        Form2.Panel1.BackgroundImage = System.Drawing.Bitmap.FromFile(SVDir & Myhw & ".PNG")
+                        Form2.Panel1.BackgroundImage = System.Drawing.Bitmap.FromFile(SysPas(SVDir & Myhw & ".PNG"))
                     Else
-                        Form2.Panel1.BackgroundImage = System.Drawing.Bitmap.FromFile(SVDir & Myhw & ".jpg")
+                        Form2.Panel1.BackgroundImage = System.Drawing.Bitmap.FromFile(SysPas(SVDir & Myhw & ".jpg"))
 
                     End If
                     Form2.Panel1.BackgroundImageLayout = ImageLayout.None

@@ -43,6 +43,27 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub HomePositionKeepsItsMapImageInTheDataFolderUntilCleared()
+        StartProgram()
+        OnUi(Sub()
+                 Dim saved() As Single = CType(HPojisyon.Clone(), Single())
+                 Dim png As String = Path.Combine(DataDir, "StatMap.png"), pas As String = Path.Combine(DataDir, "pasdt.txt")
+                 Form2.Panel1.BackgroundImage = New Bitmap(8, 8)
+                 Try
+                     Form2.HPoji_Click(Form2.HPoji(0), EventArgs.Empty)
+                     Assert.True(File.Exists(png))
+                     Assert.StartsWith("1 ", Trim(File.ReadAllLines(pas)(18)))
+                     Form2.HPoji_Click(Form2.HPoji(1), EventArgs.Empty)
+                     Assert.False(File.Exists(png))
+                     Assert.StartsWith("0 ", Trim(File.ReadAllLines(pas)(18)))
+                 Finally
+                     Form2.Panel1.BackgroundImage = Nothing
+                     Array.Copy(saved, HPojisyon, 6)
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PlaneRectangularZone12RoundTrip()
         ' Zone 12's origin is 44N 142.25E: X/Y are metres north/east of it.
         Dim E As Double = 142.25, N As Double = 44.0
