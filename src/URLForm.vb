@@ -51,5 +51,40 @@ Friend Class URLForm
 		Check3.CheckState = HiChk
 		Text5.Text = HiPas
 		Combo2.SelectedIndex = Siten
+		Opened.Clear()
+		Keep(Me)
+	End Sub
+
+	''' <summary>What the fields showed when the dialog opened, for キャンセル to put back.</summary>
+	Private Opened As New Collections.Generic.Dictionary(Of Control, Object)
+
+	''' <summary>Notes the text or check of each field inside p.</summary>
+	Private Sub Keep(ByVal p As Control)
+		For Each c As Control In p.Controls
+			If TypeOf c Is CheckBox Then
+				Opened(c) = CType(c, CheckBox).CheckState
+			ElseIf TypeOf c Is RadioButton Then
+				Opened(c) = CType(c, RadioButton).Checked
+			ElseIf TypeOf c Is TextBox Or TypeOf c Is ComboBox Then
+				Opened(c) = c.Text
+			End If
+			Keep(c)
+		Next
+	End Sub
+
+	''' <summary>
+	''' キャンセル keeps the settings in force, so the fields show them again: what was typed is
+	''' dropped and a later OK does not save it.
+	''' </summary>
+	Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
+		For Each f As Collections.Generic.KeyValuePair(Of Control, Object) In Opened
+			If TypeOf f.Key Is CheckBox Then
+				CType(f.Key, CheckBox).CheckState = f.Value
+			ElseIf TypeOf f.Key Is RadioButton Then
+				CType(f.Key, RadioButton).Checked = f.Value
+			Else
+				f.Key.Text = f.Value
+			End If
+		Next
 	End Sub
 End Class

@@ -1,6 +1,32 @@
 Public Class StartTests
 
     <Fact>
+    Public Sub SettingsDialogKeepsTheSettingsOnCancel()
+        StartProgram()
+        OnUi(Sub()
+                 Dim f As URLForm = AlreZo.My.MyProject.Forms.URLForm
+                 ' Opens the dialog from Form2 (設定) and, once it shows, does what the user does.
+                 Dim use As Action(Of Action) = Sub(act)
+                                                    Dim h As EventHandler = Nothing
+                                                    h = Sub()
+                                                            RemoveHandler f.VisibleChanged, h
+                                                            f.BeginInvoke(act)
+                                                        End Sub
+                                                    AddHandler f.VisibleChanged, h
+                                                    Form2.FSet_Click(Form2.FSet, EventArgs.Empty)
+                                                End Sub
+                 Dim hosyu As String = HosyuDir
+                 use(Sub()
+                         f.Text7.Text = DataDir & "/typed"
+                         f.Command2.PerformClick()
+                     End Sub)
+                 Assert.Equal(hosyu, f.Text7.Text)
+                 use(Sub() f.Command1.PerformClick())
+                 Assert.Equal(hosyu, HosyuDir)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StartReadsSettingsAndLoadsTheDefaultBranch()
         StartProgram()
         OnUi(Sub()
@@ -65,17 +91,20 @@ Public Class StartTests
 
     <Fact>
     Public Sub PlaneRectangularZone12RoundTrip()
-        ' Zone 12's origin is 44N 142.25E: X/Y are metres north/east of it.
-        Dim E As Double = 142.25, N As Double = 44.0
-        Assert.Equal(0, 平面直角座標変換.X座標(12, E, N, 0), 1)
-        Assert.Equal(0, 平面直角座標変換.Y座標(12, E, N, 0), 1)
-        E = 141.35 : N = 43.06
-        Dim X As Double = 平面直角座標変換.X座標(12, E, N, 0)
-        Dim Y As Double = 平面直角座標変換.Y座標(12, E, N, 0)
-        Assert.InRange(X, -105000, -103000)
-        Assert.InRange(Y, -74000, -72000)
-        Assert.Equal(N, 平面直角座標変換.φ(12, X, Y, 0), 5)
-        Assert.Equal(E, 平面直角座標変換.λ(12, X, Y, 0), 5)
+        ' On the UI thread: the program's drawing there uses the same conversion state.
+        OnUi(Sub()
+                 ' Zone 12's origin is 44N 142.25E: X/Y are metres north/east of it.
+                 Dim E As Double = 142.25, N As Double = 44.0
+                 Assert.Equal(0, 平面直角座標変換.X座標(12, E, N, 0), 1)
+                 Assert.Equal(0, 平面直角座標変換.Y座標(12, E, N, 0), 1)
+                 E = 141.35 : N = 43.06
+                 Dim X As Double = 平面直角座標変換.X座標(12, E, N, 0)
+                 Dim Y As Double = 平面直角座標変換.Y座標(12, E, N, 0)
+                 Assert.InRange(X, -105000, -103000)
+                 Assert.InRange(Y, -74000, -72000)
+                 Assert.Equal(N, 平面直角座標変換.φ(12, X, Y, 0), 5)
+                 Assert.Equal(E, 平面直角座標変換.λ(12, X, Y, 0), 5)
+             End Sub)
     End Sub
 
     <Fact>
