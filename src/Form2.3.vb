@@ -253,8 +253,8 @@ n503:
 
 			'(※)09/02/06
 			For n = 0 To HiDtn
-				' Spans with KaiYRY = -1 are never changed.
-				If KaiYRY(n) = -1 Then GoTo n103
+				' Spans with siz = -1 (never drawn, as in HiKouPr) are never changed.
+				If siz(n) = -1 Then GoTo n103
 				'電柱座標判定
 				j = 0
 				If XYmin(0, 0) <= Dnxy(0 + (j * 2) + (4 * n)) + 142 And XYMax(0, 0) >= Dnxy(0 + (j * 2) + (4 * n)) + 142 And XYmin(0, 1) <= Dnxy(1 + (j * 2) + (4 * n)) + 42 And XYMax(0, 1) >= Dnxy(1 + (j * 2) + (4 * n)) + 42 Then

@@ -206,4 +206,36 @@ Public Class OutageTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub OutageRangeSendsPowerToTheSpansInside()
+        StartProgram()
+        OnUi(Sub()
+                 Dim press As Action(Of Control) = Sub(b) GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, New Object() {EventArgs.Empty})
+                 Dim hih As Boolean = Form2.Hih.Checked, fuka As Boolean = Form2.Fuka.Checked
+                 If Not hih Then Form2.Hih_Click(Form2.Hih, EventArgs.Empty)
+                 ' The two spans drawn at zoom 8, the first one open (flag &H8).
+                 Form2.Picture1.Image = Nothing
+                 Sizu = 8 : MapSiz = 8 : JyX = 141.345 : JyY = 43.065 : DNoJp = 2
+                 Form2.Command1_Click(Form2.Command1, EventArgs.Empty)
+                 DNoJp = 0
+                 Housiki(0) = Housiki(0) Or &H8
+                 ' 停電範囲指定, a range round both spans searched (検索), then 範囲内送電.
+                 Form2.Kisuu2_Click(Form2.Kisuu2, EventArgs.Empty)
+                 Dim c(,) As Double = {{141.339, 141.351, 141.351, 141.339}, {43.059, 43.059, 43.071, 43.071}}
+                 For i As Integer = 0 To 3
+                     KisuuXY(0, i) = c(0, i) : KisuuXY(1, i) = c(1, i)
+                 Next
+                 KisuuLinN = 3
+                 press(Form2.Command8(1))
+                 press(Form2.Command13(0))
+                 Assert.Equal(1, Housiki(0))
+                 Form2.Kisuu2_Click(Form2.Kisuu2, EventArgs.Empty)
+                 If Not hih Then Form2.Hih_Click(Form2.Hih, EventArgs.Empty)
+                 If Not fuka Then Form2.Fuka_Click(Form2.Fuka, EventArgs.Empty)
+                 Sizu = 0 : MapSiz = 0 : JyX = 141.35 : JyY = 43.06 : DNoJp = 2
+                 Form2.Command1_Click(Form2.Command1, EventArgs.Empty)
+                 DNoJp = 0
+             End Sub)
+    End Sub
+
 End Class
