@@ -68,6 +68,8 @@ Friend Module TestData
     ''' pasdt.txt and opens Form2.</summary>
     Public Sub StartProgram()
         If started Then Return
+        ' Mono's file dialogs first open on the desktop folder and stop on a message box where it is missing.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         DataDir = NewDataFolder()
         OnUi(Sub()
                  CommandL = "1 " & DataDir
