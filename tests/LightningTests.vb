@@ -343,11 +343,11 @@ Public Class LightningTests
                  LoadLatest(WriteUALF("cloud.UALF", Strike(t0 - 60, n, e, 20, 1)))
                  Assert.Equal(QB(12), Shown(Sub() Form2.C_Rai_Click(Form2.C_Rai, New EventArgs()), Function() StrikeColor(n, e)))
                  Form2.C_Rai_Click(Form2.C_Rai, New EventArgs())
-                 ' 接地: an earthing letter (Ａ, R1 > 0: red) 50 px left of the centre.
+                 ' 接地: an earthing letter (Ａ, R1 > 0: QBColor(12), red, smoothed at its edges) 50 px left of the centre.
                  WriteDat(DataDir, "EDtF.dat", New Single() {CSng(XE - 50 * Xpc - 142), CSng(YN - 42)}, New Byte() {1, 0, 0}, New Short() {50, 10})
                  Dim x As Integer = MapSizX / 2 - 50, y As Integer = MapSizY / 2
                  Assert.True(Shown(Sub() Form2.Earth_Click(Form2.Earth, EventArgs.Empty),
-                                   Function() Enumerable.Range(0, 400).Any(Function(k) CType(Form2.Picture1.Image, Bitmap).GetPixel(x + k Mod 20, y + k \ 20).ToArgb() = QB(12))))
+                                   Function() Enumerable.Range(0, 400).Any(Function(k) CType(Form2.Picture1.Image, Bitmap).GetPixel(x + k Mod 20, y + k \ 20).R - CType(Form2.Picture1.Image, Bitmap).GetPixel(x + k Mod 20, y + k \ 20).G > 100)))
                  Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
              End Sub)
     End Sub

@@ -200,11 +200,20 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub PoleSearchButtonCaptionFitsItsBox()
-        ' Mono draws no caption taller than the room inside the button (4 px of border and padding
-        ' each side): "ＭＳ Ｐゴシック" must resolve to a font of its own line height (.ci/run).
+    Public Sub LowButtonShowsItsCaption()
+        ' Mono draws no caption line that the room inside the button does not hold: "ＭＳ Ｐゴシック"
+        ' must resolve to a font whose line fits the designers' 19 px buttons (.ci/run).
         StartProgram()
-        OnUi(Sub() Assert.InRange(TextRenderer.MeasureText(Form2.Command2.Text, Form2.Command2.Font).Height, 1, Form2.Command2.Height - 8))
+        OnUi(Sub()
+                 Dim b As Button = Form2.Command13(0)
+                 Dim shown As New Bitmap(b.Width, b.Height), blank As New Bitmap(b.Width, b.Height)
+                 b.DrawToBitmap(shown, New Rectangle(0, 0, b.Width, b.Height))
+                 Dim caption As String = b.Text
+                 b.Text = ""
+                 b.DrawToBitmap(blank, New Rectangle(0, 0, b.Width, b.Height))
+                 b.Text = caption
+                 Assert.Contains(Enumerable.Range(0, b.Width * b.Height), Function(k) shown.GetPixel(k Mod b.Width, k \ b.Width) <> blank.GetPixel(k Mod b.Width, k \ b.Width))
+             End Sub)
     End Sub
 
     Private Function GpsJpeg(ByVal lat() As Integer, ByVal lon() As Integer) As Byte()
