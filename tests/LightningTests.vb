@@ -37,25 +37,6 @@ Public Class LightningTests
         Form2.NGR_Click(Form2.NGR, New EventArgs())
     End Sub
 
-    ''' <summary>Answers the next file dialog with name: typed into the file name box, then Open/Save pressed.</summary>
-    Private Shared Sub AnswerFileDialog(ByVal name As String)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim formType As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
-                               For Each f As Form In Application.OpenForms
-                                   If f.GetType() Is formType Then
-                                       t.Stop()
-                                       Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                                       Dim dlg As Object = formType.GetField("owner", flags).GetValue(f)
-                                       CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = name
-                                       CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
     Private Shared Function NewName(ByVal ext As String) As String
         Return Path.Combine(DataDir, Guid.NewGuid().ToString("N") & ext)
     End Function

@@ -54,7 +54,7 @@ Public Class OverlayTests
                  Try
                      Form2.地番図取り込みToolStripMenuItem.PerformClick()
                      Assert.True(Form2.Frame16.Visible)
-                     PickInNextFileDialog(file)
+                     AnswerFileDialog(file)
                      Form2.Button23.PerformClick()
                      Assert.NotNull(Form2.Picture9.Image)
                      Assert.Equal("-104300", Form2.TextBox13.Text)

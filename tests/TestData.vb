@@ -111,19 +111,20 @@ Friend Module TestData
         Return d
     End Function
 
-    ''' <summary>Answers the next file dialog (Mono's own form) with file, as a user types it and presses Open.</summary>
-    Public Sub PickInNextFileDialog(ByVal file As String)
-        Dim t As New Timer With {.Interval = 300}
+    ''' <summary>Answers the next file dialog with name: typed into the file name box, then Open/Save pressed.</summary>
+    Public Sub AnswerFileDialog(ByVal name As String)
+        Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
-                               t.Stop()
-                               For Each dlg As Form In New System.Collections.ArrayList(Application.OpenForms)
-                                   If Not dlg.Modal Then Continue For
-                                   For Each c As Control In dlg.Controls
-                                       If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = file
-                                   Next
-                                   For Each c As Control In dlg.Controls
-                                       If TypeOf c Is Button AndAlso c.Text = "Open" Then CType(c, Button).PerformClick()
-                                   Next
+                               Dim formType As Type = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
+                               For Each f As Form In Application.OpenForms
+                                   If f.GetType() Is formType Then
+                                       t.Stop()
+                                       Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                       Dim dlg As Object = formType.GetField("owner", flags).GetValue(f)
+                                       CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = name
+                                       CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+                                       Exit For
+                                   End If
                                Next
                            End Sub
         t.Start()

@@ -303,7 +303,7 @@ Public Class ToolsTests
         End Using
         OnUi(Sub()
                  Form2.地番図取り込みToolStripMenuItem.PerformClick()
-                 PickInNextFileDialog(file)
+                 AnswerFileDialog(file)
                  Press(Form2.Button14)
                  Form2.TextBox11.Text = "12" : Form2.TextBox10.Text = "-104000" : Form2.TextBox9.Text = "-72700"
                  Form2.TextBox13.Text = "-104300" : Form2.TextBox12.Text = "-73100"
