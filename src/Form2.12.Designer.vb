@@ -216,6 +216,7 @@ Partial Class Form2
         Me.Frame2.TabIndex = 10
         Me.Picture2_1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Picture2_1.BackColor = System.Drawing.Color.Gainsboro
+        Me.Picture2_1.Image = CType(New System.ComponentModel.ComponentResourceManager(GetType(Form2)).GetObject("Picture2_1.Image"), System.Drawing.Image)
         Me.Picture2_1.Location = New System.Drawing.Point(2365, 432)
         Me.Picture2_1.Name = "Picture2_1"
         Me.Picture2_1.Size = New System.Drawing.Size(64, 123)

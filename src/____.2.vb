@@ -154,7 +154,7 @@ Module 座標補正
         ' With an empty table, 0 is returned and the caller's Zy and Zn are left untouched.
         If ZTn = 0 Then Exit Function
         '最初の配列ポインタを含んでいる箇所を検索する
-        c = ZTn / 2 : Zn = 0 : Zy = 0
+        c = Math.Max(ZTn / 2, 1) : Zn = 0 : Zy = 0
         Do
             If XY(ZS(z + c) * 2) = X Then
                 If XY(ZS(z + c) * 2 + 1) = Y Then
@@ -237,7 +237,7 @@ Sarch:
         Dim z As Integer, e As Integer, c As Integer
         If ZTn = 0 Then Exit Function
         '最初の配列ポインタを含んでいる箇所を検索する
-        c = ZTn / 2 : Zn = 0 : Zy = 0
+        c = Math.Max(ZTn / 2, 1) : Zn = 0 : Zy = 0
         Do
             If Math.Abs(XY(ZS(z + c) * 2) - X) < 0.0000125 Then
                 If Math.Abs(XY(ZS(z + c) * 2 + 1) - Y) < 0.0000125 Then
