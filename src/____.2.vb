@@ -278,7 +278,7 @@ Sarch:
             If c = 1 Then Exit Do
             c = c \ 2 : e = e + 1
         Loop
-        For z = z + 1 To z + e
+        For z = z To z + e
             If Math.Abs(XY(ZS(z) * 2) - X) < 0.0000125 And Math.Abs(XY(ZS(z) * 2 + 1) - Y) < 0.0000125 Then
                 Zn = ZS(z)
                 ZuXYZn_N = XYZ(ZS(z) * 2) / 800000

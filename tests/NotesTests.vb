@@ -201,6 +201,26 @@ Public Class NotesTests
     End Sub
 
     <Fact>
+    Public Sub ColouredLegendIsCopiedAndEmbedded()
+        StartProgram()
+        Dim png As String = Path.Combine(DataDir, "coloured.png")
+        OnUi(Sub()
+                 ' The coloured legend Picture2_1 shown (色分けあり, the start's choice).
+                 Form2.Panel1.BackgroundImage = New Bitmap(CInt(MapSizX), CInt(MapSizY))
+                 Form2.Picture3.Visible = False : Form2.Picture2_0.Visible = False : Form2.Picture2_1.Visible = True
+                 Form2.ECopy_Click(Form2.ECopy, EventArgs.Empty)
+             End Sub)
+        Try
+            Answered(png, "Yes", Sub() Form2.PSave_Click(Form2.PSave(1), EventArgs.Empty))
+        Finally
+            OnUi(Sub() Form2.Panel1.BackgroundImage = Nothing)
+        End Try
+        Using img As New Bitmap(png)
+            OnUi(Sub() Assert.Equal(CType(Form2.Picture2_1.Image, Bitmap).GetPixel(30, 60).ToArgb(), img.GetPixel(img.Width - 34, img.Height - 63).ToArgb()))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MaintenancePointsAreReadAndDrawn()
         StartProgram()
         Dim dat As String = Path.Combine(DataDir, "points.dat")

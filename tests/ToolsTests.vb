@@ -270,6 +270,24 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub TwoEntryPoleCorrectionTableIsSearched()
+        StartProgram()
+        OnUi(Sub()
+                 ' Entry 0 and pole A (141.35, 43.064) shifted: ZTn = 1.
+                 WriteDat(DataDir, "DNoZure.dat", 1I, New Single() {0, 0, -0.65, 1.064}, New Short() {0, 0, 400, -600}, New Short(1) {}, New Short(3) {})
+                 座標補正.ZTn = 0 : 座標補正.ZureLood()
+                 Dim Zy As Single, Zn As Integer
+                 Assert.Equal(400 / 800000, 座標補正.ZuXYZn(-0.65F, 1.064F, Zy, Zn), 6)
+                 Assert.Equal(-600 / 1200000, Zy, 6)
+                 Assert.Equal(0, 座標補正.ZuXYZn(-0.652F, 1.064F, Zy, Zn))
+                 ' The pole-number search's lookup.
+                 Assert.Equal(400 / 800000, 座標補正.ZuXYZn_N(-0.65F, 1.064F, Zy, Zn), 6)
+                 Assert.Equal(1, Zn)
+                 Poles()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PolesOfOwnerCodeMinusOneReadOutAndCounted()
         StartProgram()
         OnUi(Sub()
