@@ -2,6 +2,7 @@ Partial Class Form2
     Inherits System.Windows.Forms.Form
 #Region "Windows フォーム デザイナで生成されたコード "
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart5()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form2))
         Me.Frame8.Controls.Add(_Command6_1)
         Me.Frame8.Controls.Add(Text7)
         Me.Frame8.Controls.Add(_Command13_1)
@@ -216,7 +217,7 @@ Partial Class Form2
         Me.Frame2.TabIndex = 10
         Me.Picture2_1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Picture2_1.BackColor = System.Drawing.Color.Gainsboro
-        Me.Picture2_1.Image = CType(New System.ComponentModel.ComponentResourceManager(GetType(Form2)).GetObject("Picture2_1.Image"), System.Drawing.Image)
+        Me.Picture2_1.Image = CType(resources.GetObject("Picture2_1.Image"), System.Drawing.Image)
         Me.Picture2_1.Location = New System.Drawing.Point(2365, 432)
         Me.Picture2_1.Name = "Picture2_1"
         Me.Picture2_1.Size = New System.Drawing.Size(64, 123)
@@ -224,7 +225,7 @@ Partial Class Form2
         Me.Picture2_1.TabStop = False
         Me.Picture2_0.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Picture2_0.BackColor = System.Drawing.Color.Gainsboro
-        Me.Picture2_0.Image = CType(New System.ComponentModel.ComponentResourceManager(GetType(Form2)).GetObject("Picture2_0.Image"), System.Drawing.Image)
+        Me.Picture2_0.Image = CType(resources.GetObject("Picture2_0.Image"), System.Drawing.Image)
         Me.Picture2_0.Location = New System.Drawing.Point(2150, 648)
         Me.Picture2_0.Name = "Picture2_0"
         Me.Picture2_0.Size = New System.Drawing.Size(62, 123)

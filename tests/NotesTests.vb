@@ -176,48 +176,35 @@ Public Class NotesTests
     End Sub
 
     <Fact>
-    Public Sub SavedPngEmbedsTheSideLegend()
+    Public Sub CopyAndSavedPngEmbedTheSideLegends()
         StartProgram()
-        Dim png As String = Path.Combine(DataDir, "legend.png")
         Dim shown() As Boolean = Nothing
         OnUi(Sub()
-                 ' The side legend Picture2_0 shown, as without the symbol legend.
                  Form2.Panel1.BackgroundImage = New Bitmap(CInt(MapSizX), CInt(MapSizY))
                  shown = New Boolean() {Form2.Picture3.Visible, Form2.Picture2_0.Visible, Form2.Picture2_1.Visible}
-                 Form2.Picture3.Visible = False : Form2.Picture2_0.Visible = True : Form2.Picture2_1.Visible = False
              End Sub)
         Try
-            ' 凡例を埋め込みますか？ → はい: the legend goes into the image's lower right.
-            Answered(png, "Yes", Sub() Form2.PSave_Click(Form2.PSave(1), EventArgs.Empty))
+            ' Without the symbol legend: the side legend Picture2_0, then Picture2_1 (色分けあり, the start's choice).
+            For i As Integer = 0 To 1
+                Dim coloured As Boolean = (i = 1), legend As PictureBox = Nothing
+                Dim png As String = Path.Combine(DataDir, "legend" & i & ".png")
+                OnUi(Sub()
+                         Form2.Picture3.Visible = False : Form2.Picture2_0.Visible = Not coloured : Form2.Picture2_1.Visible = coloured
+                         legend = If(coloured, Form2.Picture2_1, Form2.Picture2_0)
+                         Form2.ECopy_Click(Form2.ECopy, EventArgs.Empty)
+                     End Sub)
+                ' 凡例を埋め込みますか？ → はい: the legend goes into the image's lower right.
+                Answered(png, "Yes", Sub() Form2.PSave_Click(Form2.PSave(1), EventArgs.Empty))
+                Using img As New Bitmap(png)
+                    OnUi(Sub() Assert.Equal(CType(legend.Image, Bitmap).GetPixel(30, 60).ToArgb(), img.GetPixel(img.Width - legend.Width + 30, img.Height - legend.Height + 60).ToArgb()))
+                End Using
+            Next
         Finally
             OnUi(Sub()
                      Form2.Picture3.Visible = shown(0) : Form2.Picture2_0.Visible = shown(1) : Form2.Picture2_1.Visible = shown(2)
                      Form2.Panel1.BackgroundImage = Nothing
                  End Sub)
         End Try
-        Using img As New Bitmap(png)
-            OnUi(Sub() Assert.Equal(CType(Form2.Picture2_0.Image, Bitmap).GetPixel(30, 60).ToArgb(), img.GetPixel(img.Width - 32, img.Height - 63).ToArgb()))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ColouredLegendIsCopiedAndEmbedded()
-        StartProgram()
-        Dim png As String = Path.Combine(DataDir, "coloured.png")
-        OnUi(Sub()
-                 ' The coloured legend Picture2_1 shown (色分けあり, the start's choice).
-                 Form2.Panel1.BackgroundImage = New Bitmap(CInt(MapSizX), CInt(MapSizY))
-                 Form2.Picture3.Visible = False : Form2.Picture2_0.Visible = False : Form2.Picture2_1.Visible = True
-                 Form2.ECopy_Click(Form2.ECopy, EventArgs.Empty)
-             End Sub)
-        Try
-            Answered(png, "Yes", Sub() Form2.PSave_Click(Form2.PSave(1), EventArgs.Empty))
-        Finally
-            OnUi(Sub() Form2.Panel1.BackgroundImage = Nothing)
-        End Try
-        Using img As New Bitmap(png)
-            OnUi(Sub() Assert.Equal(CType(Form2.Picture2_1.Image, Bitmap).GetPixel(30, 60).ToArgb(), img.GetPixel(img.Width - 34, img.Height - 63).ToArgb()))
-        End Using
     End Sub
 
     <Fact>
