@@ -100,17 +100,17 @@ Module Amagumo
                     If Form2._G3D_99.Checked Then
                         ' Only zooms 8 to 18 are requested; other zooms draw nothing.
                         If Z <= 18 And Z >= 8 Then
-                            Dim yY As Integer = exchangeYahooY(Y, Z)
+                            Dim yY As Integer = exchangeYahooY(Int(Ypos) + Y, Z)
                             ' The service's zoom numbering is one above Z.
                             Dim GZ As Integer = Z + 1
-                            Dim P2 As String = path & X.ToString & "&y=" & yY.ToString & "&z=" & GZ.ToString & "&date=201710311530"
+                            Dim P2 As String = path & CLng(Int(Xpos) + X).ToString & "&y=" & yY.ToString & "&z=" & GZ.ToString & "&date=201710311530"
 
                             Try
                                 ' Any download or decode failure skips only that tile and leaves
                                 ' the map underneath showing.
                                 Using stream As System.IO.Stream = wc.OpenRead(P2)
-                                    Dim P As Image = Image.FromStream(stream)
-                                    Dim ia As New System.Drawing.Imaging.ImageAttributes()
+                                    Using P As Image = Image.FromStream(stream)
+                                    Using ia As New System.Drawing.Imaging.ImageAttributes()
                                     Dim cm As New System.Drawing.Imaging.ColorMatrix()
                                     cm.Matrix00 = 1
                                     cm.Matrix11 = 1
@@ -124,6 +124,8 @@ Module Amagumo
                                     ' centre's fraction. For example, MapSizX 800, X 1 and DX 0.25
                                     ' put the left edge at 400 + 256 - 64 = 592.
                                     G2.DrawImage(P, New Rectangle(New Point((MapSizX / 2) + (X * 256) - (DX * 256), (MapSizY / 2) + (Y * 256) - DY * 256), P.Size), 0, 0, P.Width, P.Height, GraphicsUnit.Pixel, ia)
+                                    End Using
+                                    End Using
                                 End Using
                             Catch ex As Exception
 
@@ -135,6 +137,7 @@ Module Amagumo
                 Google.cx(0) += 1
             Next
         Next
+        wc.Dispose()
         Form2.Picture1.BackgroundImage = Nothing
         Form2.Picture4.Image = Nothing
         ' The range recorded here is what the skip test compares against on the next call.
