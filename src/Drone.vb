@@ -31,16 +31,16 @@ Module Drone
         Dim Pt() As Point
         Dim Mj_X, Mj_Y As Long
         If KuTDn = 0 Then KuDtLood()
-        uYN = XE + MapSizX / 2 * Xpc
-        uXn = XE - MapSizX / 2 * Xpc
-        uXE = YN + MapSizY / 2 * Ypc
-        uYs = YN - MapSizY / 2 * Ypc
         Mj_X = Int(lX(MxE, MapSiz + 7))
         Mj_Y = Int(lY(MyN, MapSiz + 7))
         ' The size of one pixel is one tile's extent divided by its 256 pixels. For example, tile
         ' edges 0.01 apart give 0.01 / 256, about 3.9E-5 per pixel.
         Ypc = (MapY(Mj_Y, MapSiz + 7) - MapY(Mj_Y + 1, MapSiz + 7)) / 256
         Xpc = (MapX(Mj_X + 1, MapSiz + 7) - MapX(Mj_X, MapSiz + 7)) / 256
+        uYN = XE + MapSizX / 2 * Xpc
+        uXn = XE - MapSizX / 2 * Xpc
+        uXE = YN + MapSizY / 2 * Ypc
+        uYs = YN - MapSizY / 2 * Ypc
         YMax = YN + MapSizY / 2 * Ypc
         Xmin = XE - MapSizX / 2 * Xpc
         Dim g As Graphics = Form2.AutoGraphics(Form2.Picture4)
@@ -169,6 +169,8 @@ Module Drone
                                     ' Tiles are placed relative to the view centre, shifted by the
                                     ' fraction of the centre tile.
                                     .DrawImage(Bt1, New Rectangle(New Point(MapSizX / 2 + I * 256 - P_x * 256, MapSizY / 2 + O * 256 - P_y * 256), Bt1.Size), 0, 0, Bt1.Width, Bt1.Height, GraphicsUnit.Pixel, ia)
+                                    ia.Dispose()
+                                    Bt1.Dispose()
 
                                 End If
                             End If
@@ -315,6 +317,7 @@ Module Drone
                     If System.IO.File.Exists(Ip_Dt) Then
                         Bt1 = CreateImage(Ip_Dt)
                         .DrawImage(Bt1, New Rectangle(New Point(MapSizX / 2 + I * 256 - P_x * 256, MapSizY / 2 + O * 256 - P_y * 256), Bt1.Size))
+                        Bt1.Dispose()
                     Else
                         '標高図がのっていなければ、無処理
                     End If
