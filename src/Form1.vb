@@ -19,10 +19,10 @@ Friend Class Form1
         NFN.Filter = "すべてのファイル (*.*)|*.*|UALF ファイル (*.UALF)|*.UALF"
         If NFN.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             '        二重拡張子なら
-            If InStr(NFN.FileName, ".") = 0 Then
+            If InStr(InStrRev(NFN.FileName, IO.Path.DirectorySeparatorChar) + 1, NFN.FileName, ".") = 0 Then
                 BNFN = NFN.FileName & ".UALF"
             Else
-                BNFN = Mid(NFN.FileName, 1, InStr(NFN.FileName, ".") - 1) & ".UALF"
+                BNFN = Mid(NFN.FileName, 1, InStr(InStrRev(NFN.FileName, IO.Path.DirectorySeparatorChar) + 1, NFN.FileName, ".") - 1) & ".UALF"
             End If
             FileSystem.FileOpen(25, BNFN, OpenMode.Binary)
             ' With no data (RaiN = -1) the file is still created but left empty.
@@ -113,10 +113,10 @@ Friend Class Form1
         NFN.FilterIndex = 2
         If NFN.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             '二重拡張子なら
-            If InStr(NFN.FileName, ".") = 0 Then
+            If InStr(InStrRev(NFN.FileName, IO.Path.DirectorySeparatorChar) + 1, NFN.FileName, ".") = 0 Then
                 BNFN = NFN.FileName & ".csv"
             Else
-                BNFN = Mid(NFN.FileName, 1, InStr(NFN.FileName, ".") - 1) & ".csv"
+                BNFN = Mid(NFN.FileName, 1, InStr(InStrRev(NFN.FileName, IO.Path.DirectorySeparatorChar) + 1, NFN.FileName, ".") - 1) & ".csv"
             End If
             ' With no data, no CSV file is created.
             If RaiN >= 0 Then
@@ -395,7 +395,7 @@ L0:
         Else
             URLForm.Text4.Text = "\\172.18.245.96\SelveVikMap"
         End If
-        If UCase(My.Application.Info.DirectoryPath) = "\\10.127.252.69\LLSMAP\" Then
+        If UCase(My.Application.Info.DirectoryPath) = "\\10.127.252.69\LLSMAP" Then
             URLForm.Text4.Text = "\\10.127.252.69\LLSMAP"
         End If
         URLForm.Check3.CheckState = HiChk
@@ -533,10 +533,10 @@ L0:
 	End Sub
 	
 	Public Sub URLSet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles URLSet.Click
-		URLForm.ShowDialog()
 		URLForm.Tag = 1
 		' MCont is -1 or 0, so this gives 1 (checked) or 0.
 		URLForm.Check1.CheckState = MCont * - 1
+		URLForm.ShowDialog()
 	End Sub
 
     Private Sub Check1_Click(sender As Object, e As EventArgs) Handles Check1.Click
