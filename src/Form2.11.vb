@@ -49,6 +49,7 @@ Partial Friend Class Form2
 			
             Tpen = New Pen(Drawing.Color.Orange, 2)
 			GG.DrawLine(Tpen, Line2.X1, Line2.Y1, X, Y)
+			Tpen.Dispose()
 			' Pixel to map: x = px * Xpc + XMi, y = yMa - px * Ypc. For example, X = 100, Xpc =
 			' 0.01, XMi = 140 gives 141.
 			P9_EN(0).R = Line2.X1 * Xpc + XMi
@@ -187,6 +188,7 @@ Partial Friend Class Form2
                         Ss.Dispose()
                         Picture1.BackgroundImage = Aa '背景として描画
                         Gg.Dispose()
+                        Bb.Dispose()
                         On Error GoTo 0
 					End If
 					
@@ -231,7 +233,7 @@ Partial Friend Class Form2
 								yOMI = CDbl(Loxy(1 + 4 * LoWnP(2, i))) + 42
 								Shape1_3_FillColor = System.Drawing.Color.FromArgb(160, 128, 255, 128)
 	                            Exit For
-	                        ElseIf CDbl(xOMI + (Xpc * 6)) > ((Loxy(2 + 4 * LoWnP(2, i)) + 座標補正.XYZ(LoWnP(1, i) * 2) / 800000 + 142)) And (xOMI - (Xpc * 6)) < ((Loxy(2 + 4 * LoWnP(2, i)) + 142)) AndAlso CDbl(yOMI + (Ypc * 6)) > ((Loxy(3 + 4 * LoWnP(2, i)) + 座標補正.XYZ(LoWnP(1, i) * 2 + 1) / 1200000 + 42)) And (yOMI - (Ypc * 6)) < ((Loxy(3 + 4 * LoWnP(2, i)) + 座標補正.XYZ(LoWnP(1, i) * 2 + 1) / 1200000 + 42)) Then
+	                        ElseIf CDbl(xOMI + (Xpc * 6)) > ((Loxy(2 + 4 * LoWnP(2, i)) + 座標補正.XYZ(LoWnP(1, i) * 2) / 800000 + 142)) And (xOMI - (Xpc * 6)) < ((Loxy(2 + 4 * LoWnP(2, i)) + 座標補正.XYZ(LoWnP(1, i) * 2) / 800000 + 142)) AndAlso CDbl(yOMI + (Ypc * 6)) > ((Loxy(3 + 4 * LoWnP(2, i)) + 座標補正.XYZ(LoWnP(1, i) * 2 + 1) / 1200000 + 42)) And (yOMI - (Ypc * 6)) < ((Loxy(3 + 4 * LoWnP(2, i)) + 座標補正.XYZ(LoWnP(1, i) * 2 + 1) / 1200000 + 42)) Then
 	                            xOMI = CDbl(Loxy(2 + 4 * LoWnP(2, i))) + 142
 	                            yOMI = CDbl(Loxy(3 + 4 * LoWnP(2, i))) + 42
 	                            Shape1_3_FillColor = System.Drawing.Color.FromArgb(160, 128, 255, 128)
@@ -406,7 +408,7 @@ Partial Friend Class Form2
             End If
             LabelPrint()
             If (Index = 0) Then
-                Picture4.Image.Save(SaveDialog.FileName)
+                Picture4.Image.Save(SaveDialog.FileName, Imaging.ImageFormat.Bmp)
             Else
                 'PNG画像で出力
                 Picture4.Image.Save(SaveDialog.FileName, Imaging.ImageFormat.Png)
@@ -453,6 +455,7 @@ Partial Friend Class Form2
 		If OFD.ShowDialog = System.Windows.Forms.DialogResult.OK Then
 			Me.Cursor = Cursors.WaitCursor
 			FileOpen(56, OFD.FileName, OpenMode.Input)
+			Try
 			' The first line is skipped, then every line containing ">". The first line without
 			' ">" is also read here and dropped.
 			RK = LineInput(56)
@@ -488,7 +491,10 @@ Partial Friend Class Form2
 
             Loop
 
-            FileClose(56)
+            Finally
+                FileClose(56)
+            End Try
+            If RaiN < 0 Then Me.Cursor = Cursors.Default : Exit Sub
 
             Timer1.Enabled = False
 			Picture1.Image = Nothing
