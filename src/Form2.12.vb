@@ -65,12 +65,12 @@ Partial Friend Class Form2
         Writer.Title = "雷メッシュ保存"
         Writer.Filter = "すべてのファイル (*.*)|*.*|" & "メッシュファイル (*.mes)|*.mes"
         If Writer.ShowDialog() = DialogResult.OK Then
-            If InStr(Writer.FileName, ".") = 0 Then
+            If InStr(Path.GetFileName(Writer.FileName), ".") = 0 Then
                 fnm = Writer.FileName & ".mes"
             Else
                 ' The name is cut at its first "." and .mes is added, so rai.2020.dat is saved as
                 ' rai.mes.
-                fnm = Mid(Writer.FileName, 1, InStr(Writer.FileName, ".") - 1) & ".mes"
+                fnm = Path.Combine(Path.GetDirectoryName(Writer.FileName), Mid(Path.GetFileName(Writer.FileName), 1, InStr(Path.GetFileName(Writer.FileName), ".") - 1) & ".mes")
             End If
             FileOpen(3, fnm, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
             ' Written in the same order RaiMesyuGet_Click reads it: maxima, then mesh.
@@ -277,7 +277,7 @@ Partial Friend Class Form2
             DefltPas = "\\10.127.252.69\map\" ' 172.**
         Else '全員先行対応
             If InStr(My.Application.Info.DirectoryPath, "172.") > 0 Then
-                DefltPas = "\\fileserver.example\2pub\pub\1285000_総合研究所\1650350_ネットワーク技術\配電\llsmap\停電情報"
+                DefltPas = "\\fileserver.example\2pub\pub\1285000_総合研究所\1650350_ネットワーク技術\配電\llsmap\停電情報\"
             ElseIf InStr(My.Application.Info.DirectoryPath, "\2pub\") > 0 Then
                 DefltPas = My.Application.Info.DirectoryPath & "\"
                 ' When running from the 2pub folder, a saved SoPas equal to this share is dropped,
@@ -301,6 +301,7 @@ Partial Friend Class Form2
         ' count, so count + 1 elements are read. For example, KanDtN 10 reads 11 names. TeHDt is
         ' sized early but comes last in the file.
         FileOpen(57, DefltPas & "TetouW.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
+        Try
         FileGet(57, KanDtN) '幹線の本数
         FileGet(57, TetoN) 'シート有の配電線数
         ReDim KansenMei(KanDtN)
@@ -317,7 +318,9 @@ Partial Friend Class Form2
         FileGet(57, SSDt)
         FileGet(57, SSName)
         FileGet(57, TeHDt)
-        FileClose(57)
+        Finally
+            FileClose(57)
+        End Try
 
         If CommandL = "-G" Or InStr(CommandL, "F") > 0 Then
             G_Open(0, "SoKanro.dat")
@@ -426,6 +429,8 @@ L0:
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Exit Sub
 L0:
+            FileClose(56)
+            SVRDtN = 0
             Me.Cursor = System.Windows.Forms.Cursors.Default
             n = MsgBox("SVRデータ(SVR.dat)が見つかりません。" & Chr(13) & "設定で配電線データのパスを確認してください。", , "ファイルの確認")
             Err.Clear()
