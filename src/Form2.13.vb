@@ -332,7 +332,7 @@ ErrLine:
             End If
         Next
         For I = 0 To FkDtcn
-            If Text2.Text = Strings.Left(FkFedNo(I) Mod 1000000, Len1) Then
+            If Text2.Text = Strings.Left(Format(FkFedNo(I) Mod 1000000, "000000"), Len1) Then
                 If Index = 0 Then
                     If FkKosuu(I + I) > 0 Then FkKosuu(I + I) = FkKosuu(I + I) * -1
                 ElseIf Index = 1 Then
@@ -608,6 +608,8 @@ ErrLine:
                 G.DrawLine(P2, X1, Y1, X2, Y2)
             End With
             G.Dispose()
+            P.Dispose()
+            P2.Dispose()
         End If
     End Sub
 
