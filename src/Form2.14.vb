@@ -56,7 +56,7 @@ Partial Friend Class Form2
             Lx = Px
             Ly = Py
             Call Tskc(Gr, Lx, Ly, Label5(LNo).Width, Label5(LNo).Height - 4, ColorTranslator.FromOle(QBColor(15)))
-            Call BoxStp(Gr, Lx + 1, Ly - 1, Wid, Label5(LNo).Width + 2, Label5(LNo).Height - 3, QBColor(8))
+            Call BoxStp(Gr, Lx - 1, Ly - 1, Wid, Label5(LNo).Width + 2, Label5(LNo).Height - 3, QBColor(8))
             TxCol = ColorTranslator.FromOle(QBColor(0))
             Px = Label5(LNo).Left + 1
             Py = Label5(LNo).Top + 1
@@ -224,12 +224,14 @@ NextFk:
         Dim Gr As Graphics = AutoGraphics(Picture1)
         myPen = New Pen(ColorTranslator.FromOle(Col), wid)
         Gr.DrawLine(myPen, x1, y1, x2, y2)
+        myPen.Dispose()
         Gr.Dispose()
     End Sub
     Public Sub Pic_lin(ByVal grfx As Graphics, ByVal x1 As Short, ByVal y1 As Short, ByVal wid As Integer, ByVal x2 As Short, ByVal y2 As Short, ByVal Col As Integer)
         Dim myPen As Pen
         myPen = New Pen(ColorTranslator.FromOle(Col), wid)
         grfx.DrawLine(myPen, x1, y1, x2, y2)
+        myPen.Dispose()
     End Sub
 
     Public Sub BoxStp(ByVal grfx As Graphics, ByVal x1 As Short, ByVal y1 As Short, ByVal wid As Short, ByVal x2 As Short, ByVal y2 As Short, ByVal Col As Integer)
@@ -242,17 +244,20 @@ NextFk:
         If y2 < 0 Then y1 = y1 + y2 : y2 = y2 * -1
         br.X = x1 : br.Y = y1 : br.Width = x2 : br.Height = y2
         grfx.DrawRectangle(myPen, br)
+        myPen.Dispose()
     End Sub
     Public Sub Pic1_Cir(ByVal grfx As Graphics, ByVal x1 As Short, ByVal y1 As Short, ByVal wid As Short, ByVal Sz As Short, ByVal Col As Integer)
         Dim myPen As Pen
         myPen = New Pen(ColorTranslator.FromOle(Col), wid)
         ' Sz is the radius, and the circle is centred on x1, y1.
         grfx.DrawEllipse(myPen, x1 - Sz, y1 - Sz, Sz * 2, Sz * 2)
+        myPen.Dispose()
     End Sub
     Public Sub TextOut(ByVal grfx As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal Text As String, ByVal Font As System.Drawing.Font, ByVal color As System.Drawing.Color)
         Dim brush As Brush
         brush = New SolidBrush(color)
         grfx.DrawString(Text, Font, brush, x1, y1)
+        brush.Dispose()
     End Sub
     Public Sub TextOut_H(ByVal Pic As Object, ByVal x1 As Integer, ByVal y1 As Integer, ByVal Text As String, ByVal color As System.Drawing.Color)
         Dim brush As Brush
@@ -261,6 +266,8 @@ NextFk:
         Dim Bfont As Font = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular, GraphicsUnit.Point, System.Convert.ToByte(128))
         brush = New SolidBrush(color)
         Gr.DrawString(Text, Bfont, brush, x1, y1)
+        brush.Dispose()
+        Bfont.Dispose()
         Gr.Dispose()
     End Sub
     Public Sub Polygon(ByVal grfx As Graphics, ByVal wid As Short, ByVal PCol As System.Drawing.Color, ByVal xy() As Point, ByVal BF As Boolean)
@@ -270,9 +277,11 @@ NextFk:
         If BF = False Then
             myPen = New Pen(PCol, wid)
             grfx.DrawPolygon(myPen, xy)
+            myPen.Dispose()
         Else
             mybrush = New SolidBrush(PCol)
             grfx.FillPolygon(mybrush, xy)
+            mybrush.Dispose()
         End If
     End Sub
 
@@ -286,9 +295,11 @@ NextFk:
         If BF = False Then
             myPen = New Pen(PCol, wid)
             Gr.DrawEllipse(myPen, xy(0), xy(1), xy(2), xy(3))
+            myPen.Dispose()
         Else
             mybrush = New SolidBrush(PCol)
             Gr.FillEllipse(mybrush, xy(0), xy(1), xy(2), xy(3))
+            mybrush.Dispose()
         End If
         Gr.Dispose()
     End Sub
@@ -296,6 +307,7 @@ NextFk:
         Dim myPen As Pen
         myPen = New Pen(Col, wid)
         grfx.DrawLines(myPen, xy)
+        myPen.Dispose()
     End Sub
     ''' <summary>
     ''' Draws a rotated ellipse as 36 points, one every 10 degrees, then scales it vertically by
@@ -320,6 +332,7 @@ NextFk:
         Next i
         myPen2.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
         Gr.DrawPolygon(myPen2, xy)
+        myPen2.Dispose()
         Gr.Dispose()
     End Sub
     Public Sub Tskc(ByVal grfx As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal color As System.Drawing.Color)
@@ -332,6 +345,7 @@ NextFk:
         br.X = x1 : br.Y = y1 : br.Width = x2 : br.Height = y2
 
         grfx.FillRectangle(brush, br)
+        brush.Dispose()
 
     End Sub
     ''' <summary>
@@ -344,9 +358,13 @@ NextFk:
         Dim Utf8 As System.Text.Encoding = System.Text.Encoding.GetEncoding("utf-8")
         Dim MyStream As System.IO.Stream = WebRes.GetResponseStream()
         Dim Sr As New System.IO.StreamReader(MyStream, Utf8)
-        Dim AA As String = Sr.ReadToEnd()
-        Inet_Str = AA
-        Sr.Close()
+        Try
+            Dim AA As String = Sr.ReadToEnd()
+            Inet_Str = AA
+        Finally
+            Sr.Close()
+            WebRes.Close()
+        End Try
     End Function
     Public Sub Inet_BFil(ByVal URL As String, ByVal OutFile As String)
         Dim wc As New System.Net.WebClient
@@ -367,6 +385,8 @@ NextFk:
         Brush = New SolidBrush(Color.FromArgb(64, 0, 0, 255))
         br.X = Shape2.Left : br.Y = Shape2.Top : br.Width = Shape2.Width : br.Height = Shape2.Height
         Gr.DrawRectangle(myPen, br)
+        myPen.Dispose()
+        Brush.Dispose()
         Gr.Dispose()
     End Sub
     Public Sub Line2_Vew()
@@ -376,6 +396,7 @@ NextFk:
         Gr = Picture1.CreateGraphics
         myPen = New Pen(Color.Orange, 2)
         Gr.DrawLine(myPen, Line2.X1, Line2.Y1, Line2.X2, Line2.Y2)
+        myPen.Dispose()
         Gr.Dispose()
     End Sub
     Public Sub Shape1_Vew()
@@ -399,7 +420,9 @@ NextFk:
             br.X = Shape1(i).Left : br.Y = Shape1(i).Top : br.Width = Shape1(i).Width : br.Height = Shape1(i).Height
             If i = 3 Then Gr.FillEllipse(Brush, br)
             Gr.DrawEllipse(myPen(i), br)
+            myPen(i).Dispose()
         Next
+        Brush.Dispose()
         Gr.Dispose()
     End Sub
     Public Sub Shape4_Vew()
@@ -412,6 +435,7 @@ NextFk:
         ' An 8 by 8 circle centred on Shape4's top-left point.
         br.X = Shape4.Left - 4 : br.Y = Shape4.Top - 4 : br.Width = 8 : br.Height = 8
         Gr.DrawEllipse(myPen, br)
+        myPen.Dispose()
         Gr.Dispose()
     End Sub
     Public Sub Line3_Vew()
@@ -427,6 +451,7 @@ NextFk:
             If Line3(i).Visible = False Then Exit For
             Gr.DrawLine(myPen, Line3(i).X1, Line3(i).Y1, Line3(i).X2, Line3(i).Y2)
         Next
+        myPen.Dispose()
         Gr.Dispose()
     End Sub
     ''' <summary>
@@ -441,7 +466,7 @@ NextFk:
         Dim SpX, SpY As Short
         Dim i, j As Short
         Dim Ksft As Integer, oldB As Short
-        If Bai = 1 Then Exit Sub
+        If Bai = 1 Then tmpGR.Dispose() : tmpBM.Dispose() : Exit Sub
         ' Example: MapSizX 800 with Bai 2 gives SSX 400 and SX 200, centring the shrunk image.
         SSX = CShort(MapSizX / Bai) : SSY = CShort(MapSizY / Bai)
         SX = CShort((MapSizX - SSX) / 2) : SY = CShort((MapSizY - SSY) / 2)
@@ -489,6 +514,7 @@ NextFk:
         tmpGR.Dispose()
         Picture1.BackgroundImage = tmpBM                               ' 背景に設定
         Panel1.BackgroundImage = Picture1.BackgroundImage
+        LspImage.Dispose()
         On Error GoTo 0
     End Sub
     Private Sub _Epaste_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Epaste_0.Click
