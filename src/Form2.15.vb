@@ -21,7 +21,7 @@ Partial Friend Class Form2
             RData &= result
             ' Over 500 characters without a complete sentence, everything is discarded, including
             ' any partial sentence.
-            If Len(RData) > 500 Then RData = ""
+            If Len(RData) > 500 And (InStr(RData, "$") = 0 Or InStr(InStr(RData, "$") + 1, RData, vbCrLf) = 0) Then RData = ""
 
             Do
                 Data(0) = InStr(RData, "$")
@@ -54,19 +54,19 @@ Partial Friend Class Form2
                                 End If
                                 If 軌跡を表示ToolStripMenuItem.Checked Then
                                     If 秒ToolStripMenuItem.Checked Then '秒ごと
+                                        ReDim Preserve Kiseki_XY(1, Kiseki_N + 1)
+                                        Kiseki_XY(0, Kiseki_N + 1) = GPSDt(2)
+                                        Kiseki_XY(1, Kiseki_N + 1) = GPSDt(1)
                                         Kiseki_N += 1
-                                        ReDim Preserve Kiseki_XY(1, Kiseki_N)
-                                        Kiseki_XY(0, Kiseki_N) = GPSDt(2)
-                                        Kiseki_XY(1, Kiseki_N) = GPSDt(1)
                                     Else
                                         ' GPSDt(0) is hhmmss as a number, so Mod 20 tests the
                                         ' seconds. A point is stored only at :00, :20 and :40, and
                                         ' only if a fix arrives in that second.
                                         If Val(GPSDt(0)) Mod 20 = 0 Then
+                                            ReDim Preserve Kiseki_XY(1, Kiseki_N + 1)
+                                            Kiseki_XY(0, Kiseki_N + 1) = GPSDt(2)
+                                            Kiseki_XY(1, Kiseki_N + 1) = GPSDt(1)
                                             Kiseki_N += 1
-                                            ReDim Preserve Kiseki_XY(1, Kiseki_N)
-                                            Kiseki_XY(0, Kiseki_N) = GPSDt(2)
-                                            Kiseki_XY(1, Kiseki_N) = GPSDt(1)
 
                                         End If
                                     End If
@@ -235,6 +235,7 @@ P20:
             Picture1.Refresh()
             Ax.DrawLine(S_Paint, x + 10, y, x - 10, y)
             Ax.DrawLine(S_Paint, x, y - 10, x, y + 10)
+            S_Paint.Dispose()
         End If
 
         If 軌跡を表示ToolStripMenuItem.Checked And Kiseki_N > 0 Then
@@ -246,7 +247,9 @@ P20:
                 Ax.DrawLine(S_Paint, GrPt(0).X, GrPt(0).Y, GrPt(2).X, GrPt(2).Y)
                 GrPt(0) = GrPt(2)
             Next
+            S_Paint.Dispose()
         End If
+        S_Brush.Dispose()
         Ax.Dispose()
 
     End Sub
