@@ -247,6 +247,7 @@ Partial Friend Class Form2
                     On Error GoTo 0
 
                 End If
+                If KozW_No(iMapATRbuf) >= 0 Then fpicbuf.Dispose()
             Next iMapATRbuf
 
             If CheckBox7.Checked And P9_EN(0).R <> 0 Then
@@ -282,9 +283,8 @@ ERRR1:
         Dim cX, cY, b0, b1 As Double
         Dim I, KozWNbuf As Short
         Dim KZФ(1) As Double, Kλ(1) As Double
-        Dim baseBmp As New Bitmap(MapSizX, MapSizY)
-
         If Picture9.Image Is Nothing Or Picture9.Width < 100 Then Exit Sub
+        Dim baseBmp As New Bitmap(MapSizX, MapSizY)
         If CheckBox5.Checked Then
             KozWNbuf = KozWN - 1
         Else
@@ -394,7 +394,8 @@ ERRR1:
 
                     For Px = Map_Pixel(0) To Map_Pixel(1)
                         For Py = Map_Pixel(2) To Map_Pixel(3)
-                            Dim col As Color = targetblck.GetPixel(Px, Py)
+                            Dim col As Color = Color.FromArgb(255, 255, 255, 255)
+                            col = targetblck.GetPixel(Px, Py)
                             ColHex = Hex(col.ToArgb)
                             ' Hex gives "AARRGGBB", so these fields are red, green and blue. Equal
                             ' channels below 200 count as dark grey line work and are painted in
@@ -436,6 +437,7 @@ ERRR1:
                     Next Px
                     targetblck.EndAccess()
                 End If
+                If CheckBox5.Checked Then fpicbuf.Dispose()
             Next I
 
 
@@ -443,6 +445,7 @@ ERRR1:
             ' The bitmap is released before MakeTransparent and before it is assigned as the
             ' background.
             blck.EndAccess()
+            pgr2.Dispose()
 
             ' Pixels never written stay black and become transparent here. Line work set to pure
             ' black vanishes too.
