@@ -34,6 +34,7 @@ Partial Friend Class Form2
                 DNoJp = 3
                 MxE = (Jx(0) + Jx(1)) / 2
                 MyN = (Jy(0) + Jy(1)) / 2
+                Directory.CreateDirectory("c:\temp")
                 Fna = "c:\temp\" & DentyuNo(MxE, MyN) & "." & Format(Now, "yyMMdd") & ".pndt"
                 Picture9.Image.Save(Fna, System.Drawing.Imaging.ImageFormat.Png)
                 DT(0) = Val(TextBox9.Text)
@@ -213,6 +214,7 @@ Partial Friend Class Form2
             LP = New Pen(Color.Orange, 2)
             Call G.DrawLine(LP, P9xy(0), P9xy(1), P9xy(2), P9xy(3))
             G.Dispose()
+            LP.Dispose()
         End If
     End Sub
 
@@ -231,6 +233,7 @@ Partial Friend Class Form2
         If ao > 0 And Math.Abs(DateAndTime.Timer - ao) < 7 Then Debug.Print(DateAndTime.Timer - ao) : Exit Sub
 
         Fna = e.Data.GetData(DataFormats.FileDrop, False)
+        If Fna Is Nothing Then Exit Sub
         OOW = PotoURLN
         BatF = "@echo off" & vbNewLine
         For i = 0 To UBound(Fna)
@@ -278,8 +281,8 @@ Partial Friend Class Form2
             MsgBox(PotoURLN - OOW & "枚の座標付き写真を認識しました。")
             JyusouHyouji()
             Option1(9).Checked = True : DNoJp = 3
-            MxE = PotoURLDT(0).x + 142
-            MyN = PotoURLDT(0).y + 42
+            MxE = PotoURLDT(OOW).x + 142
+            MyN = PotoURLDT(OOW).y + 42
             Command1_Click(Command1, New System.EventArgs())
             DNoJp = 0
 
