@@ -148,6 +148,8 @@ Partial Friend Class Form2
                     Kjc = Kjc & k & ";"
                 End If
             Next
+            T_Suii.R = 0
+            T_Suii.I = 0
             k = -2
             For i = 0 To 31
                 If Ha(i) > 0 And i - k > 1 Then
@@ -168,7 +170,7 @@ Partial Friend Class Form2
                         Kb = SisenT(k) Mod 32
                     End If
                     Kjc = Kjc & Kb & ";"
-                    If Sis_Sh(1, i) \ 32 = 1 Then
+                    If SisenT(Sis_Sh(1, i)) \ 32 = 1 Then
                         Ha(Kb) = 10
                     Else
                         Ha(Kb) = 20
@@ -207,7 +209,7 @@ Partial Friend Class Form2
                                 Fb(Kk) = Fb(i)
                                 Fb(i) = Fb(Kb)
                                 Fb(Kb) = Fb(Kk)
-                                Fw = Fh(Fb(Kb))
+                                Fw = Fh(Fb(i))
                             End If
                         Next
                     Next
@@ -290,6 +292,7 @@ Partial Friend Class Form2
                 ' Alpha 50 keeps the 20-pixel circle see-through over the map.
                 P_brush = New SolidBrush(Color.FromArgb(50, C_Color))
                 g.FillEllipse(P_brush, Ii(0) - 10, Jj(0) - 10, 20, 20)
+                P_brush.Dispose()
                 FH_kaju(n) = FH_kaju(n) + i + 1
             End If
 
@@ -315,7 +318,7 @@ Partial Friend Class Form2
             If InStr(KansenMei(j), TextBox15.Text) > 0 Then
                 ' Dt holds each feeder's poles one after another, so D_T_ToP is the running start
                 ' index of feeder j.
-                For i = D_T_ToP To D_T_ToP + KansenSu(j)
+                For i = D_T_ToP To D_T_ToP + KansenSu(j) - 1
                     ' Accepts the typed pole number or one up to 4 above it. Example: 12 matches
                     ' the first of 12..16 in list order.
                     If Val(TextBox16.Text) = Dt(2, i) Or (Val(TextBox16.Text) < Dt(2, i) And Math.Abs(Dt(2, i) - Val(TextBox16.Text)) < 5) Then
