@@ -169,7 +169,7 @@ Partial Friend Class Form2
 			
             ' The directory path is upper-cased before the compare, so the literal must stay upper
             ' case. The first matching branch picks the server root.
-            If UCase(My.Application.Info.DirectoryPath) = "\\10.127.252.69\LLSMAP\" Then
+            If UCase(My.Application.Info.DirectoryPath) = "\\10.127.252.69\LLSMAP" Then
                 SPas = Replace(SPas, "\\172.16.35.21\停電情報", "\\10.127.252.69\停電情報")
             ElseIf InStr(SVDir, "\\fileserver.example\2pub\pub") > 0 Then
                 SPas = Replace(SPas, "\\172.16.35.21\停電情報", "\\fileserver.example\2pub\pub\1285000_総合研究所\1650350_ネットワーク技術\配電\llsmap\停電情報")
@@ -356,6 +356,9 @@ Partial Friend Class Form2
             Shape1(1).Visible = False
             Shape1(3).Visible = False
             Shape1(2).Visible = False
+            Label14(0).Visible = False
+            Label14(1).Visible = False
+            Label14(2).Visible = False
             Frame11.Visible = False
 			Picture1.Refresh()
 		End If
