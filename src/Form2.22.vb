@@ -134,7 +134,9 @@ Partial Friend Class Form2
             Picture9.Height = myBitmapHeight / W
             myImage.Dispose()
             Picture9.SizeMode = PictureBoxSizeMode.StretchImage
+            Dim oldImage As Image = Picture9.Image
             Picture9.Image = New Bitmap(Cop.FileName)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             If Pi9_V.Checked Then Picture9.Refresh()
             KozW_No(0) = -1
             CheckBox3.Checked = False
@@ -194,6 +196,7 @@ Partial Friend Class Form2
             wgr.DrawLine(p, P9xy(0), P9xy(1), P9xy(2), P9xy(3))
             Pi9_V.Checked = False
             CheckBox7.Checked = True
+            p.Dispose()
             wgr.Dispose()
         End If
     End Sub
