@@ -39,7 +39,7 @@ Partial Friend Class Form2
 							If HihCol >= 3 And HihCol <= 7 Then
 								' The feeder is zero-padded to six digits before the prefix match,
 								' so FedNo 1234 with Text2 "0012" passes; loads and transformers
-								' below compare the unpadded number.
+								' below are matched the same way.
 								If Text2.Text <> Strings.Left(Format(FedNo(HiWnP(2, i)), "000000"), j) Then GoTo n500
 							End If
 							m = 0
@@ -93,7 +93,7 @@ n500:
 				Z = Zdx(Zy, FukaHN(0, i))
 				'町界処理
 				If HihCol >= 3 And HihCol <= 7 Then
-					If Text2.Text <> Strings.Left(CStr(FkFedNo(FakDTNo(i))), j) Then GoTo n502
+					If Text2.Text <> Strings.Left(Format(FkFedNo(FukaHN(1, i)) Mod 1000000, "000000"), j) Then GoTo n502
 				End If
 				'計画地点判定**************
 				For n = 0 To KisuuMax - 1
@@ -117,7 +117,7 @@ n502:
 			For i = 0 To TrHyN
 				'町界処理
 				If HihCol >= 3 And HihCol <= 7 Then
-					If Text2.Text <> Strings.Left(CStr(TrFedNo(HiTrHN(1, i))), j) Then GoTo n503
+					If Text2.Text <> Strings.Left(Format(TrFedNo(HiTrHN(1, i)), "000000"), j) Then GoTo n503
 				End If
 				Z = Zdx(Zy, HiTrHN(0, i))
 				'計画地点判定**************
@@ -176,10 +176,10 @@ n503:
 			Next i
 		End If
 
-		' If every section is skipped s stays empty, and Clipboard.SetText throws on an empty
-		' string.
+		' If every section is skipped s stays empty; Clipboard.SetText throws on an empty
+		' string, so the clipboard is then only cleared.
 		My.Computer.Clipboard.Clear()
-		My.Computer.Clipboard.SetText(s)
+		If s <> "" Then My.Computer.Clipboard.SetText(s)
 
 	End Sub
 
@@ -316,7 +316,7 @@ n103:
 				If HihCol >= 3 And HihCol <= 7 Then
 					' The low six digits are the feeder number and higher digits survive
 					' reassignment: FkFedNo 3001234 with Text7 "5678" becomes 3005678.
-					If Text2.Text <> Strings.Left((FkFedNo(FakDTNo(n)) Mod 1000000) & "", siz2) Then GoTo n117
+					If Text2.Text <> Strings.Left(Format(FkFedNo(FakDTNo(n)) Mod 1000000, "000000"), siz2) Then GoTo n117
 				End If
 
 				If Index = 0 Then
