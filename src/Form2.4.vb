@@ -8,7 +8,7 @@ Partial Friend Class Form2
 	''' <summary>
 	''' -1 when no line end was hit.
 	''' </summary>
-	Dim ESelLoNo As Integer '抵抗値を算出したい低圧線番号
+	Dim ESelLoNo As Integer = -1 '抵抗値を算出したい低圧線番号
 	Dim EFNo(,) As Integer '極に影響を与える線ｸﾞﾙ用電力線番号
 	Dim EFN As Integer '   〃      〃      の個数
 	''' <summary>
@@ -42,6 +42,7 @@ Partial Friend Class Form2
         ' loaded for a correct value.
         If MapSiz >= 11 Then
             MsgBox("マップサイズをZ17より大きくした場合周辺の低圧線情報が不足し正しい抵抗値を計算できません" + vbNewLine + "マップサイズを縮小してから「抵抗値検索」を押してください。")
+            gqa.Dispose()
             Exit Sub
         End If
         HiLoPr()    '高低圧線クラス判別
@@ -93,7 +94,11 @@ Partial Friend Class Form2
 		Glp = 0
 		Slp = 111.11 * Math.Cos(Yn1 * 3.141593F / 180) ' 3.1415926535897932384626433832795
 		' SelEDtN = -1 means there are no candidate electrodes. Only the marker is redrawn.
-		If SelEDtN = -1 Then Exit Sub
+		If SelEDtN = -1 Then
+			far.Dispose()
+			gqa.Dispose()
+			Exit Sub
+		End If
         EFN = -1
         ReDim EFNo(4, 0)
         For Ri1 = 0 To SelEDtN
@@ -144,7 +149,7 @@ Partial Friend Class Form2
         ' Row colour cycles through QBColor 1–6, bright (+8) when us \ 8 is even. For example, us
         ' = 2 gives 2 + 1 + 8 = 11.
         uen = QBColor(us Mod 6 + 1 + (((us \ 8) + 1) Mod 2) * 8)
-        If ESelLoNo > 0 Then
+        If ESelLoNo >= 0 Then
             ' The grid row for group us is us - 2, so us = 2 writes row 0.
             DGV1.RowCount = us - 1
             DGV1(0, us - 2).Value = "グループ1"
@@ -312,6 +317,7 @@ Partial Friend Class Form2
         Picture1.Refresh()
 		Shape1_Vew()
 
+        far.Dispose()
         gqa.Dispose()
     End Sub
     Private Sub Command16_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command16.Click
