@@ -56,7 +56,7 @@ Partial Friend Class Form2
         i = Me.Width / 3 - 170
         If i > 231 Then i = 231
         If i > 40 Then
-            Me.Text = Mid(Me.Text, 1, 60) & Space(i - 50) & "by N.Norrodor"
+            Me.Text = Mid(Me.Text, 1, 60) & Space(Max(i - 50, 0)) & "by N.Norrodor"
         End If
         ' Centres the oversized Picture1 in the client area. With Picture1 2000 wide and the
         ' client 1000, Left = 7 - 993/2 ≈ -490.
@@ -106,6 +106,7 @@ Partial Friend Class Form2
         If OpenDlg.ShowDialog() = DialogResult.OK Then
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             FileOpen(1, OpenDlg.FileName, OpenMode.Input)
+            Try
             If Index = 0 Then
                 ' Index 0 starts a new list. Any other index appends to the records already
                 ' loaded.
@@ -132,7 +133,10 @@ Partial Friend Class Form2
                     RaiDt(RaiN).T = 255
                 End If
             Loop
-            FileClose(1)
+            Finally
+                FileClose(1)
+            End Try
+            If RaiN < 0 Then Me.Cursor = System.Windows.Forms.Cursors.Default : Exit Sub
             Timer1.Enabled = False
             Me.Picture1.Image = Nothing
             Me.UALF_Men.Checked = False
@@ -151,10 +155,10 @@ Partial Friend Class Form2
 
 	'UPGRADE_WARNING: イベント FSet.Click は Visual Basic .NET でもっとも頻繁に使用されるイベントにアタッチできるように、クラス モジュールに移動されました。'"ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword=6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
 	Public Sub FSet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FSet.Click
-		URLForm.ShowDialog()
 		Form1.Visible = False
 		URLForm.Tag = 2
 		URLForm.Check1.CheckState = CType(-MCont, CheckState)
+		URLForm.ShowDialog()
 	End Sub
 
     Public Sub Fuka_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Fuka.Click     '2009/07/26

@@ -7,7 +7,7 @@ Friend Class URLForm
 	''' OK puts what the dialog shows back into the module settings, which AEnd_Click and
 	''' HPoji_Click write to pasdt.txt. Form1_Load fills the controls from them (Text2 and TextBox1
 	''' are read from the controls themselves), and URLSet_Click/FSet_Click set Check1 from MCont
-	''' after the dialog closes.
+	''' before the dialog opens.
 	''' </summary>
 	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
 		Dim I As Short
