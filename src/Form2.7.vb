@@ -101,6 +101,8 @@ Partial Friend Class Form2
 			Exit Sub
 LodErr: 
 			Me.Cursor = System.Windows.Forms.Cursors.Default
+			FileClose(56)
+			ArDtN = 0
 			Num = MsgBox("その他機器データ(Sonota.dat)が見つかりません。" & Chr(13) & "設定で配電線データのパスを確認してください。", MsgBoxStyle.OKOnly, "ファイルの確認")
 			Err.Clear()
 		End If
@@ -526,6 +528,8 @@ LodErr_Renamed:
             Exit Sub
 LodErr: 
             Me.Cursor = System.Windows.Forms.Cursors.Default
+            FileClose(56)
+            TrDtN = 0
             Num = MsgBox("変圧器データ(Toransu.dat)が見つかりません。" & Chr(13) & "設定で配電線データのパスを確認してください。", MsgBoxStyle.OKOnly, "ファイルの確認")
             Err.Clear()
         End If
