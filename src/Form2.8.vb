@@ -23,8 +23,8 @@ Partial Friend Class Form2
             Panel1.BackgroundImage.Save(SysPas(MyDir & "\StatMap.png"), System.Drawing.Imaging.ImageFormat.Png)
         Else
             HPojisyon(0) = 0.0#
-            ' Kill throws if StatMap.png is absent, so this expects an earlier save.
-            Kill(MyDir & "\StatMap.png")
+            ' Kill runs only when StatMap.png is present.
+            If System.IO.File.Exists(MyDir & "\StatMap.png") Then Kill(MyDir & "\StatMap.png")
         End If
 
         ' Each line is positional. Inserting or reordering shifts every later value in pasdt.txt.
@@ -240,6 +240,7 @@ Partial Friend Class Form2
             Name = InStr(GD.FileName, GD.FileName) 'ファイル名が長い（パス付）
 
             FileOpen(56, GD.FileName, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
+            Try
 
             FileGet(56, MColMax, 1)
             ' MColMax may be stored negative, so its absolute value is the upper bound. -5 gives
@@ -263,7 +264,9 @@ Partial Friend Class Form2
             Kensu = Kensu + System.Text.Encoding.GetEncoding("shift-jis").GetByteCount(MDTName)
 
             FileGet(56, Dummy, Kensu)
-            FileClose(56)
+            Finally
+                FileClose(56)
+            End Try
 
             ' A negative stored value means a reciprocal: -4 gives Kyori 0.25, and 4 gives 4.
             If Dummy < 0 Then
@@ -280,16 +283,17 @@ Partial Friend Class Form2
             ' Checked was set just above, so this branch always runs.
             If MesyuJyo(0).Checked = True Then
                 Dim G, R, B, C As Short 'これはカラー
-                ' CC holds 21 entries, so the legend needs Abs(MColMax) from 1 to 20. Zero gives
-                ' 0/0 in the colour formula.
-                Dim CC(20) As Integer
+                ' CC holds one entry per legend row. The colour formula divides by at least 1, so
+                ' zero gives a single row.
+                Dim CC(System.Math.Abs(MColMax)) As Integer
+                Dim CN As Integer = System.Math.Max(1, System.Math.Abs(MColMax))
                 For C = 0 To System.Math.Abs(MColMax)
                     ' The ramp runs blue to green to red over half a cosine. C=0 gives B=256 and
                     ' R=G=0. The midpoint gives G=256 and R=B=128. The ends reach 256, which RGB
                     ' caps at 255.
-                    B = (System.Math.Cos(C / System.Math.Abs(MColMax) * 3.14) + 1) * &H80
-                    G = System.Math.Sin(C / System.Math.Abs(MColMax) * 3.14) * 256
-                    R = (System.Math.Cos(C / System.Math.Abs(MColMax) * 3.14) - 1) * -&H80
+                    B = (System.Math.Cos(C / CN * 3.14) + 1) * &H80
+                    G = System.Math.Sin(C / CN * 3.14) * 256
+                    R = (System.Math.Cos(C / CN * 3.14) - 1) * -&H80
                     CC(C) = RGB(R, G, B)
                 Next
 
@@ -394,8 +398,8 @@ Partial Friend Class Form2
         Dim i As Short
 
         If Kisuu(Index).Checked = False Then
-            ' Only items 0 and 1 are cleared here. Item 2 is mirrored by Kisuu2.
-            For i = 0 To 1
+            ' Items 0 to 2 are cleared here. Item 2 is mirrored by Kisuu2.
+            For i = 0 To 2
                 Kisuu(i).Checked = False
             Next i
             Kisuu2.Checked = False
