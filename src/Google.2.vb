@@ -88,11 +88,11 @@ Partial Module Google
                     s(0) = "http://cyberjapandata.gsi.go.jp/xyz/blank/" : s(1) = ".png"
                 End If
             Case 10
-                s(0) = "http://cyberjapandata.gsi.go.jp/xyz/relief/" : s(1) = ".png" : If Z > 15 Then Exit Sub
+                s(0) = "http://cyberjapandata.gsi.go.jp/xyz/relief/" : s(1) = ".png" : If Z > 15 Then Form2.Cursor = Cursors.Default : Exit Sub
             Case 11
-                s(0) = "http://cyberjapandata.gsi.go.jp/xyz/seamlessphoto/" : s(1) = ".jpg" : If Z > 18 Then Exit Sub
+                s(0) = "http://cyberjapandata.gsi.go.jp/xyz/seamlessphoto/" : s(1) = ".jpg" : If Z > 18 Then Form2.Cursor = Cursors.Default : Exit Sub
             Case 12
-                s(0) = "http://cyberjapandata.gsi.go.jp/xyz/gazo1/" : s(1) = ".jpg" : If Z > 17 Or Z < 13 Then Exit Sub
+                s(0) = "http://cyberjapandata.gsi.go.jp/xyz/gazo1/" : s(1) = ".jpg" : If Z > 17 Or Z < 13 Then Form2.Cursor = Cursors.Default : Exit Sub
             Case 13
                 ' The custom template is split: s(0) runs through the slash before "{z}", and s(1)
                 ' is the extension from the last dot, e.g. ".png".
@@ -104,7 +104,7 @@ Partial Module Google
                 Else
                     s(0) = "https://cyberjapandata.gsi.go.jp/xyz/20180906hokkaido_atsumachiku_0906do/" : s(1) = ".png"
                 End If
-                If Z > 18 Or Z < 12 Then Exit Sub
+                If Z > 18 Or Z < 12 Then Form2.Cursor = Cursors.Default : Exit Sub
 
             Case 21
                 If E0 > 141.778 And E0 < 141.994 And N0 > 42.717 And N0 < 42.95 Then
@@ -133,7 +133,7 @@ Partial Module Google
 
                 Bmp1 = "\F" & GR3D - 4 & "Z" & Z & "X" & Int(aD0) + w & "Y" & Int(aC0) + i & s(1)
                 cFile = cxx & "\Z" & Z & "\X" & Int(aD0) + w & "\" & Int(aC0) + i & s(1)
-                ' A failing fetch or file call waits at L0 and then runs the same statement again.
+                ' A failing fetch or file call waits at L0 and then goes on with the statement after it.
                 On Error GoTo L0
                 If System.IO.File.Exists(MyDir & Bmp1) = False Then
                     If G4x Then
@@ -197,12 +197,15 @@ Partial Module Google
                     ' aD 0.25, size 256.
                     gg.DrawImage(b, New Rectangle(New Point(CInt(MapSizX / 2 + CShort(w * cx0) - aD * cx0), CInt(MapSizY / 2 + CShort(i * cx0) - aC * cx0)), b.Size))
                     On Error GoTo 0
+                    If b IsNot Nothing Then b.Dispose()
                 End If
+                b = Nothing
                 cx(0) = cx(0) + 1
 
 cNext:
             Next i
         Next w
+        gg.Dispose()
 
         If Zflag = False Then Pic.BackgroundImage = Form2.Picture4.Image
         Form2.Picture1.BackgroundImage = Nothing
@@ -235,7 +238,7 @@ cNext:
         Exit Sub
 L0:
         Form2.TimLoop(200)
-        Resume
+        Resume Next
 L1:
         Form2.TimLoop(200)
 
@@ -243,14 +246,17 @@ L1:
         bt1 = GetWebFile(s(0) & Z & "/" & Int(aD0) + w & "/" & Int(aC0) + i & s(1))
         ' Only a response longer than 101 bytes replaces the cached file.
         If UBound(bt1) > 100 Then
+            If b IsNot Nothing Then b.Dispose()
+            If Dir(MyDir & Bmp1, vbNormal) <> "" Then Kill(MyDir & Bmp1)
             FileOpen(57, MyDir & Bmp1, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
             FilePut(57, bt1)
             FileClose(57)
             b = CreateImage(MyDir & Bmp1)
             cx(1) = cx(1) + 1
+            If b IsNot Nothing Then Resume
         End If
 
-        Resume
+        Resume Next
 
     End Sub
 
