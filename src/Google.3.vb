@@ -108,7 +108,7 @@ Partial Module Google
 				Case 10
 					GAdr(0) = "http://cyberjapandata.gsi.go.jp/xyz/relief/"
 					GAdr(1) = ".png"
-					If Z > 15 Then Exit Sub
+					If Z > 15 Then Form2.Cursor = Cursors.Default : Exit Sub
 					If Z < 5 Then
 						GAdr(0) = "http://cyberjapandata.gsi.go.jp/xyz/demgm_png/"
 						GAdr(1) = ".png"
@@ -116,11 +116,11 @@ Partial Module Google
 				Case 11
 					GAdr(0) = "http://cyberjapandata.gsi.go.jp/xyz/seamlessphoto/"
 					GAdr(1) = ".jpg"
-					If Z > 18 Then Exit Sub
+					If Z > 18 Then Form2.Cursor = Cursors.Default : Exit Sub
 				Case 12
 					GAdr(0) = "http://cyberjapandata.gsi.go.jp/xyz/gazo1/"
 					GAdr(1) = ".jpg"
-					If Z > 17 Or Z < 13 Then Exit Sub
+					If Z > 17 Or Z < 13 Then Form2.Cursor = Cursors.Default : Exit Sub
 				Case 20
 					If E0 > 141.982 Or N0 > 42.78 Then
 						GAdr(0) = "http://cyberjapandata.gsi.go.jp/xyz/20180906hokkaido_atsuma_0906do/"
@@ -128,7 +128,7 @@ Partial Module Google
 						GAdr(0) = "http://cyberjapandata.gsi.go.jp/xyz/20180906hokkaido_atsumachiku_0906do/"
 					End If
 					GAdr(1) = ".png"
-					If Z > 18 Or Z < 12 Then Exit Sub
+					If Z > 18 Or Z < 12 Then Form2.Cursor = Cursors.Default : Exit Sub
 				Case 21
 					If E0 > 141.778 And E0 < 141.994 And N0 > 42.717 And N0 < 42.95 Then
 						GAdr(0) = "http://cyberjapandata.gsi.go.jp/xyz/20180906hokkaido_abira_0911do/"
@@ -142,7 +142,7 @@ Partial Module Google
 							GAdr(1) = ".png"
 						End If
 					End If
-					If Z > 18 Or Z < 12 Then Exit Sub
+					If Z > 18 Or Z < 12 Then Form2.Cursor = Cursors.Default : Exit Sub
 			End Select
 
 
@@ -165,7 +165,7 @@ Partial Module Google
 				wkingx(1) = MapX(Int(Mp_x) + x + 1, Z)
 				Fx = (Dir(TileDir & "\Z" & Z & "\X" & Int(Mp_x) + x, vbDirectory) <> "")
 				If x > Pos1(0) Then
-					FileOpen(49, MyDir & "\Mp_copy" & x & ".bat", OpenMode.Output)
+					FileOpen(49, MyDir & "\Mp_copy" & FNo & "_" & x & ".bat", OpenMode.Output)
 				End If
 
 				If Fx = False Then Fx = True
@@ -238,9 +238,9 @@ SKIPx:
 				' Each column batch deletes itself and runs hidden without waiting. Later columns
 				' are queued while earlier copies are still in progress.
 				If x > Pos1(0) Then
-					Print(49, "del """ & MyDir & "\Mp_copy" & x & ".bat""")
+					Print(49, "del """ & MyDir & "\Mp_copy" & FNo & "_" & x & ".bat""")
 					FileClose(49)
-					Shell("""" & MyDir & "\Mp_copy" & x & ".bat""", AppWinStyle.Hide, False)
+					Shell("""" & MyDir & "\Mp_copy" & FNo & "_" & x & ".bat""", AppWinStyle.Hide, False)
 				End If
 			Next
 			Form2.LB3.Text = Format(Timer - cxT, "#0.000s")
