@@ -82,6 +82,7 @@ Partial Module Google
                 ' The tile is placed so that the point (Nx, Ny) lands at the view centre. For
                 ' example, I = -1 and TileX = 0.25 gives x = 400 - 256 - 64 = 80.
                 g.DrawImage(_Im, New Rectangle(New Point(MapSizX / 2 + (I) * 256 - TileX * 256, MapSizY / 2 + (J) * 256 - TileY * 256), _Im.Size))
+                _Im.Dispose()
 99:         Next
         Next
         Form2.Picture1.BackgroundImage = Nothing
@@ -105,7 +106,7 @@ Partial Module Google
     End Sub
 
     Public Sub BingMap(ByRef Pic As Object, ByRef E0 As Double, ByRef N0 As Double, Z As Short)
-        Dim I, J As Short, OK As Boolean
+        Dim I, J As Short, OK As Boolean, Retried As Boolean
         Dim _Im As Image
         Dim xs(1), ys(1) As Short
         Dim YHMp(2) As String
@@ -149,6 +150,7 @@ Partial Module Google
                 End If
                 TName = "\F" & GR3D - 4 & "Z" & Z & "X" & Int(Nx) + I & "Y" & Int(Ny) + J & YHMp(1)
                 TNameMap = "\\10.127.252.69\map\F" & GR3D - 4 & "\Z" & Z & "\X" & Int(Nx) + I & "\" & Int(Ny) + J & ".png"
+                Retried = False
                 On Error GoTo L0
                 ' A cached tile is downloaded again only when the file is missing, or for columns
                 ' I < 1 while map update is checked.
@@ -156,6 +158,7 @@ Partial Module Google
                     bt = GetWebFile(YHMp(0) & BMp(Int(Z), Int(Nx) + I, Int(Ny) + J) & YHMp(2))
 
                     If UBound(bt) > 100 Then
+                        If Dir(MyDir & TName, vbNormal) <> "" Then Kill(MyDir & TName)
                         FileOpen(56, MyDir & TName, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
                         FilePut(56, bt) : FileClose(56)
                     Else
@@ -175,6 +178,7 @@ Partial Module Google
                 If _Im IsNot Nothing Then _Im = CreateImage(MyDir & TName)
 
                 On Error GoTo 0
+                Retried = False
                 On Error GoTo L1
                 g.DrawImage(_Im, New Rectangle(New Point(MapSizX / 2 + (I) * 256 - TileX * 256, MapSizY / 2 + (J) * 256 - TileY * 256), _Im.Size))
                 On Error GoTo 0
@@ -201,20 +205,32 @@ L2:         Next
             readDroneMap2(Form2.Picture1, MxE, MyN, Sizu + 7)
         End If
         Exit Sub
-' Waits 200 ms, then Resume re-runs the failing statement. There is no retry limit.
+' Waits 200 ms, then Resume re-runs the failing statement once. A second failure clears the
+' downloaded data and the image, and Resume Next goes on past it.
 L0:     Form2.TimLoop(200)
-        Resume
-' If drawing fails, the tile is downloaded and loaded again, then Resume retries the DrawImage.
+        If Not Retried Then Retried = True : Resume
+        bt = New Byte() {} : _Im = Nothing
+        Resume Next
+' If drawing fails, the tile is downloaded and loaded again once, then Resume retries the DrawImage.
+' A second failure leaves the tile undrawn.
 L1:     Form2.TimLoop(200)
-        bt = GetWebFile(YHMp(0) & BMp(Int(Z), Int(Nx) + I, Int(Ny) + J) & YHMp(2))
-        If UBound(bt) > 100 Then
-            FileOpen(57, MyDir & TName, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
-            FilePut(57, bt) : FileClose(57)
-            _Im = CreateImage(MyDir & TName)
-            cx(1) = cx(1) + 1
-        End If
+        If Retried Then Resume Next
+        Retried = True
+        _Im = ReloadBingTile(YHMp(0) & BMp(Int(Z), Int(Nx) + I, Int(Ny) + J) & YHMp(2), MyDir & TName)
         Resume
     End Sub
+
+    Private Function ReloadBingTile(Url As String, Path As String) As Image
+        Try
+            Dim b As Byte() = GetWebFile(Url)
+            If b Is Nothing OrElse UBound(b) <= 100 Then Return Nothing
+            System.IO.File.WriteAllBytes(Path, b)
+            cx(1) = cx(1) + 1
+            Return CreateImage(Path)
+        Catch
+            Return Nothing
+        End Try
+    End Function
 
     ''' <summary>
     ''' Builds the Bing quadkey. Each level gives one digit, x bit + 2 × y bit, with the lowest
