@@ -82,7 +82,7 @@ Partial Module Google
             Case 10 '8なし
                 chds(0) = "https://cyberjapandata.gsi.go.jp/xyz/relief/{z}/{x}/{y}.png"
                 chds(2) = ".png"
-                If Z > 15 Then Exit Sub
+                If Z > 15 Then Form2.Cursor = Cursors.Default : Exit Sub
                 If I_Z < 5 Then
                     chds(0) = "https://cyberjapandata.gsi.go.jp/xyz/demgm_png/{z}/{x}/{y}.png" : chds(2) = ".png"
                 End If
@@ -90,11 +90,11 @@ Partial Module Google
             Case 11
                 chds(0) = "https://cyberjapandata.gsi.go.jp/xyz/seamlessphoto/{z}/{x}/{y}.jpg"
                 chds(2) = ".jpg"
-                If I_Z > 18 Then Exit Sub
+                If I_Z > 18 Then Form2.Cursor = Cursors.Default : Exit Sub
                 chds(1) = "F" & (GR3D - 4) & "Z" : chds(2) = ".jpg"
             Case 12
                 chds(0) = "https://cyberjapandata.gsi.go.jp/xyz/gazo1/{z}/{x}/{y}.jpg"
-                If I_Z > 17 Or I_Z < 13 Then Exit Sub
+                If I_Z > 17 Or I_Z < 13 Then Form2.Cursor = Cursors.Default : Exit Sub
                 chds(1) = "F" & (GR3D - 4) & "Z" : chds(2) = ".jpg"
             Case 13 'URL設定
                 chds(0) = URLForm.TextBox1.Text
@@ -142,7 +142,7 @@ Partial Module Google
                     chds(1) = ".png"
                 End If
                 chds(2) = ".png" : chds(3) = "\F16\"
-                If I_Z > 18 Or I_Z < 12 Then Exit Sub
+                If I_Z > 18 Or I_Z < 12 Then Form2.Cursor = Cursors.Default : Exit Sub
             Case 21 '  厚真近郊図
                 If E0 > 141.778 And E0 < 141.994 And N0 > 42.717 And N0 < 42.95 Then
                     chds(0) = "https://cyberjapandata.gsi.go.jp/xyz/20180906hokkaido_abira_0911do/{z}/{x}/{y}.png"
@@ -157,7 +157,7 @@ Partial Module Google
                     End If
                 End If
                 chds(2) = ".png"
-                If I_Z > 18 Or I_Z < 12 Then Exit Sub
+                If I_Z > 18 Or I_Z < 12 Then Form2.Cursor = Cursors.Default : Exit Sub
             Case 22 '　mapfan グレー地図　背景図
                 chds(0) = "https://api-map-pre.mapfan.com/v1/map?key={key}&tilematrix=EPSG:3857:{z}&tilerow={y}&tilecol={x}&mapstyle=gray_sp&logo=off&lang=ja&resolution=1&bldgname=off"
                 chds(0) = Replace(chds(0), "{key}", MF_Key)
@@ -198,7 +198,7 @@ Partial Module Google
                 chds(2) = ".png"
                 Form2.Label17.Text = "Imagery ⓒ" & Year(Now()) & " Cnes/Spot Image,DigitalGlobe,Landsat"
                 Form2.Label17.ForeColor = Color.White
-            Case Else : Exit Sub
+            Case Else : Form2.Cursor = Cursors.Default : Exit Sub
         End Select
         chds(1) = "F" & (GR3D - 4) & "Z"
         '   タイルが小数点があるとき、ｘ.5のときは2つ表示される
@@ -233,9 +233,9 @@ Partial Module Google
                             Shell(My.Application.Info.DirectoryPath & "\MDS.exe " & SStr & " " & MyDir & D_File, AppWinStyle.MinimizedNoFocus, True, 1000)
                         Else
                             If ProxyN = "" Then
-                                Shell("curl -o " & D_File & " " & CurlUrlArg(SStr), AppWinStyle.Hide)
+                                Shell("curl -o """ & SysPas(MyDir & D_File) & """ " & CurlUrlArg(SStr), AppWinStyle.Hide)
                             Else
-                                Shell("curl " & CurlUrlArg(SStr) & " -k " & "-o " & D_File & ProxyN, AppWinStyle.MinimizedNoFocus, True, 1000)
+                                Shell("curl " & CurlUrlArg(SStr) & " -k " & "-o """ & SysPas(MyDir & D_File) & """" & ProxyN, AppWinStyle.MinimizedNoFocus, True, 1000)
                             End If
                         End If
                     End If
@@ -260,9 +260,9 @@ sk0:
                                 Shell(My.Application.Info.DirectoryPath & "\MDS.exe " & SStr & " " & MyDir & D_File, AppWinStyle.MinimizedNoFocus, True, 1000)
                             Else
                                 If ProxyN = "" Then
-                                    Shell("curl -o " & D_File & " " & CurlUrlArg(SStr), AppWinStyle.Hide, False)
+                                    Shell("curl -o """ & SysPas(MyDir & D_File) & """ " & CurlUrlArg(SStr), AppWinStyle.Hide, False)
                                 Else
-                                    Shell("curl " & CurlUrlArg(SStr) & " -k " & "-o " & D_File & ProxyN, AppWinStyle.Hide, True, 1000)
+                                    Shell("curl " & CurlUrlArg(SStr) & " -k " & "-o """ & SysPas(MyDir & D_File) & """" & ProxyN, AppWinStyle.Hide, True, 1000)
                                 End If
                             End If
                         End If
@@ -276,6 +276,7 @@ sk0:
                 If FP1 Is Nothing Then Call Form2.TimLoop(100) : FP1 = CreateImage(MyDir & D_File)
                 If FP1 IsNot Nothing Then
                     S4.DrawImage(FP1, New Rectangle(New Point((MapSizX / 2 + i * BasL - dX * BasL - BcDx), (MapSizY / 2 + j * BasL - dY * BasL - BcDy)), FP1.Size))
+                    FP1.Dispose() : FP1 = Nothing
                 End If
             Next
         Next
@@ -318,7 +319,7 @@ sk0:
         '19: 1:18,007.0
 ErrX:
         If GR3D <> 29 Then Call Form2.TimLoop(200)
-        Resume
+        Resume Next
         B_Gdata = GetWebFile(SStr)
         If UBound(B_Gdata) > 100 Then
             FileOpen(57, MyDir & D_File, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
