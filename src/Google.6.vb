@@ -9,6 +9,7 @@ Partial Module Google
         F_Download = True
         Dim buf As Byte() = GetWebFile(url)
 
+        If UBound(buf) >= 0 And Dir(FName, vbNormal) <> "" Then Kill(FName)
         FileOpen(56, FName, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
         FilePut(56, buf)
         FileClose(56)
@@ -153,7 +154,7 @@ OpenErr:
                     ' otherwise it is 300 bytes.
                     If FileLen(MyDir & FNam) < 300 * (1 - 3 * G4x) Then
                         If G4x Then
-                            Call Shell(My.Application.Info.DirectoryPath & "\MDS2.exe " & GR3D - 4 & "Z" & Z & "X" & Int(xi) + i & "Y" & Int(Yp) + j, AppWinStyle.MinimizedNoFocus, True)
+                            Call Shell(My.Application.Info.DirectoryPath & "\MDS2.exe F" & GR3D - 4 & "Z" & Z & "X" & Int(xi) + i & "Y" & Int(Yp) + j, AppWinStyle.MinimizedNoFocus, True)
                             If (MapY(Int(Yp) + j, Z) > 41.3 And 全社外 < 1) Or Z < 10 Then
                                 NasUp_Dt = NasUp_Dt & "copy " & MyDir & FNam & " \\files.example\2pub\pub\1285000_総合研究所\1650350_ネットワーク技術\配電\llsmap\BMap\ /y" & vbNewLine
                             End If
@@ -163,6 +164,7 @@ OpenErr:
 
                             If UBound(Mpng2) < 100 Then imagH = Form2.PictureBox3.Image : GoTo PassGet
 
+                            If Dir(MyDir & FNam, vbNormal) <> "" Then Kill(MyDir & FNam)
                             FileOpen(56, MyDir & FNam, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
                             FilePut(56, Mpng2)
                             FileClose(56)
@@ -231,26 +233,34 @@ PassGet:
         End If
         Exit Function
 
-' Resume runs the failing statement again after a 500 ms pause.
+' Resume Next goes on with the statement after the failing one after a 500 ms pause.
 FileHos:
         Call Form2.TimLoop(500)
-        Resume
-' If drawing fails, the tile is fetched from the web and rewritten. Resume then repeats the draw.
+        Resume Next
+' If drawing fails, the tile is fetched from the web and rewritten. Resume Next then goes on
+' without the draw; the rewritten tile is drawn on the next redraw.
 ImgFiler:
         On Error Resume Next
         Call Form2.TimLoop(200)
 
-        Mpng2 = GetWebFile(Fpath(1) & Int(xi) + i & "&y=" & Int(Yp) + j & "&z=" & Z)
-
-        If UBound(Mpng2) > 100 Then
-            FileOpen(57, MyDir & FNam, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
-            FilePut(57, Mpng2)
-            FileClose(57)
+        If G4x Then
+            Call Shell(My.Application.Info.DirectoryPath & "\MDS2.exe F" & GR3D - 4 & "Z" & Z & "X" & Int(xi) + i & "Y" & Int(Yp) + j, AppWinStyle.MinimizedNoFocus, True)
             imagH = CreateImage(MyDir & FNam)
             cx(1) = cx(1) + 1
+        Else
+            Mpng2 = GetWebFile(Fpath(1) & Int(xi) + i & "&y=" & Int(Yp) + j & "&z=" & Z)
+
+            If UBound(Mpng2) > 100 Then
+                If Dir(MyDir & FNam, vbNormal) <> "" Then Kill(MyDir & FNam)
+                FileOpen(57, MyDir & FNam, OpenMode.Binary, OpenAccess.Write, OpenShare.Shared)
+                FilePut(57, Mpng2)
+                FileClose(57)
+                imagH = CreateImage(MyDir & FNam)
+                cx(1) = cx(1) + 1
+            End If
         End If
 
         On Error GoTo 0
-        Resume
+        Resume Next
     End Function
 End Module
