@@ -4,15 +4,18 @@ Imports System.Text
 
 Partial Module Google
     Public Function GetWebHtml(url As String) As String
-        Dim client As New WebClient()
-        Dim st As Stream = client.OpenRead(url)
+        Using client As New WebClient()
+            Using st As Stream = client.OpenRead(url)
 
-        ' Decodes the body as UTF-8 whatever charset the server declares.
-        Dim sr As New StreamReader(st, Encoding.GetEncoding("UTF-8"))
-        Dim s As String = sr.ReadToEnd
-        sr.Close()
-        st.Close()
-        Return s
+                ' Decodes the body as UTF-8 whatever charset the server declares.
+                Using sr As New StreamReader(st, Encoding.GetEncoding("UTF-8"))
+                    Dim s As String = sr.ReadToEnd
+                    sr.Close()
+                    st.Close()
+                    Return s
+                End Using
+            End Using
+        End Using
     End Function
     Public Function getjson(ByVal URL As String) As String
         Dim sc As Object = CreateObject("ScriptControl")
@@ -78,24 +81,24 @@ Partial Module Google
                     For J = Yd0 To Yd1
                         MpStr = MyDir & "\TmapZ" & CStr(Z) & "X" & CStr(Int(MpX) + I) & "Y" & CStr(Int(MpY) + J) & ".png"
                         FNM = "\\10.127.252.69\map\Tmap\" & "Z" & CStr(Z) & "\X" & CStr(Int(MpX) + I) & "\" & CStr(Int(MpY) + J) & ".png"
-                        If Dir(MpStr) <> "" Then
+                        If Dir(MpStr) = "" Then
                             BCL = BCL + "copy " & FNM & " " & MpStr & " /y" & vbNewLine
                             LstFNm = MpStr
                         End If
                     Next
                     If Len(BCL) > 10 Then   ' Console、X0コピー開始
-                        FileOpen(49, MyDir & "\TMp_copy" & CStr(I) & ".bat", OpenMode.Output)
+                        FileOpen(49, MyDir & "\TMp_copy" & FNo & "_" & CStr(I) & ".bat", OpenMode.Output)
                         Print(49, BCL)
                         ' Each batch file deletes itself as its last command.
-                        Print(49, "del " & MyDir & "\TMp_copy" & CStr(I) & ".bat")
+                        Print(49, "del " & MyDir & "\TMp_copy" & FNo & "_" & CStr(I) & ".bat")
                         FileClose(49)
                         If I = Xd1 Then
                             ' Only the last column's batch is waited for, up to 2000 ms. The
                             ' earlier columns run without waiting.
-                            Shell(MyDir & "\TMp_copy" & CStr(I) & ".bat", AppWinStyle.MinimizedNoFocus, True, 2000)
+                            Shell(MyDir & "\TMp_copy" & FNo & "_" & CStr(I) & ".bat", AppWinStyle.MinimizedNoFocus, True, 2000)
                             LstFNm = ""
                         Else
-                            Shell(MyDir & "\TMp_copy" & CStr(I) & ".bat", AppWinStyle.MinimizedNoFocus, False, -1)
+                            Shell(MyDir & "\TMp_copy" & FNo & "_" & CStr(I) & ".bat", AppWinStyle.MinimizedNoFocus, False, -1)
                         End If
                         BCL = ""
                     End If
@@ -267,11 +270,11 @@ DwEx:
                 D1 = "\\10.127.252.69\map\Tmap\" + "Z" & CStr(Z) & "\X" & CStr(Int(MpXX) + MpXi) + "\" + CStr(Int(MpYY) + MpYj) + ".png"
                 If Dir(WFNM) <> "" Then
                     ' A cached tile over 400 bytes is used as is. A smaller one is used only if it
-                    ' was created on the current day of the year; otherwise it is fetched again.
+                    ' was created today; otherwise it is fetched again.
                     If FileSystem.FileLen(WFNM) > 400 Then
                         b0 = True
                     Else
-                        If File.GetCreationTime(WFNM).DayOfYear = Now.DayOfYear Then
+                        If File.GetCreationTime(WFNM).Date = Now.Date Then
                             b0 = True
                         Else
                             b0 = False
@@ -290,6 +293,8 @@ DwEx:
                             g.DrawImage(cmbMap2, New Rectangle(New Point(0, 0), cmbMap.Size), 0, 0, cmbMap.Width, cmbMap.Height, GraphicsUnit.Pixel)
                             cmbMap.Save(SysPas(WFNM), Imaging.ImageFormat.Png)
                             g.Dispose() : b0 = True
+                            cmbMap2.Dispose()
+                            cmbMap.Dispose()
                         Else
                             b0 = False : End If
                         Kill(WFNM + "M") : Kill(WFNM + "N")
@@ -311,12 +316,15 @@ DwEx:
                                 g.DrawImage(MpPic1, New Rectangle(New Point(0, 0), MpPic.Size), 0, 0, MpPic.Width, MpPic.Height, GraphicsUnit.Pixel)
                                 MpPic.Save(SysPas(WFNM), Imaging.ImageFormat.Png)
                                 g.Dispose()
+                                MpPic1.Dispose()
+                                MpPic.Dispose()
                                 MpPic = CreateImage(WFNM)
                                 ' Places the tile so that the current position lands at the
                                 ' picture centre. For example, MapSizX = 800, MpXi = -2 and Ax =
                                 ' 0.25 give x = 400 - 512 - 64 = -176.
                                 D_Gr.DrawImage(MpPic, New Rectangle(New Point(MapSizX \ 2 + MpXi * 256 - Ax * 256, MapSizY \ 2 + MpYj * 256 - Ay * 256), MpPic.Size))
-                                On Error GoTo 0
+                                MpPic.Dispose()
+                                On Error GoTo L1
                             End If
                         End If
                     Else
@@ -326,6 +334,7 @@ DwEx:
                                 MpPic = CreateImage(WFNM)
                                 If Not (MpPic Is Nothing) Then
                                     D_Gr.DrawImage(MpPic, New Rectangle(New Point(MapSizX \ 2 + MpXi * 256 - Ax * 256, MapSizY \ 2 + MpYj * 256 - Ay * 256), MpPic.Size))
+                                    MpPic.Dispose()
                                 End If
                             End If
                         End If
@@ -336,6 +345,7 @@ DwEx:
                     MpPic = CreateImage(WFNM)
                     If Not (MpPic Is Nothing) Then
                         D_Gr.DrawImage(MpPic, New Rectangle(New Point(MapSizX \ 2 + MpXi * 256 - Ax * 256, MapSizY \ 2 + MpYj * 256 - Ay * 256), MpPic.Size))
+                        MpPic.Dispose()
                     End If
                 End If
             Next
@@ -344,18 +354,18 @@ DwEx:
         On Error GoTo 0
         ' Runs the upload copies queued in 地番図要求 as a hidden batch that deletes itself.
         If Len(TB_Up) > 20 And 全社外 < 1 Then
-            FileOpen(49, MyDir & "\Tb_copy.bat", OpenMode.Output)
+            FileOpen(49, MyDir & "\Tb_copy" & FNo & ".bat", OpenMode.Output)
             Print(49, "@echo off" & vbCrLf & TB_Up)
-            Print(49, "del " & MyDir & "\Tb_copy.bat")
+            Print(49, "del " & MyDir & "\Tb_copy" & FNo & ".bat")
             FileClose(49)
-            Shell(MyDir & "\Tb_copy.bat", AppWinStyle.Hide, False, -1)
+            Shell(MyDir & "\Tb_copy" & FNo & ".bat", AppWinStyle.Hide, False, -1)
         End If
         D_Gr.Dispose() : Form2.Cursor = Cursors.Default
         Exit Sub
-' Waits 500 ms and then retries the statement that failed. There is no retry limit.
+' Waits 500 ms and then goes on with the statement after the one that failed.
 L1:
         Form2.TimLoop(500)
-        Resume
+        Resume Next
     End Sub
     Public Sub D_SpotMap(ByRef Pic As PictureBox, ByRef E0 As Single, ByRef N0 As Single, ByVal Z As Short)
         Dim Ex, Ey As Double, MpD(1), MpDN(1), MpW As Double, MpI As Integer
