@@ -80,18 +80,18 @@ Partial Module Google
         ' checked.
         If InStr(CommandL, "F") = 0 And 全社外 <= 0 Then
             For j = TX(0) To TX(1)
-                FileOpen(49, MyDir & "\Mp_copy" & j & ".bat", OpenMode.Output)
+                FileOpen(49, MyDir & "\Mp_copy" & FNo & "_" & j & ".bat", OpenMode.Output)
                 For i = TY(0) To TY(1)
                     ff = "\Haza" & Haza_Cx & "Z" & ZF & "X" & Int(iX) + j & "Y" & Int(iY) + i & aExp
                     f = oFile & "\Z" & ZF & "\X" & Int(iX) + j & "\" & Int(iY) + i & aExp
                     Print(49, "copy " & f & " " & MyDir & ff & " /y" & vbCrLf)
                 Next
-                Print(49, "del " & MyDir & "\Mp_copy" & j & ".bat")
+                Print(49, "del " & MyDir & "\Mp_copy" & FNo & "_" & j & ".bat")
                 FileClose(49)
                 If j < TX(1) Then
-                    Shell(MyDir & "\Mp_copy" & j & ".bat", AppWinStyle.Hide, False)
+                    Shell(MyDir & "\Mp_copy" & FNo & "_" & j & ".bat", AppWinStyle.Hide, False)
                 Else
-                    Shell(MyDir & "\Mp_copy" & j & ".bat", AppWinStyle.Hide, True, 1500)
+                    Shell(MyDir & "\Mp_copy" & FNo & "_" & j & ".bat", AppWinStyle.Hide, True, 1500)
                 End If
             Next
         End If
@@ -212,20 +212,20 @@ Next_file:
         On Error GoTo 0
         ' Valid tiles are copied to the shared folder by a hidden batch file that deletes itself.
         If iDir <> "" Then
-            FileOpen(49, MyDir & "\Mp_copy.bat", OpenMode.Output)
+            FileOpen(49, MyDir & "\Mp_copy" & FNo & ".bat", OpenMode.Output)
             Print(49, iDir)
-            Print(49, "del " & MyDir & "\Mp_copy.bat")
+            Print(49, "del " & MyDir & "\Mp_copy" & FNo & ".bat")
             FileClose(49)
-            Shell(MyDir & "\Mp_copy.bat", AppWinStyle.Hide)
+            Shell(MyDir & "\Mp_copy" & FNo & ".bat", AppWinStyle.Hide)
         End If
         Form2.Picture1.Refresh()
         g.Dispose()
         Form2.Cursor = Cursors.Default
         Exit Sub
 ERROR_Jump:
-        ' The failing statement is retried after a pause.
+        ' After a pause, the statement after the failing one runs.
         Form2.TimLoop(200)
-        Resume
+        Resume Next
     End Sub
     ''' <summary>
     ''' Draws base-map tiles into Picture4, makes white transparent, and hands the result to
@@ -279,7 +279,7 @@ ERROR_Jump:
                     If FileLen(f) > 400 Then
                         t = True
                     Else
-                        If System.IO.File.GetCreationTime(f).DayOfYear = Now.DayOfYear Then t = True Else t = False
+                        If System.IO.File.GetCreationTime(f).Date = Now.Date Then t = True Else t = False
                     End If
                     If 全社外 < 1 Then BtOutStr = BtOutStr & "copy " & f & " \\fileserver.example\2pub\pub\1285000_総合研究所\1650350_ネットワーク技術\配電\llsmap\BMap\ /y" & vbCrLf
                 Else
@@ -307,7 +307,7 @@ ERROR_Jump:
                     bmp = CreateImage(f)
                     On Error Resume Next
                     g.DrawImage(bmp, New Rectangle(New Point(MapSizX / 2 + j * 256 - PX * 256, MapSizY / 2 + i * 256 - PY * 256), bmp.Size))
-                    On Error GoTo 0
+                    On Error GoTo ERROR_Jump
                 End If
             Next
         Next
@@ -315,11 +315,11 @@ ERROR_Jump:
         ' The header "@echo off" plus CRLF is 11 characters, so more than 20 means at least one
         ' copy line was added.
         If Len(BtOutStr) > 20 And 全社外 < 1 Then
-            FileOpen(49, MyDir & "\Tb_copy.bat", OpenMode.Output)
+            FileOpen(49, MyDir & "\Tb_copy" & FNo & ".bat", OpenMode.Output)
             Print(49, BtOutStr)
-            Print(49, "del " & MyDir & "\Tb_copy.bat")
+            Print(49, "del " & MyDir & "\Tb_copy" & FNo & ".bat")
             FileClose(49)
-            Shell(MyDir & "\Tb_copy.bat", AppWinStyle.Hide, False)
+            Shell(MyDir & "\Tb_copy" & FNo & ".bat", AppWinStyle.Hide, False)
         End If
         bmp2 = Form2.Picture4.Image
         bmp2.MakeTransparent(Color.White)
@@ -329,8 +329,8 @@ ERROR_Jump:
         Form2.Cursor = Cursors.Default
         Exit Sub
 ERROR_Jump:
-        ' The failing statement is retried after a pause.
+        ' After a pause, the statement after the failing one runs.
         Form2.TimLoop(500)
-        Resume
+        Resume Next
     End Sub
 End Module
