@@ -61,7 +61,7 @@ Partial Module Google
 
 
         文字列 = "<!DOCTYPE html><html lang=""ja"">" & vbCrLf + "<head>"
-        文字列 = 文字列 & "  <meta charset=""s-jis"">"
+        文字列 = 文字列 & "  <meta charset=""shift_jis"">"
         文字列 = 文字列 & " <title>Google Maps API 起動テスト</title> </head>"
         文字列 = 文字列 & vbCrLf + "<body> <p>SelveVikMapの動作を安定させるために表示させています。このページを閉じても影響ありません。</p>"
 
@@ -91,6 +91,7 @@ Partial Module Google
 
 
         ' File number 50 must not already be open. The fixed path is overwritten on every call.
+        Directory.CreateDirectory("c:\temp")
         FileOpen(50, "c:\temp\goolemap.html", OpenMode.Output)
         Print(50, 文字列)
         FileClose(50)
