@@ -86,17 +86,6 @@ Module Hosyu
         Form2.Picture3.BackgroundImage = Nothing
         Form2.Picture3.Image = Nothing
 
-        ' The size uses the MColMax set at this point; the new value is computed below.
-        Form2.Picture3.Top = Form2.ClientRectangle.Height - (MColMax * 12 + 30)
-        Form2.Picture3.Left = Form2.ClientRectangle.Width - 80
-        Form2.Picture3.Width = 80
-        Form2.Picture3.Height = MColMax * 12 + 30
-
-        XE = 3
-        XN = 0
-        BColor = ColorTranslator.FromOle(RGB(0, 0, 0))
-        Form2.TextOut_H(Form2.Picture3, XE, XN, Form2.RaiMs(R).Text, BColor)
-
         '------------------ColCordの設定--
         If R > 5 Then
             F = 30
@@ -129,11 +118,23 @@ Module Hosyu
                 RaiHaDt = 1
             End If
         End If
+
+        ' The size uses the MColMax computed above.
+        Form2.Picture3.Top = Form2.ClientRectangle.Height - (MColMax * 12 + 30)
+        Form2.Picture3.Left = Form2.ClientRectangle.Width - 80
+        Form2.Picture3.Width = 80
+        Form2.Picture3.Height = MColMax * 12 + 30
+
+        XE = 3
+        XN = 0
+        BColor = ColorTranslator.FromOle(RGB(0, 0, 0))
+        Form2.TextOut_H(Form2.Picture3, XE, XN, Form2.RaiMs(R).Text, BColor)
+
         For K = 0 To MColMax
             ' RGB caps components above 255, so K=0 yields RGB(255,255,220).
-            B = Math.Cos(K / 2 / MColMax * 3.14) * 220
-            Col = (Math.Cos(K * 3 / MColMax * 3.14) + 1) * 128
-            Rd = (Math.Sin(-K / MColMax * 3.14) + 1) * 256
+            B = Math.Cos(K / 2 / Math.Max(MColMax, 1) * 3.14) * 220
+            Col = (Math.Cos(K * 3 / Math.Max(MColMax, 1) * 3.14) + 1) * 128
+            Rd = (Math.Sin(-K / Math.Max(MColMax, 1) * 3.14) + 1) * 256
             ColCord(K) = RGB(Rd, Col, B)
         Next K
 
