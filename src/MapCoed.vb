@@ -348,13 +348,14 @@ Module MapCoed
         ys = (Y - Y0(i)) * 120
         MapCD = MapCD & Format(Int(xs) + Int(ys) * 30, "000") & " "
 
-        ' The fraction of the 30" cell times 30 gives a one-second cell (0..29). The added 0.1
-        ' stops values such as 2.99999 from float error dropping a whole cell, but it also moves
-        ' each boundary a tenth of a second south-west. Example: 363.5" leaves 3.5 s in its cell,
-        ' so Int(3.6) = 3. For 181.2" the result is 1, which gives 3 + 30 = 33 and the field
-        ' "033".
-        xs = Int(((X - X0(i)) * 120 - Int((X - X0(i)) * 120)) * 30 + 0.1)
-        ys = Int(((Y - Y0(i)) * 120 - Int((Y - Y0(i)) * 120)) * 30 + 0.1)
+        ' The fraction of the 30" cell times 30 gives a one-second cell (0..29). The added 0.1 / 9
+        ' stops values such as 2.99999 from float error dropping a whole cell. It moves each
+        ' boundary a ninetieth of a second south-west, the same shift the ninth-second digit below
+        ' gets from its 0.1, so both digits carry together. Example: 363.5" leaves 3.5 s in its
+        ' cell, so Int(3.511) = 3. For 181.2" the result is 1, which gives 3 + 30 = 33 and the
+        ' field "033".
+        xs = Int(((X - X0(i)) * 120 - Int((X - X0(i)) * 120)) * 30 + 0.1 / 9)
+        ys = Int(((Y - Y0(i)) * 120 - Int((Y - Y0(i)) * 120)) * 30 + 0.1 / 9)
 
         MapCD = MapCD & Format(Int(xs) + Int(ys) * 30, "000") & "*"
 
