@@ -74,6 +74,7 @@ Partial Module Module1
                 HNy = Hyx - 5
                 HBr = New SolidBrush(HiCol)
                 gra.DrawString(HTDT(HColDT(2 + 3 * i)), ATFont, HBr, HNx, HNy)
+                HBr.Dispose()
             End If
         Next i
 
@@ -98,6 +99,7 @@ Partial Module Module1
                     gra.DrawString(HColDT(3 * i), ATFont, HBr, HNx, HNy)
                     Form2.TextOut(gra, HNx, HNy, HColDT(3 * i), ATFont, HiCol)
                 End If
+                HBr.Dispose()
                 ' Label5 is filled from index 1 and capped at 200 labels.
                 If Form2.HPoint(2).Checked = True And HI < 199 And Sizu > 6 And Len(HTxtDT(i).DT.TrimEnd()) > 0 Then
                     Form2.Label5(HI + 1).Top = Hyx : Form2.Label5(HI + 1).Left = Hrx + 10
