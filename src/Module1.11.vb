@@ -311,9 +311,9 @@ Partial Module Module1
                             URL = Replace(URL, "{x}", Int(XR) + X)
                             URL = Replace(URL, "{y}", Int(Yr) + Y)
                             If (ProxyN = "") Then
-                                Shell("curl -o " & PFNM2 & " " & URL, vbHide, ((X = RmX(1)) And (Y = RmY(1))), 2000)
+                                Shell("curl -o """ & PFNM2 & """ " & URL, vbHide, ((X = RmX(1)) And (Y = RmY(1))), 2000)
                             Else
-                                Shell("curl " & """" & URL & """ -k -o " & PFNM2 & ProxyN, vbHide, ((X = RmX(1)) And (Y = RmY(1))), 2000) '地理院タイルパブリックのプロキシ証明書回避
+                                Shell("curl " & """" & URL & """ -k -o """ & PFNM2 & """" & ProxyN, vbHide, ((X = RmX(1)) And (Y = RmY(1))), 2000) '地理院タイルパブリックのプロキシ証明書回避
                             End If
                         End If
                         cx(1) = cx(1) + 1
@@ -333,9 +333,9 @@ Partial Module Module1
                                 URL = Replace(URL, "{x}", Int(XR) + X)
                                 URL = Replace(URL, "{y}", Int(Yr) + Y)
                                 If (ProxyN = "") Then
-                                    Shell("curl -o " & PFNM2 & " " & URL, vbHide, False)
+                                    Shell("curl -o """ & PFNM2 & """ " & URL, vbHide, False)
                                 Else
-                                    Shell("curl " & """" & URL & """" & " -k -o " & PFNM2 & ProxyN, vbHide, False)
+                                    Shell("curl " & """" & URL & """" & " -k -o """ & PFNM2 & """" & ProxyN, vbHide, False)
                                 End If
                             End If
                             cx(1) = cx(1) + 1
@@ -372,9 +372,9 @@ Partial Module Module1
                                 PFNM3 = PFNM3 & " " & URL & " " & PFNM2
                             Else
                                 If (ProxyN = "") Then '地理院タイルパブリックのプロキシ証明書回避
-                                    Shell("curl -o " & PFNM2 & " " & URL, vbHide, False)
+                                    Shell("curl -o """ & PFNM2 & """ " & URL, vbHide, False)
                                 Else
-                                    Shell("curl " & """" & URL & """" & " -k -o " & PFNM2 & ProxyN, vbHide, False)
+                                    Shell("curl " & """" & URL & """" & " -k -o """ & PFNM2 & """" & ProxyN, vbHide, False)
                                 End If
                             End If
                         Else
@@ -385,9 +385,9 @@ Partial Module Module1
                                 PFNM3 = PFNM3 & " " & URL & " " & PFNM2
                             Else
                                 If (ProxyN = "") Then '地理院タイルパブリックのプロキシ証明書回避
-                                    Shell("curl -o " & PFNM2 & " " & URL, vbMinimizedNoFocus, False)
+                                    Shell("curl -o """ & PFNM2 & """ " & URL, vbMinimizedNoFocus, False)
                                 Else
-                                    Shell("curl " & """" & URL & """" & " -k -o " & PFNM2 & ProxyN, vbMinimizedNoFocus, False)
+                                    Shell("curl " & """" & URL & """" & " -k -o """ & PFNM2 & """" & ProxyN, vbMinimizedNoFocus, False)
                                 End If
                             End If
                         End If
