@@ -188,6 +188,7 @@ Partial Module Module1
                         myBrush = New SolidBrush(pC)
 
                         grp.DrawString("▲", f1, myBrush, ym1, xm1)
+                        myBrush.Dispose()
 
                     End If
                 End If
@@ -216,6 +217,7 @@ Partial Module Module1
                         Dim y_Km As Single = m - 2
                         Dim x_Km As Single = mm - 1
                         grp.DrawString("▲", f1, myBrshK, y_Km, x_Km)
+                        myBrshK.Dispose()
 
                     Else
                         If FkDnxy(2 * j) + 142 > x1 Then Exit For
@@ -295,9 +297,10 @@ Partial Module Module1
 
         Dim grp As Graphics = Form2.AutoGraphics(Form2.Picture1)
         SVRHyN = 0
-        If MapSiz < 4 Then Exit Sub
+        If MapSiz < 4 Then grp.Dispose() : Exit Sub
         If Not Form2.SVR.Checked Then
             Form2.Cursor = Cursors.Default
+            grp.Dispose()
             Exit Sub
         End If
         Form2.Cursor = Cursors.WaitCursor
@@ -360,8 +363,8 @@ Partial Module Module1
                         ' With TrColor 2 no branch runs and the previous colour is reused.
                         ColorDir = RGB((SVRFedNo(j) \ 10) Mod 3 * 126, (SVRFedNo(j) \ 3) Mod 2 * 150, (SVRFedNo(j) Mod 3) * 127)
                     ElseIf TrColor = 3 Or TrColor = 4 Then
-                        ' Unlike the filter above, this compares against the unpadded number.
-                        If Form2.Text2.Text = Left(SVRFedNo(j) & "", str0A) Then
+                        ' Matches the unpadded number and, like the filter above, the zero-padded one.
+                        If Form2.Text2.Text = Left(SVRFedNo(j) & "", str0A) Or Form2.Text2.Text = Left(Format(SVRFedNo(j), "000000"), str0A) Then
                             ColorDir = QBColor(12)
                         Else
                             ColorDir = QBColor(7)
@@ -401,8 +404,10 @@ Partial Module Module1
                         grp.DrawLine(Pen4, CSng(Xpc8 + yy * 1.73 + 2), YN8, Xpc8 + 2, YN8 + yy)
                         grp.DrawLine(Pen4, Xpc8 + 2, YN8 - yy, Xpc8 + 2, YN8 + yy)
                     Else
+                        Pen4.Dispose()
                         Continue For
                     End If
+                    Pen4.Dispose()
                     SVRHyN = SVRHyN + 1
                     ' SVRHyN is a count, unlike FukaHyN, so the last index is SVRHyN - 1.
                     ReDim Preserve SVRHyNo(0 To 1, 0 To SVRHyN - 1)
@@ -429,6 +434,7 @@ Partial Module Module1
         PotoURLPN = 0
         ' The file is read only while nothing is loaded; a file whose count is 0 is read again on
         ' the next call.
+        If Form2.Poto.Checked And MapSiz < 4 Then Exit Sub
         If PotoURLN = 0 And Form2.Poto.Checked Then
             If Not Form2.Poto.Checked Or MapSiz < 4 Then Exit Sub
             If PotoURLN = 0 Then
