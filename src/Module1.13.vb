@@ -370,6 +370,7 @@ L1:
         End If
 
         ' Every loader uses file number 56 and closes it before returning, so they cannot overlap.
+        On Error GoTo L1
         FileOpen(56, Pas & "KaiheikiN.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.[Shared])
         FileGet(56, KaiDtn)
         ' An x,y pair per switch. For example, KaiDtn = 50 gives 102 Singles.
