@@ -184,7 +184,9 @@ Partial Module Module1
                 YN1 = YN - ((MapSizY + 200) / 2) * Ypc - 0.005
                 YMax = YN + (MapSizY / 2) * Ypc
                 Xmin = XE - (MapSizX / 2) * Xpc
+                Dim oldFont As Font = Font9
                 Font9 = FontChangeSize(Font9, 10)
+                oldFont.Dispose()
                 SelEDtN = -1
                 For I = 0 To EDtN - 1 '2014/02/03 同時に具体位置を記憶
                     If EDt(I).X + 142 < XE1 And EDt(I).Y + 42 < YE Then
@@ -214,12 +216,14 @@ Partial Module Module1
                             If LstX = X And LstY = Y Then W8 = 10 Else W8 = 1
                             ' The low two bits of Syu choose one of four characters.
                             Graph1.DrawString(Mid("ＺＡＢＤ", (EDt(I).Syu And 3) + 1, 1), Font9, B, X + W8, Y + 1)
+                            B.Dispose()
                             LstX = X : LstY = Y
 
                         End If
                     End If
                 Next I
                 Graph1.Dispose()
+                Font9.Dispose()
                 Form2.Cursor = System.Windows.Forms.Cursors.Default
             End If
         End If
@@ -292,13 +296,14 @@ GISERR:
         objExec = objWsh.Exec("%ComSpec% /c " & strCmd)
 
         'Windowsの標準コマンド発行の場合、すぐにStdOutに取りに行くとエラーになるので、
-        '終了するまで待機してからStdOutを読み込む
+        '終了するまでStdOutを読みながら待機する
+        Dim strStdOut As String = ""
         Do While (objExec.Status = 0)
+            If Not objExec.StdOut.AtEndOfStream Then strStdOut = strStdOut & objExec.StdOut.ReadLine() & vbCrLf
             System.Windows.Forms.Application.DoEvents()
         Loop
-        Dim strStdOut As String
 
-        strStdOut = objExec.StdOut.ReadAll
+        If Not objExec.StdOut.AtEndOfStream Then strStdOut = strStdOut & objExec.StdOut.ReadAll
 
         ' True when FName appears anywhere in the listing, including inside a longer name.
         WSH_Dir = InStrRev(strStdOut, FName) > 0
