@@ -188,6 +188,7 @@ L2:
                     My.Forms.Form2.Picture1.BackgroundImage = Nothing
                     My.Forms.Form2.Timer3.Enabled = False
                     G_GIS = 1
+                    On Error GoTo 0
                     Exit While
                 End If
                 On Error GoTo 0
@@ -268,7 +269,9 @@ L3:
         On Error GoTo L0
         Dim fs As IO.FileStream = Nothing
         fs = New IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
-        Dim img As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+        Dim srcImg As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+        Dim img As System.Drawing.Image = New System.Drawing.Bitmap(srcImg)
+        srcImg.Dispose()
         fs.Close()
         CGcx = False
         Return img
@@ -412,6 +415,7 @@ L0:
             Else
                 legendColor = ColorTranslator.FromOle(QBColor(11))
             End If
+            fillBrush.Dispose()
             fillBrush = New SolidBrush(legendColor)
             gfx.DrawString("耐塩", legendFont, fillBrush, 85, 10)
             If GR3D = 5 Or GR3D = 6 Or GR3D = 11 Or GR3D = 12 Or GR3D = 15 Or GR3D = 26 Or GR3D = 29 Or GR3D = 30 Or GR3D = 20 Or GR3D = 21 Then
@@ -419,8 +423,10 @@ L0:
             Else
                 legendColor = ColorTranslator.FromOle(QBColor(2))
             End If
+            fillBrush.Dispose()
             fillBrush = New SolidBrush(legendColor)
             gfx.DrawString("NTT", legendFont, fillBrush, 110, 10)
+            drawPen.Dispose()
             drawPen = New Pen(legendColor, 1)
             gfx.DrawEllipse(drawPen, 120, 30, 6, 6)
             gfx.DrawEllipse(drawPen, 120, 50, 6, 6)
@@ -432,7 +438,9 @@ L0:
             Else
                 legendColor = ColorTranslator.FromOle(QBColor(11))
             End If
+            fillBrush.Dispose()
             fillBrush = New SolidBrush(legendColor)
+            drawPen.Dispose()
             drawPen = New Pen(legendColor, 1)
             gfx.DrawEllipse(drawPen, 120, 90, 6, 6)
             gfx.FillPie(fillBrush, 120, 90, 6, 6, -90, 180)
@@ -442,29 +450,38 @@ L0:
             Else
                 legendColor = ColorTranslator.FromOle(RGB(0, 0, 0))
             End If
+            fillBrush.Dispose()
             fillBrush = New SolidBrush(legendColor)
             gfx.DrawString("継柱", legendFont, fillBrush, 140, 10)
             legendColor = ColorTranslator.FromOle(QBColor(9))
+            drawPen.Dispose()
             drawPen = New Pen(legendColor, 1)
             ' These 10 px rings give the colours for arm and the four KeiL sizes 特小, 小, 大, 特大.
             gfx.DrawEllipse(drawPen, 118, 28, 10, 10)
             gfx.DrawString("アーム", legendFont, fillBrush, 135, 30)
             legendColor = ColorTranslator.FromOle(QBColor(13))
+            drawPen.Dispose()
             drawPen = New Pen(legendColor, 1)
             gfx.DrawEllipse(drawPen, 118, 48, 10, 10)
             gfx.DrawString("特小", legendFont, fillBrush, 140, 50)
             legendColor = ColorTranslator.FromOle(QBColor(2))
+            drawPen.Dispose()
             drawPen = New Pen(legendColor, 1)
             gfx.DrawEllipse(drawPen, 118, 68, 10, 10)
             gfx.DrawString("小", legendFont, fillBrush, 140, 70)
             legendColor = ColorTranslator.FromOle(QBColor(11))
+            drawPen.Dispose()
             drawPen = New Pen(legendColor, 1)
             gfx.DrawEllipse(drawPen, 118, 88, 10, 10)
             gfx.DrawString("大", legendFont, fillBrush, 140, 90)
             legendColor = ColorTranslator.FromOle(QBColor(12))
+            drawPen.Dispose()
             drawPen = New Pen(legendColor, 1)
             gfx.DrawEllipse(drawPen, 118, 108, 10, 10)
             gfx.DrawString("特大", legendFont, fillBrush, 140, 110)
+            drawPen.Dispose()
+            fillBrush.Dispose()
+            legendFont.Dispose()
             gfx.Dispose()
             My.Forms.Form2.Picture3.Visible = True
         End If
