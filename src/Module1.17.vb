@@ -7,7 +7,7 @@ Partial Module Module1
 	'==
 	Public Function WCP_Dbak(ByVal I As Integer) As String
 		Dim Ty As Byte
-		Dim Sy As Byte
+		Dim Sy As Short
 		Dim CPKBN As Byte
 		Dim cp As String
 		Dim sp As String
@@ -140,6 +140,7 @@ Partial Module Module1
         ' Only a result longer than one byte is written, so a failed download leaves the cached
         ' copy in place.
         If UBound(Bufms) > 0 Then
+            If Dir(iぱ, vbNormal) <> "" Then Kill(iぱ)
             FileOpen(56, iぱ, OpenMode.Binary, OpenAccess.Write)
             FilePut(56, Bufms)
             FileClose(56)
@@ -311,6 +312,8 @@ Partial Module Module1
                         Rec.Width = 2
                         Rec.Height = 2
                         MyGraphics.FillRectangle(MyBrush, Rec)
+                        MyBrush.Dispose()
+                        Pen.Dispose()
                         k_HiWN = k_HiWN + 1
                         ' The list grows 1000 columns at a time, on the last dimension, since
                         ' ReDim Preserve can change only that. Columns past k_HiWN are spare, and
@@ -329,6 +332,7 @@ Partial Module Module1
                         Pen = New System.Drawing.Pen(Iro, K_WFC)
                         Pen.DashStyle = K_FC
                         MyGraphics.DrawLine(Pen, K_X, K_Y, K_X1, K_Y1)
+                        Pen.Dispose()
                     End If
                 End If
             End If
@@ -380,6 +384,7 @@ Partial Module Module1
                 PX = (7 + X * 7) * S + SX
                 MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(15)))
                 GR.FillPie(MyBrush, PX - 3 * S, PY - 3 * S, 6 * S, 6 * S, 0, 360)
+                MyBrush.Dispose()
                 ' The pen is shared, so the dotted style set for a virtual pipe must be reset.
                 Pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
                 If B = 0 Then
@@ -388,11 +393,13 @@ Partial Module Module1
 
                     MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(8)))
                     GR.FillPie(MyBrush, PX - 2 * S, PY - 2 * S, 4 * S, 4 * S, 0, 360)
+                    MyBrush.Dispose()
                 ElseIf B = 1 Then
                     GR.DrawEllipse(Pen, PX - 3 * S, PY - 3 * S, 6 * S, 6 * S)
 
                     MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(0)))
                     GR.FillPie(MyBrush, PX - 2 * S, PY - 2 * S, 4 * S, 4 * S, 0, 360)
+                    MyBrush.Dispose()
                 ElseIf B = 2 Then
                     GR.DrawEllipse(Pen, PX - 3 * S, PY - 3 * S, 6 * S, 6 * S)
 
@@ -425,6 +432,7 @@ Partial Module Module1
         ' Keik is in tenths of a metre, so 125 shows L=12.5m.
         sa = "L=" & Format(Keik(N) / 10, "#0.0") & "m"
         GR.DrawString(sa, Font, MyBrush, 2 * S + SX, 45 * S + 9 * A * S + SY)
+        MyBrush.Dispose()
         A = A + 1
 
         ' Two depths in centimetres: equal values show one depth, otherwise a range. 120 and 150
@@ -436,6 +444,9 @@ Partial Module Module1
         End If
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(12)))
         GR.DrawString(sa, Font, MyBrush, 2 * S + SX, 45 * S + 9 * A * S + SY)
+        MyBrush.Dispose()
+        Font.Dispose()
+        Pen.Dispose()
     End Sub
 
 
@@ -466,30 +477,40 @@ Partial Module Module1
         Iro = System.Drawing.ColorTranslator.FromOle(RGB(240, 240, 240))
         MyBrush = New System.Drawing.SolidBrush(Iro)
         MyGraphics.FillRectangle(MyBrush, 0, 0, 120, 220)
+        MyBrush.Dispose()
         Iro = System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0))
         MyBrush = New System.Drawing.SolidBrush(Iro)
         MyGraphics.DrawString("管路表示色　凡例", Font, MyBrush, 10, 10)
+        MyBrush.Dispose()
 
         Pen = New System.Drawing.Pen(Iro, 1)
 
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(12)))
         MyGraphics.DrawString("配電", Font, MyBrush, 10, 30)
+        MyBrush.Dispose()
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(9)))
         MyGraphics.DrawString("送電(SNW)", Font, MyBrush, 10, 30 + 15)
+        MyBrush.Dispose()
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(11)))
         MyGraphics.DrawString("送電(送電管理)", Font, MyBrush, 10, 30 + 2 * 15)
+        MyBrush.Dispose()
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(0)))
         MyGraphics.DrawString("発変電", Font, MyBrush, 10, 30 + 3 * 15)
+        MyBrush.Dispose()
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(13)))
         MyGraphics.DrawString("当社他", Font, MyBrush, 10, 30 + 4 * 15)
+        MyBrush.Dispose()
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(10)))
         MyGraphics.DrawString("お客さま設備", Font, MyBrush, 10, 30 + 5 * 15)
+        MyBrush.Dispose()
 
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(252, 150, 0)))
         MyGraphics.DrawString("自治体管路", Font, MyBrush, 10, 30 + 6 * 15)
+        MyBrush.Dispose()
 
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(252, 150, 254)))
         MyGraphics.DrawString("CCB", Font, MyBrush, 10, 30 + 7 * 15)
+        MyBrush.Dispose()
 
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(0)))
         MyGraphics.DrawEllipse(Pen, 5, 150, 10, 10)
@@ -506,8 +527,12 @@ Partial Module Module1
         Pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
         MyGraphics.DrawEllipse(Pen, 5, 150 + 3 * 15, 10, 10)
         MyGraphics.DrawString("仮想管路", Font, MyBrush, 30, 150 + 3 * 15)
+        MyBrush.Dispose()
         MyBrush = New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(QBColor(8)))
         MyGraphics.FillPie(MyBrush, 7, 150 + 2 + 3 * 15, 6, 6, 0, 360)
+        MyBrush.Dispose()
+        Font.Dispose()
+        Pen.Dispose()
 
         MyGraphics.Dispose()
 		Form2.Picture3.Visible = True
