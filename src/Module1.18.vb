@@ -226,6 +226,7 @@ Partial Module Module1
                         Pc1.DrawRectangle(m_pen, SaX - 4, SaY - 4, 8, 8)
 
                     End If
+                    m_pen.Dispose()
                 End If
                 ' HiMH keeps the MH index of every marker inside the window. It grows by 1000
                 ' beyond the current count, so the first hit allocates 1001 slots.
@@ -250,6 +251,8 @@ Partial Module Module1
 
         Next M_No
         Pc1.Dispose()
+        NNN.Dispose()
+        m_brush2.Dispose()
         BCx = 0
         Form2.Picture1.Refresh()
         Form2.Cursor = Cursors.Default
@@ -281,6 +284,8 @@ Partial Module Module1
         GR.DrawString(str, OutLine, m_b, 2 * Kak + SX, 12 * Kak + SY)
         str = "W:" & Format(MH(N).W / 100, "0.0x") & "H:" & Format(MH(N).H / 100, "0.0")
         GR.DrawString(str, OutLine, m_b, 2 * Kak + SX, 22 * Kak + SY)
+        OutLine.Dispose()
+        m_b.Dispose()
         Exit Sub
     End Sub
 #End Region
@@ -322,6 +327,7 @@ Partial Module Module1
         ' C is a QBColor index from 0 to 15.
         Dim mBrush1 As New System.Drawing.SolidBrush(ColorTranslator.FromOle(QBColor(C)))
         g.FillRectangle(mBrush1, rectBG)
+        mBrush1.Dispose()
         g.Dispose()
 
     End Sub
