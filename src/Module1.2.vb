@@ -30,7 +30,7 @@ Partial Module Module1
         YM = YN + MapSizY / 2 * Ypc
         Yx = YN - MapSizY / 2 * Ypc
 
-        If RaiN < 0 Or MCont = -1 Then Exit Sub
+        If RaiN < 0 Or MCont = -1 Then Giv.Dispose() : Exit Sub
         kaikaku = 2
         If Form2.Check3.CheckState = CheckState.Checked Then
             ' Playback position is scaled so the scrollbar can reach every strike; for example,
@@ -136,6 +136,7 @@ Partial Module Module1
                         Giv.DrawLine(yp, y + 5, ma + 5, y - 6, ma - 6)
                         Giv.DrawLine(yp, y + 5, ma - 5, y - 6, ma + 5)
                     End If
+                    yp.Dispose()
                 Else
                     ' ScEnd only advances over an off-map strike that directly follows it, so the
                     ' skipped prefix stays unbroken.
@@ -195,6 +196,7 @@ Partial Module Module1
                         Giv.DrawLine(yp, y + 5, ma + 5, y - 6, ma - 6)
                         Giv.DrawLine(yp, y + 5, ma - 5, y - 6, ma + 5)
                     End If
+                    yp.Dispose()
                 Else
                     If i = ScEnd + 1 Then ScEnd = i
                 End If
@@ -255,7 +257,7 @@ RaMsg:
         End If
         Form1.DGV.RowCount = k
         ' After the loop, i is RaiN + 1 when RaiN >= 0.
-        Form1.Label3(0).Text = CStr(k - 1) + "/" + CStr(i)
+        Form1.Label3(0).Text = CStr(k) + "/" + CStr(i)
         Form1.DGV.Visible = True
         Form1.Cursor = Cursors.Default
     End Sub
@@ -318,6 +320,7 @@ RaMsg:
                         YE = New Pen(ColorTranslator.FromOle(QBColor(KC)), GuppCol)
                         YE.DashStyle = LI
                         Giv.DrawLine(YE, Xn2, Yn2, Ln, Ln2)
+                        YE.Dispose()
                     End If
                     ' The tower circle uses the width of the line just drawn; GuppCol then returns
                     ' to 1.
@@ -353,6 +356,8 @@ RaMsg:
                             If Form2.TetuNo(1).Checked Then Giv.DrawString(CStr(Int(Dt(2, ck + Ofs))), fnt, Xk1, Xn2 + 2, Yn2 + 2 + YHosei)
                         End If
                     End If
+                    YE.Dispose()
+                    Xk1.Dispose()
                     Ln = Xn2 : Ln2 = Yn2
                 Else
                     Ln = 0 : Ln2 = 0
@@ -369,6 +374,7 @@ RaMsg:
                     Yn2 = (YMax - (SSDt(1, ck) - D_Gps(1))) / Ypc
                     YE = New Pen(ColorTranslator.FromOle(QBColor(0)), GuppCol)
                     Giv.DrawEllipse(YE, Xn2 - 4, Yn2 - 4, 8, 8)
+                    YE.Dispose()
                     ' SSGrN records the SSDt index of each visible substation; SSGn = -1 means
                     ' none.
                     SSGn = SSGn + 1 : ReDim Preserve SSGrN(SSGn) : SSGrN(SSGn) = ck
@@ -377,6 +383,7 @@ RaMsg:
         End If
         Form2.Picture1.Refresh()
         Giv.Dispose()
+        fnt.Dispose()
         Form2.Cursor = Cursors.Default
         If Form2.地中ToolStripMenuItem.Checked Then Souden_Tityu()
     End Sub
