@@ -90,6 +90,7 @@ Partial Module Module1
                         End If
                         KawaP = New Pen(ColorTranslator.FromOle(QBColor(2)), PLCol)
                         G.DrawEllipse(KawaP, DaX - daishu, DaY - daishu, 2 * daishu, 2 * daishu)
+                        KawaP.Dispose()
 
                         T_Tou = T_Tou + 1
 
@@ -124,6 +125,7 @@ Partial Module Module1
 
                                 Dim Brush1 As New SolidBrush(R_Col)
                                 G.DrawString(KaM, Font1, Brush1, DaX + 2, DaY + 2 + Orign)
+                                Brush1.Dispose()
                             End If
                         End If
                     End If
@@ -142,6 +144,7 @@ Partial Module Module1
                         ' 2 is DashStyle.Dot.
                         KawaP.DashStyle = CType(Pat, DashStyle)
                         G.DrawLine(KawaP, DaX, DaY, x, y)
+                        KawaP.Dispose()
                     End If
                     x = DaX
                     y = DaY
@@ -155,6 +158,7 @@ Partial Module Module1
             Ctyu = Ctyu + item
         Next
         G.Dispose()
+        Font1.Dispose()
         Form2.Picture1.Refresh()
         Form2.Cursor = Cursors.Default
     End Sub
