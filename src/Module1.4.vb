@@ -504,6 +504,7 @@ Partial Module Module1
                             HiWnP(2, HiWN) = i1 : HiZure(HiWN) = nxc
                             HiWnP(0, HiWN) = Math.Abs(dan(0))
                             HiWnP(1, HiWN) = Math.Abs(dan(1))
+                            PoiPen.Dispose() : PoiB.Dispose()
                         Else
                             PoiC = System.Drawing.ColorTranslator.FromOle(siCol)
                             PoiPen = New Pen(PoiC, CInt(cen)) : PoiPen.DashStyle = CType(PoiDas, Drawing2D.DashStyle)
@@ -511,6 +512,7 @@ Partial Module Module1
                                 PoiG.DrawLine(PoiPen1, PoiN(0), PoiN(1), PoiN(2), PoiN(3))
                             End If
                             PoiG.DrawLine(PoiPen, nay, nax, nby, nbx)
+                            PoiPen.Dispose()
                         End If
                     End If
 
@@ -520,9 +522,15 @@ Partial Module Module1
         Next i1
         ' The clipboard is replaced even when the list holds only the header.
         If Form2.自動化高圧線アンマッチ表示ToolStripMenuItem.Checked = True Then
+            Err.Clear()
             My.Computer.Clipboard.Clear()
             My.Computer.Clipboard.SetText(d3)
-            Form2.LB3.Text = "クリップボードにアンマッチデータが張り付きました"
+            If Err.Number = 0 Then
+                Form2.LB3.Text = "クリップボードにアンマッチデータが張り付きました"
+            Else
+                Form2.LB3.Text = "クリップボードへの貼り付けに失敗しました"
+                Err.Clear()
+            End If
         End If
         HiPr = False
 
@@ -537,6 +545,7 @@ Partial Module Module1
         End If
 
         PoiG.Dispose()
+        PoiPen1.Dispose()
         cen = 0
 
         Form2.Cursor = System.Windows.Forms.Cursors.Default
