@@ -13,16 +13,15 @@ Partial Module Module1
 
         Dim i As Integer
         Dim xpw As Single, xmw As Single, ypw As Single, ymw As Single
-        Dim Red As Integer, HisetsuPnA As Short, HisetsuPnB As Short, HisetsuX As Short, HisetsuY As Short
-        Dim HisetsuPnA1 As Short, HisetsuPnB1 As Short, HisetsuX1 As Short, HisetsuY1 As Short
+        Dim Red As Integer, HisetsuPnA As Integer, HisetsuPnB As Integer, HisetsuX As Integer, HisetsuY As Integer
+        Dim HisetsuPnA1 As Integer, HisetsuPnB1 As Integer, HisetsuX1 As Integer, HisetsuY1 As Integer
         Dim HihCol1 As Integer, Dashline As Short, HiWxY As Short, Xta As Short
         Dim G_Color As Color
         Dim HiWidS As Integer, CPBoxO As System.Drawing.Graphics, MySBrush As System.Drawing.SolidBrush
         Dim MyRect As Rectangle
         Dim MyPen As System.Drawing.Pen
 
-        ' A failing statement is skipped and the loop goes on; a CShort overflow leaves that pixel
-        ' variable at its previous value.
+        ' A failing statement is skipped and the loop goes on.
         On Error Resume Next
 
         ' Exits without clearing HiWnP, so the list from the last run stays in place.
@@ -75,8 +74,8 @@ Partial Module Module1
                 ' from Xmin; pixel y counts down from YMax because map y grows upward. Example:
                 ' stored x -1.5 with Xmin 140.1 and Xpc 0.001 gives (140.5 - 140.1) / 0.001 = 400
                 ' px.
-                HisetsuPnA = CShort((Lo95xy(4 * i) + 142 - Xmin) / Xpc) : HisetsuPnA1 = CShort((YMax - Lo95xy(1 + 4 * i) - 42) / Ypc)
-                HisetsuPnB = CShort((Lo95xy(2 + 4 * i) + 142 - Xmin) / Xpc) : HisetsuPnB1 = CShort((YMax - Lo95xy(3 + 4 * i) - 42) / Ypc)
+                HisetsuPnA = CInt((Lo95xy(4 * i) + 142 - Xmin) / Xpc) : HisetsuPnA1 = CInt((YMax - Lo95xy(1 + 4 * i) - 42) / Ypc)
+                HisetsuPnB = CInt((Lo95xy(2 + 4 * i) + 142 - Xmin) / Xpc) : HisetsuPnB1 = CInt((YMax - Lo95xy(3 + 4 * i) - 42) / Ypc)
                 HihCol1 = QBColor(12)
                 If MapSiz < 5 Then HiWxY = 0
 
@@ -113,6 +112,7 @@ Partial Module Module1
                         CPBoxO.FillRectangle(MySBrush, MyRect)
                         MyRect.X = HisetsuX1 - 1 : MyRect.Y = HisetsuY1 - 1 : MyRect.Width = 2 : MyRect.Height = 2
                         CPBoxO.FillRectangle(MySBrush, MyRect)
+                        MySBrush.Dispose()
 
                         ' The list grows in steps of 1001 slots. ReDim Preserve can only resize
                         ' the last dimension, so the segment index sits in the second one. Only
@@ -121,6 +121,7 @@ Partial Module Module1
                         HiWN += 1 : If HiWN > HiWidS Then HiWidS = HiWN + 1000 : ReDim Preserve HiWnP(2, HiWidS), HiZure(HiWidS)
                         HiWnP(2, HiWN) = i : HiZure(HiWN) = Xta
                     Else
+                        MyPen.Dispose()
                         G_Color = System.Drawing.ColorTranslator.FromOle(HihCol1)
                         MyPen = New System.Drawing.Pen(G_Color, Dashline)
                         Select Case Dashline
@@ -130,6 +131,7 @@ Partial Module Module1
                         End Select
                         CPBoxO.DrawLine(MyPen, CInt(HisetsuPnA), CInt(HisetsuPnA1), CInt(HisetsuPnB), CInt(HisetsuPnB1))
                     End If
+                    MyPen.Dispose()
                 End If
             End If
         Next i
@@ -146,8 +148,8 @@ Partial Module Module1
 
         Dim i As Integer
         Dim xpw As Single, xmw As Single, ypw As Single, ymw As Single
-        Dim Red As Integer, HisetsuPnA As Short, HisetsuPnB As Short, HisetsuX As Short, HisetsuY As Short
-        Dim HisetsuPnA1 As Short, HisetsuPnB1 As Short, HisetsuX1 As Short, HisetsuY1 As Short
+        Dim Red As Integer, HisetsuPnA As Integer, HisetsuPnB As Integer, HisetsuX As Integer, HisetsuY As Integer
+        Dim HisetsuPnA1 As Integer, HisetsuPnB1 As Integer, HisetsuX1 As Integer, HisetsuY1 As Integer
         Dim HihCol1 As Integer, Dashline As Short, HiWxY As Short, Xta As Short
         Dim G_Color As Color
         Dim HiWidS As Integer, CPBoxO As System.Drawing.Graphics, MySBrush As System.Drawing.SolidBrush
@@ -193,8 +195,8 @@ Partial Module Module1
             If MapSiz < 3 And (HihCol <> 8 Or HiTeiden(i) = 0) Then Continue For
 
             If Lo200xy(4 * i) + 142 < xpw And Lo200xy(1 + 4 * i) + 42 < ypw And Lo200xy(4 * i) + 142 > xmw And Lo200xy(1 + 4 * i) + 42 > ymw Then
-                HisetsuPnA = CShort((Lo200xy(4 * i) + 142 - Xmin) / Xpc) : HisetsuPnA1 = CShort((YMax - Lo200xy(1 + 4 * i) - 42) / Ypc)
-                HisetsuPnB = CShort((Lo200xy(2 + 4 * i) + 142 - Xmin) / Xpc) : HisetsuPnB1 = CShort((YMax - Lo200xy(3 + 4 * i) - 42) / Ypc)
+                HisetsuPnA = CInt((Lo200xy(4 * i) + 142 - Xmin) / Xpc) : HisetsuPnA1 = CInt((YMax - Lo200xy(1 + 4 * i) - 42) / Ypc)
+                HisetsuPnB = CInt((Lo200xy(2 + 4 * i) + 142 - Xmin) / Xpc) : HisetsuPnB1 = CInt((YMax - Lo200xy(3 + 4 * i) - 42) / Ypc)
                 HihCol1 = QBColor(12)
                 If MapSiz < 5 Then HiWxY = 0
 
@@ -225,10 +227,12 @@ Partial Module Module1
                         CPBoxO.FillRectangle(MySBrush, MyRect)
                         MyRect.X = HisetsuX1 - 1 : MyRect.Y = HisetsuY1 - 1 : MyRect.Width = 2 : MyRect.Height = 2
                         CPBoxO.FillRectangle(MySBrush, MyRect)
+                        MySBrush.Dispose()
 
                         HiWN += 1 : If HiWN > HiWidS Then HiWidS = HiWN + 1000 : ReDim Preserve HiWnP(2, HiWidS), HiZure(HiWidS)
                         HiWnP(2, HiWN) = i : HiZure(HiWN) = Xta
                     Else
+                        MyPen.Dispose()
                         G_Color = System.Drawing.ColorTranslator.FromOle(HihCol1)
                         MyPen = New System.Drawing.Pen(G_Color, Dashline)
                         Select Case Dashline
@@ -238,6 +242,7 @@ Partial Module Module1
                         End Select
                         CPBoxO.DrawLine(MyPen, CInt(HisetsuPnA), CInt(HisetsuPnA1), CInt(HisetsuPnB), CInt(HisetsuPnB1))
                     End If
+                    MyPen.Dispose()
                 End If
             End If
         Next i
@@ -313,7 +318,7 @@ Partial Module Module1
         Ymn = YN - (MapSizY + 200) / 2 * Ypc - 0.005 : YMax = YN + MapSizY / 2 * Ypc : Xmin = XE - MapSizX / 2 * Xpc
         Gt = 1 : HigikoN = -1 : RedLen = Len(Form2.Text2.Text)
 
-        If KaiDtn = 0 Then Exit Sub
+        If KaiDtn < 0 Then CPBoxO.Dispose() : Form2.Cursor = System.Windows.Forms.Cursors.Default : Exit Sub
 
         ' KaiDtn is the last index used, not a count.
         For i = 0 To KaiDtn
@@ -344,7 +349,7 @@ Partial Module Module1
                     ElseIf KaiColor = 3 Then
                         ' Modes 3 to 5 repeat modes 1, 2 and 0 for the feeder typed in Text2 and
                         ' paint all others white.
-                        If Form2.Text2.Text = Left(HyXY(0), RedLen) Or Form2.Text2.Text = Left(HyXY(1), RedLen) Then
+                        If Form2.Text2.Text = Left(HyXY(0), RedLen) Or Form2.Text2.Text = Left(HyXY(1), RedLen) Or Form2.Text2.Text = Left(Format(HyXY(0), "000000"), RedLen) Then
                             HziPbo = CShort((KaiYRY(i) \ 100) Mod 10)
                             If HziPbo = 6 Then HziPbo = 5
                             HihCol1 = QBColor(HziPbo + 8)
@@ -352,13 +357,13 @@ Partial Module Module1
                             HihCol1 = QBColor(7)                '白
                         End If
                     ElseIf KaiColor = 4 Then
-                        If Form2.Text2.Text = Left(HyXY(0), RedLen) Or Form2.Text2.Text = Left(HyXY(1), RedLen) Then
+                        If Form2.Text2.Text = Left(HyXY(0), RedLen) Or Form2.Text2.Text = Left(HyXY(1), RedLen) Or Form2.Text2.Text = Left(Format(HyXY(0), "000000"), RedLen) Then
                             HihCol1 = QBColor((KaiJotai(i) Mod 2) * 3 + 9)
                         Else
                             HihCol1 = QBColor(7)                '白
                         End If
                     ElseIf KaiColor = 5 Then
-                        If Form2.Text2.Text = Left(HyXY(0), RedLen) Or Form2.Text2.Text = Left(HyXY(1), RedLen) Then
+                        If Form2.Text2.Text = Left(HyXY(0), RedLen) Or Form2.Text2.Text = Left(HyXY(1), RedLen) Or Form2.Text2.Text = Left(Format(HyXY(0), "000000"), RedLen) Then
                             HihCol1 = QBColor(KaiFedNo(i) Mod 15)
                         Else
                             HihCol1 = QBColor(7)                '白
@@ -409,6 +414,7 @@ Partial Module Module1
                             For KaiRada = 0 To Dan
                                 CPBoxO.DrawEllipse(MyPen, KariX - (KaiRada + KaiPixel) * 2, KariY - (KaiRada + KaiPixel) * 2, (KaiRada + KaiPixel) * 2 * 2, (KaiRada + KaiPixel) * 2 * 2)
                             Next KaiRada
+                            MyPen.Dispose()
                         End If
                     End If
 
@@ -441,6 +447,7 @@ Partial Module Module1
                             ' px at KaiPixel 2.
                             KaiRada = -1
                             CPBoxO.DrawEllipse(MyPen, KariX - (KaiRada + KaiPixel) * 2, KariY - (KaiRada + KaiPixel) * 2, (KaiRada + KaiPixel) * 2 * 2, (KaiRada + KaiPixel) * 2 * 2)
+                            MyPen.Dispose()
 
                         End If
                     End If
@@ -472,7 +479,7 @@ Partial Module Module1
             Red2 = hiGrN(0, RedX)
             ' In the feeder-filtered colour modes, labels of other feeders are grey and the rest
             ' are black.
-            If KaiColor >= 3 And Form2.Text2.Text <> Left(CStr(KaiFedNo(Red2)), Len(Form2.Text2.Text)) Then
+            If KaiColor >= 3 And Form2.Text2.Text <> Left(CStr(KaiFedNo(Red2)), Len(Form2.Text2.Text)) And Form2.Text2.Text <> Left(Format(KaiFedNo(Red2), "000000"), Len(Form2.Text2.Text)) Then
                 G_Color = System.Drawing.ColorTranslator.FromOle(QBColor(8))
             Else : G_Color = System.Drawing.ColorTranslator.FromOle(QBColor(0))
             End If
@@ -511,8 +518,10 @@ Partial Module Module1
 
             MySBrush = New System.Drawing.SolidBrush(G_Color)
             CPBoxO.DrawString(Cf3, MyFont, MySBrush, CSng(hiGrN(2, RedX) + 2 - Cf1), CSng(hiGrN(3, RedX) + 2 + Cf2))
+            MySBrush.Dispose()
         Next RedX
         CPBoxO.Dispose()
+        MyFont.Dispose()
         Form2.Cursor = System.Windows.Forms.Cursors.Default
 
 
