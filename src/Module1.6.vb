@@ -108,11 +108,15 @@ Partial Module Module1
         Dim Bunki As Integer
         If MapSiz < 5 Then
             TrHyN = -1
+            FONT1.Dispose()
+            Gr.Dispose()
             Exit Sub
         End If
         If Form2.HiTr.Checked = False Then
             Form2.Cursor = System.Windows.Forms.Cursors.Default
             TrHyN = -1
+            FONT1.Dispose()
+            Gr.Dispose()
             Exit Sub
         End If
         Bunki = -1
@@ -191,11 +195,11 @@ Partial Module Module1
                         If tapN = 5 Then tapN = 1
                         Tcol = QBColor(tapN + 8)
                     ElseIf TrColor = 3 Then
-                        ' Modes 3 and 4 compare against the unpadded feeder number, unlike the
-                        ' six-digit filter above.
-                        If Form2.Text2.Text = Microsoft.VisualBasic.Left(TrFedNo(I) & "", Txr) Then Tcol = QBColor(12) Else Tcol = QBColor(7)
+                        ' Modes 3 and 4 match the unpadded feeder number and, like the filter
+                        ' above, the six-digit one.
+                        If Form2.Text2.Text = Microsoft.VisualBasic.Left(TrFedNo(I) & "", Txr) Or Form2.Text2.Text = Microsoft.VisualBasic.Left(Format(TrFedNo(I), "000000"), Txr) Then Tcol = QBColor(12) Else Tcol = QBColor(7)
                     ElseIf TrColor = 4 Then
-                        If Form2.Text2.Text = Microsoft.VisualBasic.Left(TrFedNo(I) & "", Txr) Then
+                        If Form2.Text2.Text = Microsoft.VisualBasic.Left(TrFedNo(I) & "", Txr) Or Form2.Text2.Text = Microsoft.VisualBasic.Left(Format(TrFedNo(I), "000000"), Txr) Then
                             Tcol = QBColor(TrTap(I) + 8)
                         Else
                             Tcol = QBColor(7)
@@ -252,11 +256,13 @@ Partial Module Module1
                         Points(3).Y = 座標高 - traN
                         Dim myPen = New Pen(ColorTranslator.FromOle(Tcol), YochiN)
                         Gr.DrawLines(myPen, Points)
+                        myPen.Dispose()
                     Next
                 End If
             End If
         Next
         Gr.Dispose()
+        FONT1.Dispose()
         Form2.Picture1.Refresh()
         Form2.Cursor = System.Windows.Forms.Cursors.Default
 
@@ -336,6 +342,7 @@ Partial Module Module1
                             Gr.DrawLine(myPen, CSng(xp - YY1 * 1.73 / 2), CSng(yp - YY1 / 2), CSng(xp + YY1 * 1.73 / 2), CSng(yp - YY1 / 2))
                             Gr.DrawLine(myPen, CSng(xp + YY1 * 1.73 / 2), CSng(yp - YY1 / 2), xp, yp + YY1)
                         Next
+                        myPen.Dispose()
                     End If
                     J = (Arshy(I) And 24)
                     If J > 0 Then
@@ -349,6 +356,7 @@ Partial Module Module1
             End If
         Next
         Gr.Dispose()
+        SolidBrush1.Dispose()
         Form2.Cursor = System.Windows.Forms.Cursors.Default
 
     End Sub
@@ -416,10 +424,12 @@ Partial Module Module1
                 Tkaipen = New Pen(ColorTranslator.FromOle(K1), TrSen)
                 ' Radius is 2 pixels, or 4 when MapSiz is above 7.
                 Gr.DrawEllipse(Tkaipen, Xp - (X3 + YochiN) * 2, Yp - (X3 + YochiN) * 2, (X3 + YochiN) * 2 * 2, (X3 + YochiN) * 2 * 2)
+                Tkaipen.Dispose()
 
             End If
         Next
         Gr.Dispose()
+        Form2.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
 
     ''' <summary>
@@ -509,9 +519,9 @@ Partial Module Module1
                         End If
 
                     ElseIf Form2.Hih.Checked = False Then
-                        ' A last digit d gives colour (d + 8) Mod 17; for example, 9 gives 0,
-                        ' which is black.
-                        J = QBColor(((((LoSiz(LSortNo(I))) And &HFFF) Mod 10) + 8) Mod 17)
+                        ' A last digit d gives colour ((d + 8) Mod 17) Mod 16; for example, 8 and
+                        ' 9 give 0, which is black.
+                        J = QBColor((((((LoSiz(LSortNo(I))) And &HFFF) Mod 10) + 8) Mod 17) Mod 16)
                     Else
                         If (LoSiz(LSortNo(I)) And &HFFF) Mod 10 = 9 Then
                             J = QBColor(0)
@@ -525,11 +535,13 @@ Partial Module Module1
                     If X2 <> 0 Or Y2 <> 0 Then
                         myPen = New Pen(ColorTranslator.FromOle(J), YochiN)
                         Gr.DrawLine(myPen, X1, Y1, X2, Y2)
+                        myPen.Dispose()
 
                         If MapSiz >= 6 Then
                             myPen = New Pen(ColorTranslator.FromOle(QBColor(8)), YochiN)
                             Gr.DrawEllipse(myPen, X1 - 1, Y1 - 1, 2, 2)
                             Gr.DrawEllipse(myPen, X2 - 1, Y2 - 1, 2, 2)
+                            myPen.Dispose()
                             LoWN += 1
                             ' Grows in steps of 101 like HiTrHN; only columns 0 to LoWN hold data.
                             If D < LoWN Then
@@ -559,6 +571,7 @@ Partial Module Module1
                 Y1 = (YMax - KisuuPoint(1, I)) / Ypc
                 circlePen = New Pen(ColorTranslator.FromOle(QBColor(12)), YochiN)
                 Gr.DrawEllipse(circlePen, X1 - 1, Y1 - 1, 2, 2)
+                circlePen.Dispose()
             Next
 
         End If
