@@ -581,9 +581,10 @@ Partial Module Module1
         NewDtF = 1
         Dim DI(5) As Short
         Dim De(5) As Short
-        ' From here on an error does not stop the function; execution continues with the next
-        ' statement.
-        On Error Resume Next
+        Dim rai As Short
+        ' From here on an error jumps to ERR_Renamed, which forgets the stored file time so the
+        ' next call reads the file again.
+        On Error GoTo ERR_Renamed
         If Dte1 <> FileDateTime(Form1.SVname.Text) Then
 
             Dte1 = FileDateTime(Form1.SVname.Text)
@@ -591,7 +592,6 @@ Partial Module Module1
             ' Mid from the 9th character keeps only the time part of the shown file time.
             If F2 = 1 Then Form2.LB4.Text = "雷Dt" & VB.Mid(Form1.Label3(1).Text, 9)
             RaiN = -1
-            Dim rai As Short
             rai = FreeFile()
             Dim Hm() As Hosyu.RaiTp
             FileOpen(rai, Form1.SVname.Text, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
@@ -630,7 +630,13 @@ Partial Module Module1
         Form1.Cursor = Cursors.Default
         Exit Function
 
-ERR_Renamed: ' ** VBC 警告: このラベルへの呼び出し参照数=0。 **
+ERR_Renamed: ' ** 読込エラー時の戻り先 **
+        Dte1 = Nothing
+        If rai <> 0 Then
+            FileClose(rai)
+            RaiN = -1
+        End If
+        NewDTlood_ol = 0
         Form1.Cursor = Cursors.Default
 
     End Function
