@@ -296,13 +296,13 @@ Module Module2
     ''' <summary>
     ''' Returns the index of Fed in TeiFedNo, or TeiFedSu when it is absent. The last key and result
     ''' are held in statics, so calling again with the same key returns the stored index without
-    ''' searching.
+    ''' searching while that slot still holds the key.
     ''' </summary>
     Function 停電フィーダ(ByRef Fed As Decimal) As Integer
-        Static sFed As Integer
+        Static sFed As Decimal
         Static iSub As Integer
         Dim I As Integer
-        If Fed = sFed Then
+        If Fed = sFed AndAlso iSub < TeiFedSu AndAlso TeiFedNo(iSub) = Fed Then
             停電フィーダ = iSub
         Else
             For I = 0 To TeiFedSu - 1
@@ -323,7 +323,7 @@ Module Module2
         Static sFed As Short
         Static iSub As Short
         Dim I As Short
-        If Fed = sFed Then
+        If Fed = sFed AndAlso iSub < TyousonN AndAlso TyousonNo(iSub) = Fed Then
             停電町村 = iSub
         Else
             For I = 0 To TyousonN - 1
@@ -454,7 +454,7 @@ Module Module2
         Else
             Form7.Text = "停電情報(ソート中)"
             ' Selection sort of feeders by key, ascending, so rows group by upper digits, then
-            ' feeder number, then municipality. TeiKosu rows 0 and 1 are swapped through the spare
+            ' feeder number, then municipality. TeiKosu rows 0 to 2 are swapped through the spare
             ' column TeiFedSu, which is why that column is rewritten with totals afterwards.
             For F = 0 To TeiFedSu - 1
                 Fc = TeiFedNo(F)
@@ -514,6 +514,7 @@ Module Module2
                 End If
             Next
             TeiTyouKosu(0, TyousonN) = 0
+            TeiTyouKosu(1, TyousonN) = 0
             For I = 0 To TyousonN - 1
                 TeiTyouKosu(0, TyousonN) = TeiTyouKosu(0, TyousonN) + TeiTyouKosu(0, I)
                 TeiTyouKosu(1, TyousonN) = TeiTyouKosu(1, TyousonN) + TeiTyouKosu(1, I)
@@ -542,15 +543,15 @@ Module Module2
                 Form7.DGV1.RowCount = TeiFedSu + 1
                 For F = 0 To TeiFedSu - 1
                     Ft = 0
-                    If Val(Form7.DGV1.Text) <> Int(TeiFedNo(F) Mod 1000000) Then
+                    If Val(CStr(Form7.DGV1(0, F).Value)) <> Int(TeiFedNo(F) Mod 1000000) Then
                         Ft = 1
                     End If
                     Form7.DGV1(0, F).Value = Format(Int(TeiFedNo(F)) Mod 1000000, "000000")
-                    If Form7.DGV1.Text <> Format(TeiKosu(0, F), "##,##0") Then
+                    If CStr(Form7.DGV1(3, F).Value) <> Format(TeiKosu(0, F), "##,##0") Then
                         Ft = 1
                         Form7.DGV1(3, F).Value = Format(TeiKosu(0, F), "##,##0")
                     End If
-                    If Form7.DGV1.Text <> Format(TeiKosu(1, F), "##,##0") Then
+                    If CStr(Form7.DGV1(2, F).Value) <> Format(TeiKosu(1, F), "##,##0") Then
                         Ft = 1
                         Form7.DGV1(2, F).Value = Format(TeiKosu(1, F), "##,##0")
                     End If
@@ -1141,8 +1142,10 @@ Module Module2
         Dim LoPPK() As Byte
         Dim KekP As Short
         Dim iip As Integer
+        Dim Vis() As Boolean
         ReDim LoPPT(20), LoPPS(20), LoPPK(20)
         If LoWN = -1 Then Exit Sub
+        ReDim Vis(LoWN)
         KekP = -1
         XkK = FkDnxy(2 * FkaI)
         YkK = FkDnxy(1 + (2 * FkaI))
@@ -1151,24 +1154,27 @@ Module Module2
         KkK = 8
 Tinp:
         For iip = 0 To LoWN
-            If LoWnP(2, iip) > -1 Then
+            If LoWnP(2, iip) > -1 And Not Vis(iip) Then
                 If (XkK = Loxy(4 * LoWnP(2, iip)) And YkK = Loxy(1 + 4 * LoWnP(2, iip))) And KkK >= Math.Abs(LoSiz(LoWnP(2, iip))) Mod 10 Then
                     KekLoLin(LoWnP(2, iip), Col)
                     KekP = KekP + 1
-                    ' The far end of each line found is pushed; the stack holds up to 21 pending
-                    ' points.
+                    ' The far end of each line found is pushed; the stack grows as needed.
+                    If KekP > UBound(LoPPT) Then ReDim Preserve LoPPT(KekP + 20), LoPPS(KekP + 20), LoPPK(KekP + 20)
                     LoPPT(KekP) = Loxy(2 + 4 * LoWnP(2, iip))
                     LoPPS(KekP) = Loxy(3 + 4 * LoWnP(2, iip))
                     LoPPK(KekP) = Math.Abs(LoSiz(LoWnP(2, iip))) Mod 10
-                    ' Negating the index marks the line as visited, so the > -1 test skips it on
-                    ' later passes.
+                    ' Negating the index and setting Vis mark the line as visited, so the test
+                    ' above skips it on later passes.
+                    Vis(iip) = True
                     LoWnP(2, iip) = LoWnP(2, iip) * -1
                 ElseIf (XkK = Loxy(2 + 4 * LoWnP(2, iip)) And YkK = Loxy(3 + 4 * LoWnP(2, iip))) And KkK >= Math.Abs(LoSiz(LoWnP(2, iip))) Mod 10 Then
                     KekLoLin(LoWnP(2, iip), Col)
                     KekP = KekP + 1
+                    If KekP > UBound(LoPPT) Then ReDim Preserve LoPPT(KekP + 20), LoPPS(KekP + 20), LoPPK(KekP + 20)
                     LoPPT(KekP) = Loxy(4 * LoWnP(2, iip))
                     LoPPS(KekP) = Loxy(1 + 4 * LoWnP(2, iip))
                     LoPPK(KekP) = Math.Abs(LoSiz(LoWnP(2, iip))) Mod 10
+                    Vis(iip) = True
                     LoWnP(2, iip) = LoWnP(2, iip) * -1
                 End If
             End If
@@ -1229,6 +1235,7 @@ Tinp:
                     ' LSortNo orders lines by x1, so the scan starts just before the current x and
                     ' ends once x1 is beyond x + 0.001. Lines of class 9 are not followed.
                     For I = LSatST(KekX(0) - 0.001) To LoDtn
+                        If ikn >= UBound(ik) Then ReDim Preserve ik(ikn + 151), KekOx(1, ikn + 151)
                         If (LoSiz(LSortNo(I)) And 4095) Mod 10 < 9 And Loxy(4 * LSortNo(I)) = KekX(0) And Loxy(1 + 4 * LSortNo(I)) = KekX(1) Then
                             If ikn = 0 Then
                                 ik(ikn) = LSortNo(I)
@@ -1239,7 +1246,7 @@ Tinp:
                             Else
                                 ' ik lists the lines already taken for this load point. A line is
                                 ' pushed only the first time, so loops in the network end. ik and
-                                ' KekOx hold at most 151 entries.
+                                ' KekOx grow as needed.
                                 For J = 0 To ikn - 1
                                     If ik(J) = LSortNo(I) Then Exit For
                                 Next
@@ -1356,6 +1363,8 @@ Tinp:
                 End If
             End If
         Next
+        Adsb.Dispose()
+        GraphCT.Dispose()
     End Sub
 
     ''' <summary>
