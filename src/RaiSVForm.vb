@@ -22,6 +22,7 @@ Friend Class RaiSVForm
     Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
         Dim hDate(1) As Integer
         Dim FilTxt As String
+        Dim FilNa As String
         Dim nDate As Integer
         Dim RaiSN As Integer
         Dim RaiNa As Integer
@@ -82,7 +83,10 @@ Friend Class RaiSVForm
                 Form2.GColor(6).Enabled = False
             End If
             Label4.Text = VB6.Format(nDate, "yyyy/mm/dd")
-            If Dir(FilTxt) <> "" Then
+            FilNa = ""
+            FilNa = Dir(FilTxt)
+            If FilNa <> "" Then
+                Err.Clear()
                 FileOpen(26, FilTxt, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
 
                 If Check3.Checked Then
@@ -95,6 +99,7 @@ Friend Class RaiSVForm
                     ReDim RaiTp2(RaiSN)
 
                     FileGet(26, RaiTp2)
+                    If Err.Number <> 0 Then GoTo T1
 
                     If Check1.Checked Then
 
@@ -136,6 +141,7 @@ Friend Class RaiSVForm
                     ReDim RaiTp(RaiSN)
 
                     FileGet(26, RaiTp)
+                    If Err.Number <> 0 Then GoTo T1
 
                     If Check1.Checked = False Then
                         RaiNa = RaiN
