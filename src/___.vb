@@ -53,7 +53,7 @@ Module 複素数
     End Function
     Function iDiv(ByVal A As Complex, ByVal B As Complex) As Complex
         Dim C As Complex
-        C = iPro(A, B)
+        C = iPQ(A, B)
         iDiv.R = C.R / (B.R ^ 2 + B.I ^ 2)
         iDiv.I = C.I / (B.R ^ 2 + B.I ^ 2)
     End Function
