@@ -32,22 +32,25 @@ Module 楕円新LLs
         Form1.Cursor = Cursors.WaitCursor
         Kako = 0
         NewDtF = 1
-        If 雷表示 = 0 Then NewDTlood = 0 : Exit Function
+        If 雷表示 = 0 Then NewDTlood = 0 : Form1.Cursor = Cursors.Default : Exit Function
         FileNm = Form1.SVname.Text
         If CommandL = "-G" Or InStr(CommandL, "F") > 0 Then
             G_Open(0, "SelveVikNewDT.UALF")
             FileNm = MyDir & "\teiden\SelveVikNewDT.UALF"
         End If
         On Error Resume Next
+        Err.Clear()
+        Dim ft As Date = FileDateTime(FileNm)
         ' bp is Static, so the file is re-read and the grid rebuilt only when its timestamp
         ' changes.
-        If FileDateTime(FileNm) <> bp Then ' 雷情報の更新(Ver0.86n の時は単なる {if True}  の様にしておく)
-            bp = FileDateTime(FileNm)
+        If Err.Number = 0 AndAlso ft <> bp Then ' 雷情報の更新(Ver0.86n の時は単なる {if True}  の様にしておく)
+            Dim fn As Short = CShort(FreeFile()) '未使用の整数を返す
+            FileOpen(fn, FileNm, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
+            If Err.Number <> 0 Then Form1.Cursor = Cursors.Default : Return 0
+            bp = ft
             Form1.Label3(1).Text = VB6.Format(bp, "yy/mm/dd hh:mm:ss")
             If F2 = 1 Then Form2.LB4.Text = "雷Dt" & Mid(Form1.Label3(1).Text, 9)
             RaiN = -1
-            Dim fn As Short = CShort(FreeFile()) '未使用の整数を返す
-            FileOpen(fn, FileNm, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
             ' Each record takes 35 bytes: 4+4+4+4+2+1+1, four Shorts (8) and three Shorts (6),
             ' plus 1. A 700-byte file gives 20 records and RaiN = 19. A trailing partial record is
             ' ignored, and a file shorter than one record leaves RaiN at -1.
@@ -56,6 +59,7 @@ Module 楕円新LLs
                 ReDim UALF_Rai(RaiN)
                 ReDim RaiDt(RaiN)
                 FileGet(fn, UALF_Rai)
+                If Err.Number <> 0 Then FileClose(fn) : bp = Nothing : RaiN = -1 : Form1.Cursor = Cursors.Default : Return 0
                 For i As Integer = 0 To RaiN
                     RaiDt(i).Dt.E = ECint(UALF_Rai(i).E)
                     RaiDt(i).Dt.N = NCint(UALF_Rai(i).N)
