@@ -141,7 +141,7 @@ Module 座標変換
 
     Function arcSin(ByVal x As Double) As Double
         If (x <= -1) Then
-            Return (3.0 / 2.0) * PI
+            Return -PI / 2.0
         ElseIf (x >= 1) Then
             Return PI / 2.0
         Else
@@ -310,7 +310,7 @@ Module 座標変換
         dlat = dlat / (m)
         dlon = (-dx * slon + dy * clon) / (w * clat)
         dh = dx * clat * clon + dy * clat * slon + dz * slat
-        dh = dh - da_a + (((f * da_a) + A + df_a) * ((slat ^ 2)))
+        dh = dh - da_a + (((f * da_a) + A * df_a) * ((slat ^ 2)))
         If (SEL = 0) Then
             Return radDo(lat + dlat)
         ElseIf (SEL = 1) Then
