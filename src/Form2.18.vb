@@ -353,6 +353,7 @@ Partial Friend Class Form2
 			Else
 				FileOpen(56, "\\files.example\2pub\pub\1285000_総合研究所\1650350_ネットワーク技術\配電\llsmap\共通メッシュ\太平洋沿岸の津波浸水想定Mesyu.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
 			End If
+			Try
 			' The file layout is MColMax at byte 1, then Mcol with Abs(MColMax)+1 entries, MDTMax,
 			' MesyuNo, MesyuDT, the name and a Short.
 			FileGet(56, MColMax, 1)
@@ -372,7 +373,9 @@ Partial Friend Class Form2
 			' byte length, so 20 full-width characters put it 40 bytes past pos.
 			pos += Encoding.GetEncoding("shift-jis").GetByteCount(MDTName)
 			FileGet(56, Tsunami, pos)
-			FileClose(56)
+			Finally
+				FileClose(56)
+			End Try
 
 			' A negative value stands for a reciprocal: -4 gives Kyori 0.25. Positive values are
 			' used as they are.
@@ -388,15 +391,17 @@ Partial Friend Class Form2
 			MesyuJyo(1).Checked = True
 
 			If MesyuJyo(0).Checked = True Then
-				' T_R_col has 21 entries, so Abs(MColMax) must be 20 or less.
-				Dim T_R_col(20) As Integer, MGbB As Short, MGbG As Short, MGbR As Short, i As Short, Ix As Short, Iy As Short, P_Col As Color
+				' T_R_col holds one entry per legend row. The colour formula divides by at least 1, so
+				' zero gives a single row.
+				Dim T_R_col(Math.Abs(MColMax)) As Integer, MGbB As Short, MGbG As Short, MGbR As Short, i As Short, Ix As Short, Iy As Short, P_Col As Color
+				Dim CN As Integer = Math.Max(1, Math.Abs(MColMax))
 
 				For i = 0 To Math.Abs(MColMax)
 					' This is half a cosine/sine turn. i = 0 gives MGbR 256 and MGbB 0, the last i
 					' gives MGbR near 0 and MGbB near 256, and MGbG peaks in the middle.
-					MGbR = (Math.Cos(i / Math.Abs(MColMax) * 3.14) + 1) * 128
-					MGbG = Math.Sin(i / Math.Abs(MColMax) * 3.14) * 256
-					MGbB = (Math.Cos(i / Math.Abs(MColMax) * 3.14) - 1) * -128
+					MGbR = (Math.Cos(i / CN * 3.14) + 1) * 128
+					MGbG = Math.Sin(i / CN * 3.14) * 256
+					MGbB = (Math.Cos(i / CN * 3.14) - 1) * -128
 					T_R_col(i) = RGB(MGbB, MGbG, MGbR)
 
 				Next i
