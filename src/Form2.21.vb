@@ -270,7 +270,9 @@ Partial Friend Class Form2
 
     Private Sub 地番図読み込みToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 地番図読み込みToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
+        Dim oldImage As Image = Picture9.Image
         Picture9.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         Picture9.Width = 10
         Picture9.SizeMode = PictureBoxSizeMode.AutoSize
         Picture9.Refresh()

@@ -85,7 +85,9 @@ Partial Friend Class Form2
         Picture9.Width = myImage.Width / W
         Picture9.Height = myImage.Height / W
         Picture9.SizeMode = PictureBoxSizeMode.StretchImage
+        Dim oldImage As Image = Picture9.Image
         Picture9.Image = myImage
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         If Pi9_V.Checked Then Picture9.Refresh()
         KozW_No(0) = -1
         CheckBox3.Checked = False
@@ -128,7 +130,9 @@ Partial Friend Class Form2
         If f.ShowDialog() <> DialogResult.OK Then Exit Sub
         P9_FN = f.FileName
         Picture9.SizeMode = PictureBoxSizeMode.AutoSize
+        Dim oldImage As Image = Picture9.Image
         Picture9.Image = CreateImage(f.FileName)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         fLen = FileLen(f.FileName)
         FileOpen(56, f.FileName, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
         If InStrRev(LCase(f.FileName), ".pnd3") > 0 Then
