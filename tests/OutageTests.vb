@@ -146,6 +146,24 @@ Public Class OutageTests
     End Sub
 
     <Fact>
+    Public Sub TownTimeSeriesKeepsEachTownsHistoryAsTownsComeIn()
+        InCacheMode(Sub()
+                        ' Out one after another: 205 (電源 10), then 208 (2), then 204 (12), which sorts
+                        ' in ahead of 205, the town looked up last when 208 came in.
+                        FukaTeiden(0) = 0 : FukaTeiden(2) = 0 : FukaTeiden(4) = 0
+                        Form2.市町村_Click(Form2.市町村(2), EventArgs.Empty)
+                        FukaTeiden(0) = 1
+                        停電集計() : 時系列処理()
+                        FukaTeiden(2) = 1 : FukaTeiden(4) = 1
+                        停電集計() : 時系列処理()
+                        ' Each row keeps its own town's history in the three snapshots.
+                        Dim g As DataGridView = Form9.DGV1
+                        Assert.Equal(New Object() {"204", "0", "0", "12"}, Cells(g, 1, 0, 2, 0, 3, 0, 4, 0))
+                        Assert.Equal(New Object() {"205", "10", "10", "10"}, Cells(g, 1, 1, 2, 1, 3, 1, 4, 1))
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ReloadReadsOnlyFilesNewerThanTheLastRead()
         InCacheMode(Sub()
                         ' Local mode: file times decide. Lines and switches count as read in the future.

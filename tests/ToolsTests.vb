@@ -136,11 +136,13 @@ Public Class ToolsTests
         StartProgram()
         OnUi(Sub()
                  Poles()
+                 ' A stay at B in slot 2 (group 1): B's pull now lies to one side, but the stay,
+                 ' 22.5 degrees off, leaves only tan 22.5 = 0.41 of it (not over 0.6).
+                 WriteDat(DataDir, "Sisen.dat", 0I, New Single() {-0.648, 1.064}, New Byte() {32 + 2})
                  View(10, 141.35, 43.064)
                  ' The search turns on the lines and supports. A has a line on each side; C's one
                  ' line runs east, so C is flagged (level 2: one low-voltage line in the pull's
-                 ' direction, no stay). B's one line runs west: its slot (16) has no repeat
-                 ' within the 48-slot sweep, so the one-side test does not see it.
+                 ' direction, no stay). B, its one line running west, is not.
                  If Form2.不平衡荷重柱検索ToolStripMenuItem.Checked Then Form2.不平衡荷重柱検索ToolStripMenuItem.PerformClick()
                  Form2.不平衡荷重柱検索ToolStripMenuItem.PerformClick()
                  Assert.True(Form2.リスト出力ToolStripMenuItem.Enabled)
@@ -202,6 +204,33 @@ Public Class ToolsTests
                  Assert.Equal("33.3", Form2.DGV1(1, 0).Value)
                  ' 選択画像copy runs; Mono's clipboard keeps no images, so there is nothing to read back.
                  Press(Form2.Command18)
+                 Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
+                 Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+                 Home()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EarthingGroupOfThePickedFirstSpanComesFirst()
+        StartProgram()
+        OnUi(Sub()
+                 Poles()
+                 ' One common electrode of 100 ohm at the high-voltage pole 141.35/43.06, off the
+                 ' low-voltage lines.
+                 Using w As New BinaryWriter(File.Create(Path.Combine(DataDir, "EDtF.dat")))
+                     w.Write(-0.65F) : w.Write(1.06F) : w.Write(CByte(4)) : w.Write(CByte(0)) : w.Write(CByte(1))
+                     w.Write(100S) : w.Write(0S)
+                 End Using
+                 View(9, 141.35, 43.064)
+                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+                 If Form2.Earth.Checked Then Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+                 Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+                 If Not Form2.共同接地管理円.Checked Then Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
+                 ' The pick at pole A hits span C-A, line 0: its group, with no electrode, is row 0;
+                 ' the electrode follows on its own.
+                 Press(Form2.Command15)
+                 Assert.Equal(New Object() {"グループ1", "-", "-"}, {Form2.DGV1(0, 0).Value, Form2.DGV1(1, 0).Value, Form2.DGV1(2, 0).Value})
+                 Assert.Equal("100.0", Form2.DGV1(2, 1).Value)
                  Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
                  Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
                  Home()
