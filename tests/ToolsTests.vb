@@ -179,26 +179,32 @@ Public Class ToolsTests
              End Sub)
     End Sub
 
+    ''' <summary>Writes common electrodes (Syu 4), each as stored x, y (lon - 142, lat - 42) and ohm,
+    ''' shows the supports and low-voltage lines, and presses 抵抗値検索 with the pick at pole A,
+    ''' the view's centre (the small circle's centre).</summary>
+    Private Sub PickEarthing(ByVal electrodes As Object()())
+        Poles()
+        Using w As New BinaryWriter(File.Create(Path.Combine(DataDir, "EDtF.dat")))
+            For Each e As Object() In electrodes
+                w.Write(CSng(e(0))) : w.Write(CSng(e(1))) : w.Write(CByte(4)) : w.Write(CByte(0)) : w.Write(CByte(1))
+                w.Write(CShort(e(2))) : w.Write(0S)
+            Next
+        End Using
+        View(9, 141.35, 43.064)
+        Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
+        If Form2.Earth.Checked Then Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+        Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
+        If Not Form2.共同接地管理円.Checked Then Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
+        Press(Form2.Command15)
+    End Sub
+
     <Fact>
     Public Sub EarthingResistanceOfAGroup()
         StartProgram()
         OnUi(Sub()
-                 Poles()
-                 ' Common electrodes (Syu 4) of 50 and 100 ohm at C and B, joined through A.
-                 Using w As New BinaryWriter(File.Create(Path.Combine(DataDir, "EDtF.dat")))
-                     For Each e As Object() In {New Object() {-0.652F, 50S}, New Object() {-0.648F, 100S}}
-                         w.Write(CSng(e(0))) : w.Write(1.064F) : w.Write(CByte(4)) : w.Write(CByte(0)) : w.Write(CByte(1))
-                         w.Write(CShort(e(1))) : w.Write(0S)
-                     Next
-                 End Using
-                 View(9, 141.35, 43.064)
-                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
-                 If Form2.Earth.Checked Then Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
-                 Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
-                 If Not Form2.共同接地管理円.Checked Then Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
-                 ' The picked point (the small circle's centre) sits at the view's centre, on pole A:
-                 ' the circle turns green.
-                 Press(Form2.Command15)
+                 ' Common electrodes of 50 and 100 ohm at C and B, joined through A: the circle
+                 ' turns green.
+                 PickEarthing({New Object() {-0.652F, 1.064F, 50S}, New Object() {-0.648F, 1.064F, 100S}})
                  Assert.Equal(Color.FromArgb(160, 128, 255, 128), Form2.Shape1_3_FillColor)
                  Assert.Equal("グループ1", Form2.DGV1(0, 0).Value)
                  Assert.Equal("33.3", Form2.DGV1(1, 0).Value)
@@ -214,21 +220,10 @@ Public Class ToolsTests
     Public Sub EarthingGroupOfThePickedFirstSpanComesFirst()
         StartProgram()
         OnUi(Sub()
-                 Poles()
-                 ' One common electrode of 100 ohm at the high-voltage pole 141.35/43.06, off the
-                 ' low-voltage lines.
-                 Using w As New BinaryWriter(File.Create(Path.Combine(DataDir, "EDtF.dat")))
-                     w.Write(-0.65F) : w.Write(1.06F) : w.Write(CByte(4)) : w.Write(CByte(0)) : w.Write(CByte(1))
-                     w.Write(100S) : w.Write(0S)
-                 End Using
-                 View(9, 141.35, 43.064)
-                 Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
-                 If Form2.Earth.Checked Then Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
-                 Form2.Earth_Click(Form2.Earth, EventArgs.Empty)
-                 If Not Form2.共同接地管理円.Checked Then Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
-                 ' The pick at pole A hits span C-A, line 0: its group, with no electrode, is row 0;
-                 ' the electrode follows on its own.
-                 Press(Form2.Command15)
+                 ' One electrode of 100 ohm at the high-voltage pole 141.35/43.06, off the
+                 ' low-voltage lines. The pick at pole A hits span C-A, line 0: its group, with no
+                 ' electrode, is row 0; the electrode follows on its own.
+                 PickEarthing({New Object() {-0.65F, 1.06F, 100S}})
                  Assert.Equal(New Object() {"グループ1", "-", "-"}, {Form2.DGV1(0, 0).Value, Form2.DGV1(1, 0).Value, Form2.DGV1(2, 0).Value})
                  Assert.Equal("100.0", Form2.DGV1(2, 1).Value)
                  Form2.共同接地管理円_Click(Form2.共同接地管理円, EventArgs.Empty)
