@@ -68,6 +68,27 @@ Public Class EquipmentTests
     End Sub
 
     <Fact>
+    Public Sub LowVoltageSpansDrawInThePlainColours()
+        StartProgram()
+        ' TeiatuSen.dat: count, spans (x1, y1, x2, y2), size codes; a code's last digit picks its colour.
+        WriteDat(DataDir, "TeiatuSen.dat", 1I, New Single() {-0.652, 1.064, -0.65, 1.064, -0.65, 1.064, -0.648, 1.064, 0}, New Short() {5, 38})
+        OnUi(Sub()
+                 Dim hih As Boolean = Form2.Hih.Checked
+                 If hih Then Form2.Hih.PerformClick()
+                 LoDtn = 0
+                 ViewAt(141.35, 43.064, 8)
+                 ' Without the high-voltage layer, the span whose code ends in 8 is drawn too.
+                 Form2.HiLo.PerformClick()
+                 Try
+                     Assert.Equal(1, LoWN)
+                 Finally
+                     Form2.HiLo.PerformClick()
+                     If hih Then Form2.Hih.PerformClick()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TransmissionLinesAndUndergroundRoutes()
         StartProgram()
         ' TetouW.dat: line and tower counts (Double), names, towers per line, towers (x, y, No; world

@@ -224,6 +224,14 @@ Public Class LightningTests
                  AnswerFileDialog(bin)
                  Form1.BaiOut_Click(Form1.BaiOut, New EventArgs())
                  Assert.Equal(18L, New FileInfo(bin).Length)          ' two 9-byte RaiTp records
+                 ' A name without extension in a folder with a dot in its name gets the extension there.
+                 Dim dotted As String = Directory.CreateDirectory(Path.Combine(DataDir, "a.b")).FullName
+                 AnswerFileDialog(Path.Combine(dotted, "list"))
+                 Form2.雷out_Click(Form2.雷out, New EventArgs())
+                 Assert.True(File.Exists(Path.Combine(dotted, "list.csv")))
+                 AnswerFileDialog(Path.Combine(dotted, "list"))
+                 Form1.BaiOut_Click(Form1.BaiOut, New EventArgs())
+                 Assert.True(File.Exists(Path.Combine(dotted, "list.UALF")))
              End Sub)
     End Sub
 
@@ -248,6 +256,11 @@ Public Class LightningTests
                  AnswerFileDialog(mes)
                  Form2.RaiMesyuPut_Click(Form2.RaiMesyuPut, New EventArgs())
                  Assert.Equal(4L * (4 + 571 * 523 * 4), New FileInfo(mes).Length)
+                 ' In a folder with a dot in its name, a name without extension is saved there as .mes.
+                 Dim dotted As String = Directory.CreateDirectory(Path.Combine(DataDir, "m.n")).FullName
+                 AnswerFileDialog(Path.Combine(dotted, "mesh"))
+                 Form2.RaiMesyuPut_Click(Form2.RaiMesyuPut, New EventArgs())
+                 Assert.True(File.Exists(Path.Combine(dotted, "mesh.mes")))
                  ' 読み込み(追記) adds the file cell by cell.
                  AnswerFileDialog(mes)
                  Form2.RaiMesyuGet_Click(Form2.RaiMesyuGet(1), New EventArgs())

@@ -85,6 +85,24 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
+    Public Sub J14_NarrowWindowResizesWithoutError()
+        OnStartView(Sub()
+                        ' At a width of 645 the title gets 45 - 50 spaces, that is none. A resize runs in the
+                        ' window's message handling, which hands what it throws to Application.ThreadException.
+                        Dim err As Exception = Nothing
+                        Dim h As Threading.ThreadExceptionEventHandler = Sub(s, a) err = a.Exception
+                        Dim w As Integer = Form2.Width
+                        AddHandler Application.ThreadException, h
+                        Form2.Width = 645
+                        RemoveHandler Application.ThreadException, h
+                        ' Back at the start width the wider map is chosen; the start's map size is put back.
+                        Form2.Width = w
+                        Form2.MapBic_Click(Form2.MapBic(0), EventArgs.Empty)
+                        Assert.Null(err)
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J13_TileLayerComposesTheViewFromTheTileHelper()
         OnStartView(Sub()
                         Dim mode As String = CommandL, cwd As String = Environment.CurrentDirectory

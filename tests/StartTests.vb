@@ -82,6 +82,8 @@ Public Class StartTests
                      Form2.HPoji_Click(Form2.HPoji(1), EventArgs.Empty)
                      Assert.False(File.Exists(png))
                      Assert.StartsWith("0 ", Trim(File.ReadAllLines(pas)(18)))
+                     ' Clearing again, with no image left, goes through too.
+                     Form2.HPoji_Click(Form2.HPoji(1), EventArgs.Empty)
                  Finally
                      Form2.Panel1.BackgroundImage = Nothing
                      Array.Copy(saved, HPojisyon, 6)
