@@ -1,4 +1,4 @@
-' Equipment layers (J03, J19-J25) through the program's own menus, loaders and drawing, on files
+' Equipment layers through the program's own menus, loaders and drawing, on files
 ' written into the started program's data folder in the loaders' layouts. Each test puts back
 ' the menu state it changed.
 Public Class EquipmentTests

@@ -1,4 +1,4 @@
-' Lightning jobs J04-J11 through the program's own routines and handlers, on files written in the
+' Lightning jobs through the program's own routines and handlers, on files written in the
 ' program's own layouts (UALF_RaiTp records with FilePut, the text layouts the loaders read).
 ' File dialogs are answered as a user answers them: the name typed, then the button pressed.
 Public Class LightningTests
@@ -102,9 +102,9 @@ Public Class LightningTests
         Assert.Equal(CByte(255), CRaI(300))
     End Sub
 
-    '---------------------------------------------------------------- J04
+    '---------------------------------------------------------------- 最新雷情報取得
     <Fact>
-    Public Sub J04_LatestFileIsReadByNewDTlood()
+    Public Sub LatestFileIsReadByNewDTlood()
         StartProgram()
         Dim t0 As Integer = CDeL(Now)
         Dim f As String = WriteUALF("latest.UALF", Strike(t0 - 600, 43.06, 141.35, -25, 0),
@@ -130,7 +130,7 @@ Public Class LightningTests
     End Sub
 
     <Fact>
-    Public Sub J04_StrikeListHonoursTimeAndArea()
+    Public Sub StrikeListHonoursTimeAndArea()
         StartProgram()
         Dim t0 As Integer = CDeL(Now)
         Dim f As String = WriteUALF("list.UALF", Strike(t0 - 1800, 43.5, 141.6, -30, 0),
@@ -157,9 +157,9 @@ Public Class LightningTests
              End Sub)
     End Sub
 
-    '---------------------------------------------------------------- J06 and J11
+    '---------------------------------------------------------------- ﾌﾗﾝｸﾘﾝJP雷DT読み込み and 時間変化確認
     <Fact>
-    Public Sub J06_FixedWidthTextAndJ11_TimeLapse()
+    Public Sub FixedWidthTextAndTimeLapse()
         StartProgram()
         Dim f As String = Path.Combine(DataDir, "franklin.txt")
         Dim l94 As String = "2024/07/15 12:00:00".PadRight(30) & "43.1234 141.5678".PadRight(41) & "-25.0 ".PadRight(23)
@@ -190,9 +190,9 @@ Public Class LightningTests
              End Sub)
     End Sub
 
-    '---------------------------------------------------------------- J08
+    '---------------------------------------------------------------- CSVファイル出力, Excel用コピー, バイナリ出力
     <Fact>
-    Public Sub J08_CsvClipboardAndBinaryExport()
+    Public Sub CsvClipboardAndBinaryExport()
         StartProgram()
         Dim t0 As Integer = CDeL(Now)
         Dim f As String = WriteUALF("export.UALF", Strike(t0 - 600, 43.25, 141.5, -25, 0), Strike(t0 - 300, 40.5, 141.5, 12, 1))
@@ -235,9 +235,9 @@ Public Class LightningTests
              End Sub)
     End Sub
 
-    '---------------------------------------------------------------- J09
+    '---------------------------------------------------------------- 雷メッシュデータ
     <Fact>
-    Public Sub J09_DensityMeshCountSaveAppendShow()
+    Public Sub DensityMeshCountSaveAppendShow()
         StartProgram()
         Dim mes As String = NewName(".mes")
         OnUi(Sub()
@@ -276,9 +276,9 @@ Public Class LightningTests
              End Sub)
     End Sub
 
-    '---------------------------------------------------------------- J10 and J11
+    '---------------------------------------------------------------- 雷表示色 and 時間変化確認
     <Fact>
-    Public Sub J10_StrikesDrawnHiddenAndTimeWindow()
+    Public Sub StrikesDrawnHiddenAndTimeWindow()
         StartProgram()
         Dim t0 As Integer = CDeL(Now)
         OnUi(Sub()
@@ -309,9 +309,9 @@ Public Class LightningTests
              End Sub)
     End Sub
 
-    '---------------------------------------------------------------- issue 15
+    '---------------------------------------------------------------- Form1's ﾌﾗﾝｸﾘﾝJP items, 雲間雷も表示, 接地 and playback
     <Fact>
-    Public Sub J06_Form1FranklinItemsLoadAndAppend()
+    Public Sub Form1FranklinItemsLoadAndAppend()
         StartProgram()
         Dim f As String = Path.Combine(DataDir, "franklin1.txt")
         File.WriteAllLines(f, New String() {"2024/07/15 12:00:00".PadRight(30) & "43.1234 141.5678".PadRight(41) & "-25.0 ".PadRight(23)})
@@ -327,7 +327,7 @@ Public Class LightningTests
     End Sub
 
     <Fact>
-    Public Sub J10_CloudFlashesAndEarthingShowWhenChosen()
+    Public Sub CloudFlashesAndEarthingShowWhenChosen()
         StartProgram()
         Dim t0 As Integer = CDeL(Now)
         OnUi(Sub()
@@ -347,7 +347,7 @@ Public Class LightningTests
     End Sub
 
     <Fact>
-    Public Sub J11_PlaybackShowsEachStrike()
+    Public Sub PlaybackShowsEachStrike()
         StartProgram()
         Dim f As String = Path.Combine(DataDir, "playback.txt")
         OnUi(Sub()

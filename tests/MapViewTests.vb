@@ -1,4 +1,4 @@
-' Map view (J12-J15) through Form2 as the program joins it, and the rules those jobs rest on:
+' Map view through Form2 as the program joins it, and the rules those jobs rest on:
 ' tile numbers from a position and a zoom, and screen pixel to map position.
 Public Class MapViewTests
 
@@ -32,7 +32,7 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
-    Public Sub J12_MapDisplayShowsTheMapAndShowRecentresOnTheMarkedPoint()
+    Public Sub MapDisplayShowsTheMapAndShowRecentresOnTheMarkedPoint()
         OnStartView(Sub()
                         Raise(AlreZo.My.MyProject.Forms.Form1.Command2, "Click", EventArgs.Empty)
                         Assert.True(Form2.Visible)
@@ -45,7 +45,7 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
-    Public Sub J14_ScaleChoiceFramesItsPartAndShowDrawsItAtThatScale()
+    Public Sub ScaleChoiceFramesItsPartAndShowDrawsItAtThatScale()
         OnStartView(Sub()
                         Form2.Option1(3).Checked = True
                         Assert.Equal(3S, Sizu)
@@ -65,7 +65,7 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
-    Public Sub J14_ArrowMovesTheCentreByHalfTheMap()
+    Public Sub ArrowMovesTheCentreByHalfTheMap()
         OnStartView(Sub()
                         Dim E0 As Double = XE, N0 As Double = YN
                         Raise(Form2.Image1(5), "Click", EventArgs.Empty)
@@ -75,7 +75,7 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
-    Public Sub J14_MapSizeSizesThePicture()
+    Public Sub MapSizeSizesThePicture()
         OnStartView(Sub()
                         Form2.MapBic_Click(Form2.MapBic(1), EventArgs.Empty)
                         Assert.Equal(New Size(1604, 1204), Form2.Picture1.Size)
@@ -85,7 +85,7 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
-    Public Sub J14_NarrowWindowResizesWithoutError()
+    Public Sub NarrowWindowResizesWithoutError()
         OnStartView(Sub()
                         ' At a width of 645 the title gets 45 - 50 spaces, that is none. A resize runs in the
                         ' window's message handling, which hands what it throws to Application.ThreadException.
@@ -103,7 +103,7 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
-    Public Sub J13_TileLayerComposesTheViewFromTheTileHelper()
+    Public Sub TileLayerComposesTheViewFromTheTileHelper()
         OnStartView(Sub()
                         Dim mode As String = CommandL, cwd As String = Environment.CurrentDirectory
                         ' Mode word K: tiles come through MDS2.exe, which writes them where the program runs.
@@ -127,7 +127,7 @@ Public Class MapViewTests
     End Sub
 
     <Fact>
-    Public Sub J15_MapColourAndGreyOutline()
+    Public Sub MapColourAndGreyOutline()
         OnStartView(Sub()
                         Form2.MapCol_Click(Form2.MapCol(0), EventArgs.Empty)
                         Assert.Equal(0S, MapColor)

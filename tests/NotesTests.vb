@@ -1,4 +1,4 @@
-' Notes, KML track, GPS sentences, image output and maintenance points (J40-J47), through Form2's
+' Notes, KML track, GPS sentences, image output and maintenance points, through Form2's
 ' own handlers on the started program. Dialogs the handlers open are answered as a user would.
 Public Class NotesTests
 

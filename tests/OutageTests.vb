@@ -1,4 +1,4 @@
-' J32-J34 outages: the loads' outage flags totalled per feeder (Form7), the time series per
+' Outages: the loads' outage flags totalled per feeder (Form7), the time series per
 ' feeder (Form8) and per town (Form9), the reload by file time and the branch check. The outage
 ' tables read Feeder.dat from the web cache folder only (the local mode names a fixed share), so
 ' these tests run the program in its cache mode "F" on a folder of their own, every file already

@@ -1,4 +1,4 @@
-' Overlays, parcel and forest maps (J16-J18), from the program's start.
+' Overlays, parcel and forest maps, from the program's start.
 Public Class OverlayTests
 
     <Fact>

@@ -1,4 +1,4 @@
-' Search jobs J35-J39: pole and switch number, degrees/minutes/seconds, geotagged JPEG,
+' Search jobs: pole and switch number, degrees/minutes/seconds, geotagged JPEG,
 ' plane-rectangular coordinates, datum method, run through Form2 as the user does.
 Public Class SearchTests
     Implements IDisposable

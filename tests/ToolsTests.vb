@@ -1,4 +1,4 @@
-' Editing and analysis tools (J18, J26-J31) on the started program and its data folder (TestData):
+' Editing and analysis tools on the started program and its data folder (TestData):
 ' high-voltage poles at 141.34/43.06, 141.35/43.06, 141.35/43.07. Poles() adds three supports
 ' C, A, B at 141.348, 141.35, 141.352 (43.064) joined by two low-voltage spans C-A and A-B.
 Public Class ToolsTests
