@@ -9,10 +9,7 @@ Partial Module Google
 
                 ' Decodes the body as UTF-8 whatever charset the server declares.
                 Using sr As New StreamReader(st, Encoding.GetEncoding("UTF-8"))
-                    Dim s As String = sr.ReadToEnd
-                    sr.Close()
-                    st.Close()
-                    Return s
+                    Return sr.ReadToEnd
                 End Using
             End Using
         End Using
