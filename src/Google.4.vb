@@ -220,13 +220,13 @@ L1:     Form2.TimLoop(200)
         Resume
     End Sub
 
-    Private Function ReloadBingTile(Url As String, Path As String) As Image
+    Private Function ReloadBingTile(Url As String, FileName As String) As Image
         Try
             Dim b As Byte() = GetWebFile(Url)
-            If b Is Nothing OrElse UBound(b) <= 100 Then Return Nothing
-            System.IO.File.WriteAllBytes(Path, b)
+            If UBound(b) <= 100 Then Return Nothing
+            System.IO.File.WriteAllBytes(FileName, b)
             cx(1) = cx(1) + 1
-            Return CreateImage(Path)
+            Return CreateImage(FileName)
         Catch
             Return Nothing
         End Try
