@@ -71,8 +71,9 @@ Public Class NASアクセス
     ''' </summary>
     Public Shared Function NAS() As Boolean
         ServerUNC = "\\10.127.252.69\SelveVikDt"
-        ServerId = "mapreader"
-        ServerPass = "YOUR_PASSWORD"
+        ' The share account comes from the program's settings (AlreZo.exe.config).
+        ServerId = System.Configuration.ConfigurationManager.AppSettings("NasUser")
+        ServerPass = System.Configuration.ConfigurationManager.AppSettings("NasPassword")
         Dim AN As Boolean
         Dim n As New NETRESOURCE
         n = New NETRESOURCE
