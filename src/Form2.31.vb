@@ -36,8 +36,8 @@ Partial Friend Class Form2
     End Sub
 
     ''' <summary>
-    ''' 低風圧電線 95SQ (CL95.dat, Lo95Lood, drawn by Lo95Pr) and 200SQ (Lo200Lood reads CL95.dat,
-    ''' as the code names it; drawn by Lo200Pr), both inside HiKouPr, so the high-voltage layer is
+    ''' 低風圧電線 95SQ (CL95.dat, Lo95Lood, drawn by Lo95Pr) and 200SQ (CL200.dat, Lo200Lood, drawn
+    ''' by Lo200Pr), both inside HiKouPr, so the high-voltage layer is
     ''' switched on with them. They share HiWnP for the click pick, so only one is on.
     ''' </summary>
     Private Sub SQToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SQToolStripMenuItem.Click, SQToolStripMenuItem1.Click

@@ -264,10 +264,10 @@ Partial Module Module1
                 Pas = DefltPas & "\"
             End If
             If CommandL = "-G" Or InStr(CommandL, "F") > 0 Then
-                G_Open(SitenCx, "CL95.dat")     'G_DRV
+                G_Open(SitenCx, "CL200.dat")     'G_DRV
             End If
 
-            FileOpen(56, Pas & "CL95.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.[Shared])
+            FileOpen(56, Pas & "CL200.dat", OpenMode.Binary, OpenAccess.Read, OpenShare.[Shared])
             FileGet(56, Lo200N)  '経路データ数読み込み
             ReDim Lo200xy(Lo200N * 4 + 3)
             ReDim Lo200Fn(Lo200N)

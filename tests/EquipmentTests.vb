@@ -35,9 +35,11 @@ Public Class EquipmentTests
     Public Sub HighVoltageIndividualDataAndLowWindPressureLines()
         StartProgram()
         WriteK_KouatuSen()
-        ' CL95.dat (read by both 95SQ and 200SQ): count, spans, feeder, length, display, make year, work day.
+        ' CL95.dat (95SQ) and CL200.dat (200SQ): count, spans, feeder, length, display, make year, work day.
         WriteDat(DataDir, "CL95.dat", 1I, New Single() {-0.66, 1.06, -0.65, 1.06, -0.65, 1.06, -0.65, 1.07},
                  New Integer() {950001, 950001}, New Short() {10, 10}, New Byte() {1, 1}, New Byte() {95, 95}, New Short() {0, 0})
+        WriteDat(DataDir, "CL200.dat", 1I, New Single() {-0.66, 1.06, -0.65, 1.06, -0.65, 1.06, -0.65, 1.07},
+                 New Integer() {2000001, 2000001}, New Short() {10, 10}, New Byte() {1, 1}, New Byte() {95, 95}, New Short() {0, 0})
         OnUi(Sub()
                  Dim hih As Boolean = Form2.Hih.Checked
                  Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
@@ -55,7 +57,7 @@ Public Class EquipmentTests
 
                  Form2.SQToolStripMenuItem1.PerformClick()
                  Assert.Equal(1, Lo200N)
-                 Assert.Equal(950001, Lo200Fn(1))
+                 Assert.Equal(2000001, Lo200Fn(1))
                  Form2.SQToolStripMenuItem.PerformClick()
                  Assert.Equal(1, Lo95N)
                  Assert.Equal(950001, Lo95Fn(1))
