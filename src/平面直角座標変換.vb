@@ -536,6 +536,7 @@ Module 平面直角座標変換
         Exit Function
 ' Any runtime error after On Error lands here and reports failure through x = 0.
 errorexit:
+        FileClose(1)
         JPG_GPS.x = 0
         Exit Function
     End Function

@@ -85,7 +85,10 @@ Public Class SearchTests
         StartProgram()
         ' A JPEG whose EXIF GPS block says 43°3'36"N 141°21'0"E.
         File.WriteAllBytes(Path.Combine(DataDir, "gps.jpg"), GpsJpeg({43, 1, 3, 1, 3600, 100}, {141, 1, 21, 1, 0, 1}))
+        ' The same photo cut short in its GPS block: no position, and the next photo still reads.
+        File.WriteAllBytes(Path.Combine(DataDir, "cut.jpg"), GpsJpeg({43, 1, 3, 1, 3600, 100}, {141, 1, 21, 1, 0, 1}).Take(60).ToArray())
         OnUi(Sub()
+                 Assert.Equal(0, 平面直角座標変換.JPG_GPS(Path.Combine(DataDir, "cut.jpg")).x)
                  Dim p As 平面直角座標変換.PotoGPS = 平面直角座標変換.JPG_GPS(Path.Combine(DataDir, "gps.jpg"))
                  Assert.Equal(平面直角座標変換.日本測地変換X(43.06, 141.35), p.x, 6)
                  Assert.Equal(平面直角座標変換.日本測地変換Y(43.06, 141.35), p.y, 6)
