@@ -459,7 +459,8 @@ ErrLine:
         End If
 
         ' From here a failing step, such as FileDateTime on a missing file, is skipped and Ftim
-        ' keeps the value from the previous check.
+        ' keeps the value from the previous check. A loader that fails leaves its time unstored,
+        ' so the file is read again on the next check.
         On Error Resume Next
         If CommandL = "-G" Or InStr(CommandL, "F") > 0 Then
             Ftim = TimList(0, SitenCx)
@@ -469,9 +470,9 @@ ErrLine:
         ' CommTp > 0 means CommandL was exactly F, +F, FG or +FG, and this forces every file to
         ' reload whatever its timestamp.
         If TeidenTime(0) < Ftim Or CommTp > 0 Then
-            HiDtn = 0
+            HiDtn = 0 : Err.Clear()
             Call KouLood()
-            TeidenTime(0) = Ftim
+            If Err.Number = 0 Then TeidenTime(0) = Ftim
             Bt = 1
         End If
 
@@ -518,9 +519,9 @@ ErrLine:
             Ftim = FileDateTime(FolderPath & "Fuka.dat")
         End If
         If TeidenTime(1) < Ftim Or CommTp > 0 Then
-            FkDtcn = 0
+            FkDtcn = 0 : Err.Clear()
             Call FukaLood()
-            TeidenTime(1) = Ftim
+            If Err.Number = 0 Then TeidenTime(1) = Ftim
             Bt = 3
         End If
 

@@ -173,6 +173,11 @@ Public Class OutageTests
                             For Each i As Integer In {0, 2, 4, 5} : TeidenTime(i) = #1/1/2100# : Next
                             TeidenTime(1) = #1/1/2000# : TeidenTime(3) = #1/1/2000#
                             FkKosuu(3) = 99
+                            ' While its writer holds Fuka.dat, the check reads nothing and keeps the old time.
+                            Using held As New FileStream(DefltPas & "\Fuka.dat", FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                                Form2.停電情報読み込み_Click(Form2.停電情報読み込み, EventArgs.Empty)
+                            End Using
+                            Assert.Equal(#1/1/2000#, TeidenTime(1))
                             Form2.停電情報読み込み_Click(Form2.停電情報読み込み, EventArgs.Empty)
                             Assert.Equal(10S, FkKosuu(3))
                             Assert.Equal(FileDateTime(DefltPas & "\Fuka.dat"), TeidenTime(1))
