@@ -117,6 +117,7 @@ Partial Friend Class Form2
                 ReDim Preserve 座標補正.XY(1 + 2 * 座標補正.ZTn) '座標補正配列の拡張
                 ReDim Preserve 座標補正.XYZ(1 + 2 * 座標補正.ZTn) '座標補正配列の拡張
                 ReDim Preserve 座標補正.Tei(座標補正.ZTn)
+                ReDim Preserve 座標補正.SXYZ(1 + 2 * 座標補正.ZTn)
                 座標補正.XY(2 * 座標補正.ZTn) = WCPxy(2 * 座標補正.DZm(1)) '地図上の東西位置
                 座標補正.XY(2 * 座標補正.ZTn + 1) = WCPxy(2 * 座標補正.DZm(1) + 1) '〃　南北位置
                 座標補正.XYZ(2 * 座標補正.DZm(0)) = (Shape4.Left - Shape4.Width) * Xpc * 800000 + 座標補正.XYZ(2 * 座標補正.DZm(0)) '地図上の東西位置

@@ -113,9 +113,10 @@ SearchEnd:
 
     Private Sub Button27_Click(sender As Object, e As EventArgs) Handles Button27.Click
         ' With CheckBox2 checked, the header row (everything up to the first CRLF) is left out.
-        If CheckBox2.Checked = True Then Button27.Tag = Mid(Button27.Tag, InStr(Button27.Tag, vbCrLf) + 2)
+        Dim s As String = Button27.Tag
+        If CheckBox2.Checked = True Then s = Mid(s, InStr(s, vbCrLf) + 2)
         My.Computer.Clipboard.Clear()
-        My.Computer.Clipboard.SetText(Button27.Tag)
+        My.Computer.Clipboard.SetText(s)
     End Sub
 
     Private Sub 高圧線座標あいまい検索ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 高圧線座標あいまい検索ToolStripMenuItem.Click

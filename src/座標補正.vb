@@ -72,6 +72,7 @@ Module 座標補正
         FilePut(56, XY)
         FilePut(56, XYZ)
         FilePut(56, Tei)
+        FilePut(56, SXYZ)
         FileClose(56)
 
     End Sub
@@ -91,8 +92,9 @@ Module 座標補正
         Dim z As Integer
         ReDim Preserve ZS(ZTn)
         For z = ZTn - 1 To 0 Step -1
-            If XY(ZS(z) * 2) > XY(ZS(ZTn) * 2) Then ZS(z + 1) = ZS(z) Else Exit For
+            If XY(ZS(z) * 2) > XY(ZTn * 2) Then ZS(z + 1) = ZS(z) Else Exit For
         Next
+        ZS(z + 1) = ZTn
     End Sub
     Function ZSXs(ByVal X As Single) As Integer
         Dim a As Integer, Zk As Integer
@@ -310,7 +312,7 @@ Sarch:
 
     End Function
 
-    Function ZuyoNo_Dno(ByVal Zuyo As Integer, ByVal No As Integer) As Integer
+    Function ZuyoNo_Dno(ByVal Zuyo As Integer, ByVal No As Integer) As Long
         Dim I(1) As Integer
         I(0) = Int(Zuyo / 65536) + 1600 : I(1) = Zuyo Mod 65536 - 800
         If I(1) < 0 Then I(1) = I(1) + 8000

@@ -79,6 +79,19 @@ Friend Module TestData
         started = True
     End Sub
 
+    ''' <summary>Shows the map at zoom z around lon/lat with the given layers, as 表示 does.</summary>
+    Public Sub View(ByVal z As Short, ByVal lon As Double, ByVal lat As Double)
+        Form2.Picture1.Image = Nothing
+        Sizu = z : MapSiz = z : JyX = lon : JyY = lat : DNoJp = 2
+        Form2.Command1_Click(Form2.Command1, EventArgs.Empty)
+        DNoJp = 0
+    End Sub
+
+    ''' <summary>Back to the start view (the whole area around 141.35/43.06) for the other tests.</summary>
+    Public Sub Home()
+        View(0, 141.35, 43.06)
+    End Sub
+
     Public ReadOnly Property Form2 As Form2
         Get
             Return AlreZo.My.MyProject.Forms.Form2

@@ -19,19 +19,6 @@ Public Class ToolsTests
         座標補正.ZTn = 0 : 座標補正.ZureLood()
     End Sub
 
-    ''' <summary>Shows the map at zoom z around lon/lat with the given layers, as 表示 does.</summary>
-    Private Sub View(ByVal z As Short, ByVal lon As Double, ByVal lat As Double)
-        Form2.Picture1.Image = Nothing
-        Sizu = z : MapSiz = z : JyX = lon : JyY = lat : DNoJp = 2
-        Form2.Command1_Click(Form2.Command1, EventArgs.Empty)
-        DNoJp = 0
-    End Sub
-
-    ''' <summary>Back to the start view (the whole area around 141.35/43.06) for the other tests.</summary>
-    Private Sub Home()
-        View(0, 141.35, 43.06)
-    End Sub
-
     ''' <summary>A left click on the map at lon/lat, through Picture1's MouseDown (or another
     ''' mouse event, such as a move with no button).</summary>
     Private Sub ClickAt(ByVal lon As Double, ByVal lat As Double, Optional ByVal what As String = "OnMouseDown", Optional ByVal b As MouseButtons = MouseButtons.Left)
@@ -113,6 +100,8 @@ Public Class ToolsTests
                  座標補正.ZuXYZn(-0.65F, 1.064F, Zy, Zn)
                  Assert.Equal(2, Zn)
                  座標補正.XYZ(4) = 400 : 座標補正.XYZ(5) = -600 : 座標補正.Tei(2) = 1234
+                 ' The second shift set (総合システムルート表示 draws by it) is saved with them.
+                 座標補正.SXYZ(4) = 77
                  Form2.座標保存.Enabled = True
                  Form2.座標保存.PerformClick()
                  Assert.False(Form2.座標保存.Enabled)
@@ -122,11 +111,12 @@ Public Class ToolsTests
                  Assert.Equal(400S, 座標補正.XYZ(4))
                  Assert.Equal(-600S, 座標補正.XYZ(5))
                  Assert.Equal(1234S, 座標補正.Tei(2))
+                 Assert.Equal(77S, 座標補正.SXYZ(4))
                  ' A Shift+click picks the pole at its corrected place.
                  Zn = 0
                  座標補正.ZuMx(-0.65F + 400 / 800000, 1.064F - 600 / 1200000, Zy, Zn)
                  Assert.Equal(2, Zn)
-                 座標補正.XYZ(4) = 0 : 座標補正.XYZ(5) = 0
+                 座標補正.XYZ(4) = 0 : 座標補正.XYZ(5) = 0 : 座標補正.SXYZ(4) = 0
                  座標補正.ZureSave()
              End Sub)
     End Sub
@@ -273,6 +263,12 @@ Public Class ToolsTests
                  Assert.StartsWith(C & vbTab, rows(1))
                  Assert.StartsWith(A & vbTab, rows(2))
                  Assert.StartsWith(B & vbTab, rows(3))
+                 ' Copied twice without the header: each copy leaves out the header row only.
+                 Form2.CheckBox2.Checked = True
+                 Press(Form2.Button27)
+                 Press(Form2.Button27)
+                 Form2.CheckBox2.Checked = False
+                 Assert.Equal(Join(rows.Skip(1).ToArray(), vbCrLf), Clipboard.GetText())
                  Form2.HiLo_Click(Form2.HiLo, EventArgs.Empty)
                  Home()
              End Sub)
