@@ -304,7 +304,7 @@ Partial Friend Class Form2
 					If 座標位置補正データToolStripMenuItem.Checked And MapSiz >= 6 Then
 						' Zdz(0) is only recomputed when correction is on; otherwise it keeps its
 						' last value (0 at the start).
-						Zdz(0) = 座標補正.ZuXYZn((HDnxy(2 * I)), (HDnxy(1 + 2 * I)), ZDy(0), ZuIdx)
+						Zdz(0) = 座標補正.ZuXYZn((HDnxy(2 * HPointNo(I))), (HDnxy(1 + 2 * HPointNo(I))), ZDy(0), ZuIdx)
 					End If
 					If X1 + Xpc * 3 > (HDnxy(2 * HPointNo(I)) + Zdz(0)) + 142 And
 									X1 - Xpc * 3 < (HDnxy(2 * HPointNo(I)) + Zdz(0)) + 142 And

@@ -68,7 +68,7 @@ Partial Friend Class Form2
 					' For type 1 at zoom 18 and above, the tile is built from the M.png base with
 					' S.png drawn over it. Any error in this block is skipped, and then no file is
 					' written for that tile.
-					If 地番_Type = 1 And Z > 17 Then
+					If 地番_Type = 1 And Ztmp + Z > 17 Then
 						F_Open(Url, "M.png")
 						If File.Exists(MyDir & "\M.png") Then
 							If FileLen(MyDir & "\M.png") > 0 Then

@@ -181,7 +181,7 @@ ErrHand:
 
 
     Private Sub ExTimer_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ExTimer.Tick
-        Dim Ret As Short
+        Dim Ret As Integer
         ' The timer disables itself first, so each start opens Explorer only once on the folder
         ' held in Tag.
         ExTimer.Enabled = False

@@ -133,7 +133,7 @@ Partial Friend Class Form2
                     If dXcd - 142 + Xpc * 9 > FusnDt(FusnPI(MI)).x And dXcd - 142 - Xpc * 9 < FusnDt(FusnPI(MI)).x And dycd - 42 + Ypc * 9 > FusnDt(FusnPI(MI)).y And dycd - 42 - Ypc * 9 < FusnDt(FusnPI(MI)).y Then
                         If Keys = 1 Then
                             If FusnDt(FusnPI(MI)).URL <> "" Then
-                                Dim RetVal As Short
+                                Dim RetVal As Integer
                                 RetVal = Shell("C:\Program Files\Internet Explorer\iexplore.exe " & FusnDt(FusnPI(MI)).URL, AppWinStyle.NormalFocus)
                             End If
                         Else
@@ -289,7 +289,7 @@ Partial Friend Class Form2
                         End If
                         ' The segment's bounding box, grown by 3 pixels plus the offset, filters
                         ' candidates before the distance test.
-                        If dXcd + Xpc * (3 + Xzure) > Xrng(0) + 142 And dXcd - Xpc * (3 + Xzure) < Xrng(1) + 142 And dycd + Ypc * (3 + Yzure) > Yrng(0) + 42 And dycd - Ypc * (3 + Yzure) < Yrng(1) + 42 Then
+                        If dXcd + Xpc * (3 - Xzure) > Xrng(0) + 142 And dXcd - Xpc * (3 - Xzure) < Xrng(1) + 142 And dycd + Ypc * (3 + Yzure) > Yrng(0) + 42 And dycd - Ypc * (3 + Yzure) < Yrng(1) + 42 Then
                             ' The 1E-20 added to the denominator keeps a vertical segment from
                             ' dividing by zero. It gives a huge slope instead.
                             JyP = (Dnxy(1 + 4 * HiWnP(2, KMI)) + Ycd(0) - (Dnxy(3 + 4 * HiWnP(2, KMI)) + Ycd(1))) / (Dnxy(4 * HiWnP(2, KMI)) + Xcd(0) - (Dnxy(2 + 4 * HiWnP(2, KMI)) + Xcd(1)) + 0.00000000000000000001)
@@ -309,7 +309,7 @@ Partial Friend Class Form2
                             Else
                                 dx2 = dXcd + Xpc * Xzure
                             End If
-                            If dXcd + Xpc * (6 + Xzure) > dx2 And dXcd - Xpc * (6 + Xzure) < dx2 Then
+                            If dXcd + Xpc * (6 - Xzure) > dx2 And dXcd - Xpc * (6 - Xzure) < dx2 Then
                                 If Iminn > Math.Abs(dXcd - dx2) Then
                                     Iminn = Math.Abs(dXcd - dx2)
                                     IMI = KMI

@@ -16,7 +16,7 @@ Partial Module Module1
         Dim i As Integer, n As Integer
         Dim xx As Single, xy As Single, yx As Single, yy As Single
         Dim xl As Short, yl As Short, i2 As Integer
-        Dim zx As Short, zy As Short, zx1 As Short, zy1 As Short
+        Dim zx As Integer, zy As Integer, zx1 As Integer, zy1 As Integer
         Dim gskei As Drawing.Graphics, Pn As Drawing.Pen
         ' With no track points there is nothing to draw and the cursor is left as it is.
         If Kml_N <= 0 Then Exit Sub

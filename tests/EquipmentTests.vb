@@ -267,6 +267,21 @@ Public Class EquipmentTests
                  Assert.Contains(":F123456:", Form2.LB5.Text)
                  Form2.LB2.PerformClick()
                  Assert.Equal(Mid(Form2.LB2.Text, 1, 6) & Mid(Form2.LB2.Text, 8, 6), Clipboard.GetText())
+
+                 ' A second north-going span on the same poles is drawn 4 px east of the first; a
+                 ' click on it picks it there.
+                 WriteDat(DataDir, "K_KouatuSen.dat", 1I, New Single() {-0.65, 1.06, -0.65, 1.07, -0.65, 1.06, -0.65, 1.07},
+                          New Short() {38, 38}, New Integer() {123456, 123456}, New Short() {0, 0}, New Byte() {1, 1}, New Byte() {100, 110})
+                 Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
+                 Try
+                     x = PxX(-0.65F) + 4
+                     Mouse(pic, "MouseDown", MouseButtons.Left, x, y)
+                     Mouse(pic, "MouseUp", MouseButtons.Left, x, y)
+                     Assert.True(Form2.Line2.Visible)
+                     Assert.InRange(CInt(Form2.Line2.X1), x - 1, x + 1)
+                 Finally
+                     Form2.個別管理高圧線データ使用ToolStripMenuItem.PerformClick()
+                 End Try
                  If Not hih Then Form2.Hih.PerformClick()
              End Sub)
     End Sub

@@ -64,8 +64,10 @@ Public Class NotesTests
     Public Sub KmlTrackPointsBecomeTheDrawnTrack()
         StartProgram()
         Dim kml As String = Path.Combine(DataDir, "track.kml")
+        ' The last point lies far off the map, as after a gap in the track.
         File.WriteAllText(kml, "<?xml version=""1.0""?><kml xmlns=""http://www.opengis.net/kml/2.2""><Placemark><LineString><coordinates>" &
-                          "141.3500,43.0600,30 141.3510,43.0605,35" & vbLf & "141.3520,43.0610,40</coordinates></LineString></Placemark></kml>")
+                          "141.3500,43.0600,30 141.3510,43.0605,35" & vbLf & "143.3520,44.0610,40</coordinates></LineString></Placemark></kml>")
+        OnUi(Sub() View(10, 141.351, 43.0605))
         Answered(kml, "", Sub() Form2.KMLファイル読込_Click(Form2.KMLファイル読込, EventArgs.Empty))
         OnUi(Sub()
                  ' World-datum lon/lat stored with the 142/42 offsets, Kml_N the last index.
@@ -74,6 +76,7 @@ Public Class NotesTests
                  Assert.Equal(43.0605 - 42, Kml_XY(1).y, 4)
                  Assert.Equal(40, Kml_XY(2).H)
                  Kml_N = 0
+                 Home()
              End Sub)
     End Sub
 
@@ -211,22 +214,7 @@ Public Class NotesTests
     Public Sub MaintenancePointsAreReadAndDrawn()
         StartProgram()
         Dim dat As String = Path.Combine(DataDir, "points.dat")
-        Dim n As Integer = FreeFile()
-        FileOpen(n, dat, OpenMode.Binary, OpenAccess.Write)
-        FilePut(n, CShort(2))
-        FilePut(n, New String() {"low", "mid", "high"})
-        FilePut(n, 1I)
-        FilePut(n, New Single() {141.35 - 142, 43.06 - 42, 141.351 - 142, 43.061 - 42})
-        FilePut(n, New Short() {12, 0, 1, 34, 2, 0})
-        Dim txt(1) As Module1.Str40
-        txt(0).DT = "first" : txt(1).DT = "second"
-        FilePut(n, txt)
-        FilePut(n, "Test points".PadRight(20), -1, True)
-        FilePut(n, "o+".PadRight(21), -1, True)
-        Dim names(20) As Module1.Str20
-        names(0).DT = "circle" : names(1).DT = "cross"
-        FilePut(n, names)
-        FileClose(n)
+        WritePoints(dat, New Single() {141.35 - 142, 43.06 - 42, 141.351 - 142, 43.061 - 42})
         Answered(dat, "", Sub() Form2.PDtLood_Click(Form2.PDtLood, EventArgs.Empty))
         OnUi(Sub()
                  Assert.Equal(1, HoDTMax)
@@ -240,7 +228,44 @@ Public Class NotesTests
                  Assert.True(Form2.HPoint(0).Checked)
                  Assert.Equal(1, HPointN)
                  Form2.HPoint_Click(Form2.HPoint(0), EventArgs.Empty)
+                 ' With the pole corrections (on from the start): point 0 on the first corrected
+                 ' pole, point 1 0.02 east of it.
+                 WritePoints(dat, New Single() {座標補正.XY(2), 座標補正.XY(3), 座標補正.XY(2) + 0.02F, 座標補正.XY(3)})
              End Sub)
+        Answered(dat, "", Sub() Form2.PDtLood_Click(Form2.PDtLood, EventArgs.Empty))
+        OnUi(Sub()
+                 ' That pole shifted and point 0 off the map: point 1 is found at its own place.
+                 座標補正.XYZ(2) = 8000
+                 View(10, HDnxy(2) + 142, HDnxy(3) + 42)
+                 Assert.Equal(0, HPointN)
+                 Dim x As Integer = CInt((HDnxy(2) + 142 - XE) / Xpc + MapSizX / 2), y As Integer = CInt((YN - HDnxy(3) - 42) / Ypc + MapSizY / 2)
+                 GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form2.Picture1, New Object() {New MouseEventArgs(MouseButtons.None, 0, x, y, 0)})
+                 Assert.Equal("34,second", Form2.LB3.Text)
+                 座標補正.XYZ(2) = 0
+                 Form2.HPoint_Click(Form2.HPoint(0), EventArgs.Empty)
+                 Home()
+             End Sub)
+    End Sub
+
+    ''' <summary>A points file of two points at xy: colour names, then positions, number, colour
+    ''' and shape of each point, texts, title, shape characters and shape names.</summary>
+    Private Shared Sub WritePoints(ByVal dat As String, ByVal xy() As Single)
+        Dim n As Integer = FreeFile()
+        FileOpen(n, dat, OpenMode.Binary, OpenAccess.Write)
+        FilePut(n, CShort(2))
+        FilePut(n, New String() {"low", "mid", "high"})
+        FilePut(n, 1I)
+        FilePut(n, xy)
+        FilePut(n, New Short() {12, 0, 1, 34, 2, 0})
+        Dim txt(1) As Module1.Str40
+        txt(0).DT = "first" : txt(1).DT = "second"
+        FilePut(n, txt)
+        FilePut(n, "Test points".PadRight(20), -1, True)
+        FilePut(n, "o+".PadRight(21), -1, True)
+        Dim names(20) As Module1.Str20
+        names(0).DT = "circle" : names(1).DT = "cross"
+        FilePut(n, names)
+        FileClose(n)
     End Sub
 
 End Class
