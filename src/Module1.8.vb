@@ -40,7 +40,7 @@ Partial Module Module1
                 pos = pos + 1
             End If
         Loop While pos < UBound(Eu_In, 1)
-        Return StrConv(System.Text.Encoding.Unicode.GetString(Eu_In), 64, 0)
+        Return System.Text.Encoding.GetEncoding(932).GetString(Eu_In)
     End Function
 
     Public Function JIS_SJis(ByRef JIS As String) As String
@@ -55,7 +55,9 @@ Partial Module Module1
                 Exit Do
             End If
             result = result & Mid(JIS, pos, startPos - pos)
-            pos = InStr(startPos, JIS, Chr(27) & "(J") + 3
+            ' ESC (J or ESC (B ends the kanji run; without one it runs to the end of the text.
+            pos = InStr(startPos, JIS, Chr(27) & "(") : If pos = 0 Then pos = Len(JIS) + 1
+            pos = pos + 3
             If startPos + 5 < pos Then
                 ' The buffer spans the bytes between the three-byte ESC $B and ESC (J sequences.
                 ' With ESC $B at 1 and ESC (J at 8, pos is 11 and the buffer takes four bytes
@@ -81,7 +83,7 @@ Partial Module Module1
                         buf(k) = CByte(buf(k) + 129)
                     End If
                 Next
-                result = result & StrConv(System.Text.Encoding.Unicode.GetString(buf), 64, 0)
+                result = result & System.Text.Encoding.GetEncoding(932).GetString(buf)
             End If
         Loop
         Return result
