@@ -238,8 +238,7 @@ Public Class NotesTests
                  座標補正.XYZ(2) = 8000
                  View(10, HDnxy(2) + 142, HDnxy(3) + 42)
                  Assert.Equal(0, HPointN)
-                 Dim x As Integer = CInt((HDnxy(2) + 142 - XE) / Xpc + MapSizX / 2), y As Integer = CInt((YN - HDnxy(3) - 42) / Ypc + MapSizY / 2)
-                 GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form2.Picture1, New Object() {New MouseEventArgs(MouseButtons.None, 0, x, y, 0)})
+                 ClickAt(HDnxy(2) + 142, HDnxy(3) + 42, "OnMouseMove", MouseButtons.None)
                  Assert.Equal("34,second", Form2.LB3.Text)
                  座標補正.XYZ(2) = 0
                  Form2.HPoint_Click(Form2.HPoint(0), EventArgs.Empty)

@@ -92,6 +92,13 @@ Friend Module TestData
         View(0, 141.35, 43.06)
     End Sub
 
+    ''' <summary>A left click on the map at lon/lat, through Picture1's MouseDown (or another
+    ''' mouse event, such as a move with no button).</summary>
+    Public Sub ClickAt(ByVal lon As Double, ByVal lat As Double, Optional ByVal what As String = "OnMouseDown", Optional ByVal b As MouseButtons = MouseButtons.Left)
+        Dim x As Integer = CInt((lon - XE) / Xpc + MapSizX / 2), y As Integer = CInt((YN - lat) / Ypc + MapSizY / 2)
+        GetType(Control).GetMethod(what, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form2.Picture1, New Object() {New MouseEventArgs(b, 1, x, y, 0)})
+    End Sub
+
     Public ReadOnly Property Form2 As Form2
         Get
             Return AlreZo.My.MyProject.Forms.Form2

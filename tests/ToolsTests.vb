@@ -19,13 +19,6 @@ Public Class ToolsTests
         座標補正.ZTn = 0 : 座標補正.ZureLood()
     End Sub
 
-    ''' <summary>A left click on the map at lon/lat, through Picture1's MouseDown (or another
-    ''' mouse event, such as a move with no button).</summary>
-    Private Sub ClickAt(ByVal lon As Double, ByVal lat As Double, Optional ByVal what As String = "OnMouseDown", Optional ByVal b As MouseButtons = MouseButtons.Left)
-        Dim x As Integer = CInt((lon - XE) / Xpc + MapSizX / 2), y As Integer = CInt((YN - lat) / Ypc + MapSizY / 2)
-        GetType(Control).GetMethod(what, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form2.Picture1, New Object() {New MouseEventArgs(b, 1, x, y, 0)})
-    End Sub
-
     ''' <summary>A press of a button as its Click raises it (the Frame8 buttons are arrays).</summary>
     Private Sub Press(ByVal b As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, New Object() {EventArgs.Empty})
