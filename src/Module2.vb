@@ -1376,11 +1376,11 @@ Tinp:
         Dim M As Long
         Dim S As Long
         Dim e As Integer
-        M = CLng(LoDtn / 2)
+        M = LoDtn \ 2
         S = 0
         For e = 0 To 8
             If Loxy(4 * LSortNo(S + M)) < X Then S = S + M
-            M = M / 2
+            M = M \ 2
         Next
         LSatST = S
     End Function
@@ -1392,11 +1392,11 @@ Tinp:
         Dim M As Long
         Dim S As Long
         Dim e As Integer
-        M = CLng(KaiDtn / 2)
+        M = KaiDtn \ 2
         S = 0
         For e = 0 To 8
             If Kaixy(2 * KSortNo(S + M) + 1) < Y Then S = S + M
-            M = M / 2
+            M = M \ 2
         Next
         KSatST = S
     End Function

@@ -99,10 +99,10 @@ Module 座標補正
     Function ZSXs(ByVal X As Single) As Integer
         Dim a As Integer, Zk As Integer
         '最初の配列ポインタを含んでいる箇所を検索する
-        a = ZTn / 2 : Zk = 0 : ZSXs = 0
+        a = Int(ZTn / 2) : Zk = 0 : ZSXs = 0
         Do
             If XY(ZS(ZSXs + a) * 2) < X Then ZSXs = ZSXs + a
-            a = a / 2 : Zk = Zk + 1
+            a = Int(a / 2) : Zk = Zk + 1
         Loop Until Zk > 12
 
     End Function

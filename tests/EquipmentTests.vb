@@ -83,6 +83,19 @@ Public Class EquipmentTests
                  Form2.HiLo.PerformClick()
                  Try
                      Assert.Equal(1, LoWN)
+                     ' Twelve spans (LoDtn = 11) at a view of 141.5: the easternmost starts 0.002
+                     ' west of its edge and runs into it, and is drawn alone.
+                     Form2.HiLo.PerformClick()
+                     ViewAt(141.5, 43.064, 8)
+                     Dim xy(48) As Single
+                     For k As Integer = 0 To 11
+                         xy(k * 4) = -0.652F : xy(k * 4 + 1) = 1.064F : xy(k * 4 + 2) = -0.65F : xy(k * 4 + 3) = 1.064F
+                     Next
+                     xy(44) = CSng(XE - MapSizX / 2 * Xpc - 142.002) : xy(46) = xy(44) + 0.004F
+                     WriteDat(DataDir, "TeiatuSen.dat", 11I, xy, New Short(11) {})
+                     LoDtn = 0
+                     Form2.HiLo.PerformClick()
+                     Assert.Equal(0, LoWN)
                  Finally
                      Form2.HiLo.PerformClick()
                      If hih Then Form2.Hih.PerformClick()

@@ -283,7 +283,7 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
-    Public Sub TwoEntryPoleCorrectionTableIsSearched()
+    Public Sub PoleCorrectionTablesOfTwoAndTwelveEntriesAreSearched()
         StartProgram()
         OnUi(Sub()
                  ' Entry 0 and pole A (141.35, 43.064) shifted: ZTn = 1.
@@ -296,6 +296,17 @@ Public Class ToolsTests
                  ' The pole-number search's lookup.
                  Assert.Equal(400 / 800000, 座標補正.ZuXYZn_N(-0.65F, 1.064F, Zy, Zn), 6)
                  Assert.Equal(1, Zn)
+                 ' Twelve entries (ZTn = 11, poles 141.351 to 141.361): a Shift+click at 142.1, east
+                 ' of them all, picks nothing.
+                 Dim xy(23) As Single
+                 For k As Integer = 1 To 11
+                     xy(k * 2) = -0.649F + k / 1000 : xy(k * 2 + 1) = 1.064F
+                 Next
+                 WriteDat(DataDir, "DNoZure.dat", 11I, xy, New Short(23) {}, New Short(11) {}, New Short(23) {})
+                 座標補正.ZTn = 0 : 座標補正.ZureLood()
+                 Zn = 0
+                 座標補正.ZuMx(0.1F, 1.064F, Zy, Zn)
+                 Assert.Equal(0, Zn)
                  Poles()
              End Sub)
     End Sub
